@@ -1,0 +1,5 @@
+/// <summary>
+/// Класс DepartmentList.
+/// </summary>
+public partial class DepartmentList {
+}

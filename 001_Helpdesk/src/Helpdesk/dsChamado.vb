@@ -1,0 +1,4 @@
+Namespace HelpDesk
+Partial Class dsChamado
+End Class
+End Namespace

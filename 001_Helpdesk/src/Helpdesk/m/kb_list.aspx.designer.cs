@@ -1,0 +1,4 @@
+namespace helpdesk.m {
+    public partial class kb_list {
+    }
+}

@@ -1,0 +1,30 @@
+#!/usr/bin/env bash
+# Builds every project of Helpdesk.slnx and runs each test project under mono.
+# Each tests/<Part>/setup.sh, where present, starts what that part's tests need first.
+set -u
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build Helpdesk.slnx -c Debug -nologo -v q || exit 1
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  export DISPLAY=:97
+  sleep 1
+fi
+runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 2>/dev/null | head -1)
+passed=0; failed=0; status=0
+for dir in tests/*/; do
+  name=$(basename "$dir")
+  dll=$(ls "$dir"bin/*/"$name".dll 2>/dev/null | head -1)
+  [ -n "$dll" ] || continue
+  if [ -x "$dir/setup.sh" ]; then "$dir/setup.sh" || { echo "$name: setup failed"; status=1; continue; }; fi
+  xml=$(mktemp)
+  mono "$runner/xunit.console.exe" "$dll" -nologo -noshadow -xml "$xml"
+  rc=$?
+  t=$(grep -o 'total="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
+  if [ -z "$t" ]; then echo "$name: the runner gave no result"; status=1; f=1; t=1; fi
+  [ "$rc" -ne 0 ] && status=1
+  passed=$((passed + t - f)); failed=$((failed + f))
+  rm -f "$xml"
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && exit $status || exit 1

@@ -1,12 +1,12 @@
 using Xamarin.Forms;
 using Xamarin.Forms.Xaml;
-using HelpDesk.Modelos;
+using HelpDesk.WS;
 
 namespace HelpDesk
 {
     public partial class App : Application
     { 
-        public static ManejoMaestros MaestrosManager { get; private set; }
+        public static ClsMaestrosManager MaestrosManager { get; private set; }
         public static double ScreenWidth;
         public static double ScreenHeight;
 
@@ -19,8 +19,8 @@ namespace HelpDesk
             InitializeComponent();
             // Created before the first page because FrmPrincipal's constructor calls
             // App.MaestrosManager right away.
-            MaestrosManager = new ManejoMaestros();            
-            MainPage = new NavigationPage(new FrmPrincipal());
+            MaestrosManager = new ClsMaestrosManager(DependencyService.Get<XClsMaestros>());            
+            MainPage = new MainPage();
         }
 
 

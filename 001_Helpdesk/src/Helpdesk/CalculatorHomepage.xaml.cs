@@ -4,7 +4,6 @@ using Xamarin.Forms.Xaml;
 // ReSharper disable once CheckNamespace
 namespace HelpDesk
 {
-    [XamlFilePath("Calculators/CalculatorHomepage.xaml")]
 	// ReSharper disable once PartialTypeWithSinglePart
 	public partial class CalculatorHomepage
 	{

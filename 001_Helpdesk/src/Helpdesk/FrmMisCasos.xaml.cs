@@ -16,6 +16,139 @@ namespace HelpDesk
     public partial class FrmMisCasos : ContentPage
     {
         /// <summary>
+        /// Filter sent to ListaCasos, built by CrearFiltro; empty lists every case of the user.
+        /// </summary>
+        public string CadenaJson = "";
+        /// <summary>
+        /// Number of the case shown in the detail, reloaded after uploads.
+        /// </summary>
+        public string UltimoCaso = "";
+        /// <summary>
+        /// 100 when the page was opened from a notification: back from the detail closes the page.
+        /// </summary>
+        public int PanOrigen = 0;
+        /// <summary>
+        /// True once a detail was asked for, so the first appearance does not replace it with the list.
+        /// </summary>
+        public bool VDetalle = false;
+        RootDetalleCasos DetalleCaso;
+        RootDatosGenerales Lista;
+        double y = -75;
+        bool VEnviandoMensaje = false;
+
+        public event EventHandler ClickMenu;
+
+        public FrmMisCasos()
+        {
+            InitializeComponent();
+            NavigationPage.SetHasNavigationBar(this, false);
+            // The filter waits above the screen until CmdBuscar slides it down.
+            PanFiltro.TranslationY = -App.ScreenHeight;
+            CmbEmpresa.SelectedIndexChanged += SelectIndexChangedEmpresa;
+            LimpiarFiltro();
+            LlenarFiltros();
+        }
+
+        protected override void OnAppearing()
+        {
+            if (!VDetalle)
+            {
+                this.CargarDatos();
+            }
+        }
+
+        void FnClickMenu(object sender, EventArgs e)
+        {
+            ClickMenu?.Invoke(this, e);
+        }
+
+        /// <summary>
+        /// Fills the company and staff combos from DatosGenerales.
+        /// </summary>
+        async void LlenarFiltros()
+        {
+            string Mensaje = "";
+            string Retorno = "";
+            var rest = await App.MaestrosManager.DatosGenerales(Globales.GblUsuario, Globales.GblPassword, Retorno, Mensaje);
+            if (rest != null && (bool)rest[0])
+            {
+                Lista = RestSharp.SimpleJson.DeserializeObject<RootDatosGenerales>((string)rest[1]);
+                CmbEmpresa.Limpiar();
+                if (Lista.Empresas != null)
+                {
+                    for (int i = 0; i <= Lista.Empresas.Count() - 1; i++)
+                    {
+                        CmbEmpresa.Add(Lista.Empresas[i].Nombre, Lista.Empresas[i].Cod_Cliente);
+                    }
+                }
+                CmbPersonal.Limpiar();
+                if (Lista.Personal != null)
+                {
+                    for (int i = 0; i <= Lista.Personal.Count() - 1; i++)
+                    {
+                        CmbPersonal.Add(Lista.Personal[i].Nombre, Lista.Personal[i].Id_Usuario);
+                    }
+                }
+            }
+        }
+
+        /// <summary>
+        /// Shows one button per system of the chosen company, two to a row, as CrearFiltro reads them.
+        /// </summary>
+        void SelectIndexChangedEmpresa(object sender, EventArgs e)
+        {
+            PanSistema.Children.Clear();
+            if (Lista == null || Lista.Sistemas == null || CmbEmpresa.SelectedItemKey == null)
+            {
+                return;
+            }
+            StackLayout Linea = null;
+            for (int i = 0; i <= Lista.Sistemas.Count() - 1; i++)
+            {
+                if (Lista.Sistemas[i].Cod_Cliente != CmbEmpresa.SelectedItemKey)
+                {
+                    continue;
+                }
+                if (Linea == null || Linea.Children.Count == 2)
+                {
+                    Linea = new StackLayout();
+                    Linea.Orientation = StackOrientation.Horizontal;
+                    Linea.HorizontalOptions = LayoutOptions.FillAndExpand;
+                    PanSistema.Children.Add(Linea);
+                }
+                ObjImageButton Sis = new ObjImageButton();
+                Sis.Text = Lista.Sistemas[i].Nombre;
+                Sis.Value = Lista.Sistemas[i].Cod_Proyecto;
+                Sis.CWidth = App.ScreenWidth * 0.45;
+                Sis.CHeight = 60;
+                Sis.CWidthImage = 30;
+                Sis.CHeightImage = 30;
+                Sis.ImgNoSeleccionado = Lista.Sistemas[i].Cod_Software.ToLower();
+                Sis.ImgSeleccionado = Lista.Sistemas[i].Cod_Software.ToLower() + "_a";
+                Sis.ColorActivado = Color.FromHex("#1281BD");
+                Sis.ColorDesactivado = Color.FromHex("#EEEEEE");
+                Linea.Children.Add(Sis);
+            }
+        }
+
+        /// <summary>
+        /// A tapped card opens its detail.
+        /// </summary>
+        void Seleccionado(object sender, EventArgs e)
+        {
+            ObjCaso Caso = (ObjCaso)sender;
+            this.EscribirDetalle(Caso.NumeroCaso);
+        }
+
+        void VerDescripcion(object sender, EventArgs e)
+        {
+            ObjCaso Caso = (ObjCaso)sender;
+            LblNumCasoDet.Text = Caso.NumeroCaso;
+            LblDetalleCaso.Text = Caso.Descripcion;
+            PanVerDescripcion.IsVisible = true;
+        }
+
+        /// <summary>
         /// Reloads the case list using the current CadenaJson filter and shows the list panel. When
         /// Resultado is null, the list has already been cleared but no message is shown and the
         /// panels are left as they were.

@@ -3,7 +3,7 @@ using System;
 using System.Linq;
 using Xamarin.Forms;
 using Xamarin.Forms.Xaml;
-using RestSharp.SimpleJson;
+using SimpleJson = RestSharp.SimpleJson;
 using HelpDesk.Clases;
 using HelpDesk.Objetos;
 using System.Globalization;

@@ -6,7 +6,7 @@ using Xamarin.Forms.PlatformConfiguration.AndroidSpecific;
 
 namespace HelpDesk
 {
-    public partial class WelcomePage : TabbedPage
+    public partial class WelcomePage : Xamarin.Forms.TabbedPage
     {
         public WelcomePage()
         {

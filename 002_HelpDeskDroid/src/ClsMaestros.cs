@@ -8,7 +8,7 @@ namespace HelpDesk.Droid
     /// object[] on success and a three-slot error array on failure, so callers never see an
     /// exception from here.
     /// </summary>
-    class ClsMaestros:HelpDesk.WS.XClsMaestros
+    public class ClsMaestros:HelpDesk.WS.XClsMaestros
     {
         public ClsMaestros()
         {

@@ -63,7 +63,7 @@ namespace starter
             logger = new Logger("Helpdesk_Starter");
 
             // Eindeutigen Mutex-Namen mit SID generieren
-            string sid = WindowsIdentity.GetCurrent().User?.Value;
+            string sid = Type.GetType("Mono.Runtime") != null ? Environment.UserName : WindowsIdentity.GetCurrent().User?.Value; // Mono kennt User (SID) nicht
             // The "Local\" prefix limits the mutex to the current session, and the SID makes it
             // per user, so other users can run their own starter.
             string mutexName = $@"Local\HelpdeskStarter_{sid}";

@@ -1,0 +1,57 @@
+-- Seed data of the cn helpdesk site: one administrator, the roles the code checks, ticket
+-- categories and the lists the forms bind to. Loaded after schema.pgsql.
+-- The administrator logs in as admin / admin (the password is stored as typed: the login
+-- and register pages hand it on unhashed).
+
+INSERT INTO users_users (username, password, displayname, department, email, tel, title, isenable)
+VALUES ('admin', 'admin', 'Administrator', 'IT', 'admin@localhost', '', 'IT', 1);
+
+INSERT INTO users_roles (rolename, issystem, intro) VALUES
+    ('administrators', 1, '系统管理员'),
+    ('manager',        1, '经理'),
+    ('supervisor',     1, '主管'),
+    ('supporter',      1, '技术支持'),
+    ('audit',          1, '审批'),
+    ('IT operator',    0, 'IT 运维');
+
+INSERT INTO users_usersinroles (uid, rolename)
+SELECT uid, 'administrators' FROM users_users WHERE username = 'admin';
+
+INSERT INTO users_dept (catname, orderid) VALUES ('IT', 1), ('行政部', 2), ('财务部', 3);
+
+-- Three levels of ticket categories; the administrator handles all of them.
+INSERT INTO helphesk_categories (id, catname, parentid, orderid, levels, uids, usernames) VALUES
+    (1, '硬件', 0, 1, 1, ';1;', ';admin;'),
+    (2, '软件', 0, 2, 1, ';1;', ';admin;'),
+    (3, '网络', 0, 3, 1, ';1;', ';admin;'),
+    (4, '电脑', 1, 1, 2, ';1;', ';admin;'),
+    (5, '打印机', 1, 2, 2, ';1;', ';admin;'),
+    (6, '办公软件', 2, 1, 2, ';1;', ';admin;'),
+    (7, '邮件', 2, 2, 2, ';1;', ';admin;'),
+    (8, '无线网络', 3, 1, 2, ';1;', ';admin;'),
+    (9, '无法开机', 4, 1, 3, ';1;', ';admin;'),
+    (10, '卡纸', 5, 1, 3, ';1;', ';admin;'),
+    (11, '无法打开', 6, 1, 3, ';1;', ';admin;'),
+    (12, '无法收发', 7, 1, 3, ';1;', ';admin;'),
+    (13, '无法连接', 8, 1, 3, ';1;', ';admin;');
+DO $$ BEGIN PERFORM setval(pg_get_serial_sequence('helphesk_categories', 'id'), 13); END $$;
+
+INSERT INTO helpdesk_kbcategory (catname, parentid, orderid, note) VALUES ('常见问题', 0, 1, '');
+INSERT INTO helpdesk_newscat (catname, orderid) VALUES ('公告', 1);
+INSERT INTO helpdesk_news (catid, title, contents, author, istop)
+VALUES (1, '欢迎使用 Helpdesk', '在这里提交和跟踪您的 IT 问题。', 'admin', 1);
+
+-- Lists of the PC and asset forms (helpdesk_pc_param.types names the list).
+INSERT INTO helpdesk_pc_param (paramname, types, orderid) VALUES
+    ('在用', 'usestatus', 1), ('在库', 'usestatus', 2), ('调拨', 'usestatus', 3), ('报废', 'usestatus', 4),
+    ('台式机', 'usetype', 1), ('笔记本', 'usetype', 2), ('服务器', 'usetype', 3),
+    ('Windows 10', 'os', 1), ('Windows 11', 'os', 2), ('Linux', 'os', 3),
+    ('标准配置', 'spec', 1), ('高配', 'spec', 2),
+    ('Office 2016', 'office', 1), ('Office 365', 'office', 2),
+    ('电脑', 'purchase_bigclass', 1), ('耗材', 'purchase_bigclass', 2);
+INSERT INTO helpdesk_pc_param (paramname, parentname, types, orderid) VALUES
+    ('笔记本', '电脑', 'purchase_smallclass', 1), ('台式机', '电脑', 'purchase_smallclass', 2),
+    ('硒鼓', '耗材', 'purchase_smallclass', 1);
+
+INSERT INTO helpdesk_asset_param (paramname, types, orderid) VALUES
+    ('损坏', 'discardreason', 1), ('老化', 'discardreason', 2), ('丢失', 'discardreason', 3);

@@ -482,7 +482,7 @@ Public Class frmAberturaChamado
         Dim titulo_email As String = "Atendimento - Protocolo N.º[ " & txtProtocolo.Text & " ]"
         Dim objMsgMail As New MailMessage
         If GetConfig("email.autenticacao") = "S" Then
-            objSMTP.Credentials = New System.Net.NetworkCredential(GetConfig("email.Usuario"), GetConfig("email.Senha"))
+            objSMTP.Credentials = New System.Net.NetworkCredential(CStr(GetConfig("email.Usuario")), CStr(GetConfig("email.Senha")))
         End If
         objMsgMail.From = New MailAddress(s_endereco)
         objMsgMail.IsBodyHtml = True

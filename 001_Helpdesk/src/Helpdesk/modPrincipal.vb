@@ -305,7 +305,7 @@ Module modPrincipal
         Dim lastDayThisMonth As Date
 
         lastDayThisMonth = DateSerial(ano, mes + 1, 1)
-        getUltimoDiaMes = Day(DateSerial(Year(lastDayThisMonth), Month(lastDayThisMonth), Day(lastDayThisMonth) - 1))
+        getUltimoDiaMes = DateAndTime.Day(DateSerial(Year(lastDayThisMonth), Month(lastDayThisMonth), DateAndTime.Day(lastDayThisMonth) - 1))
     End Function
 
     Public Sub releaseObjetoCOM(ByVal obj As Object)

@@ -58,6 +58,7 @@ namespace SqlServerStandIn
     {
         string connectionString = "";
         NpgsqlConnection pg;
+        string translated;
         readonly List<NpgsqlConnection> extra = new List<NpgsqlConnection>();
         internal StandInDataReader ActiveReader;
         internal NpgsqlConnection ForCommandMain { get { return pg; } }
@@ -84,7 +85,8 @@ namespace SqlServerStandIn
         {
             if (State == ConnectionState.Open)
                 throw new InvalidOperationException("The connection was not closed. The connection's current state is open.");
-            pg = new NpgsqlConnection(PgConnectionString.Translate(connectionString));
+            translated = PgConnectionString.Translate(connectionString);
+            pg = new NpgsqlConnection(translated);
             pg.Open();
         }
 
@@ -116,7 +118,7 @@ namespace SqlServerStandIn
             if (State != ConnectionState.Open)
                 throw new InvalidOperationException("ExecuteReader requires an open and available Connection. The connection's current state is closed.");
             if (inTransaction || ActiveReader == null) return pg;
-            NpgsqlConnection c = new NpgsqlConnection(pg.ConnectionString);
+            NpgsqlConnection c = new NpgsqlConnection(translated);
             c.Open();
             extra.Add(c);
             return c;

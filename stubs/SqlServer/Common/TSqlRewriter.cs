@@ -438,16 +438,15 @@ namespace SqlServerStandIn
                 {
                     continue;   // WITH (NOLOCK), WITH TIES ...
                 }
-                else if (x.Is("end") || x.Is("else") || x.Is("begin"))
-                {
-                    if (kind == "begin" && prev != null) { }
-                }
                 else if (x.Is("create") || x.Is("drop") || x.Is("alter"))
                 {
                     if (kind == "alter" || kind == "create") continue;
                 }
-                else if (x.Is("exec") || x.Is("execute") || x.Is("declare") || x.Is("truncate") || x.Is("while") || x.Is("return") || x.Is("if"))
+                else if (x.Is("if"))
                 {
+                    // DROP TABLE IF EXISTS, CREATE TABLE IF NOT EXISTS
+                    if (prev != null && (prev.Is("table") || prev.Is("index") || prev.Is("view") || prev.Is("function") || prev.Is("procedure")
+                        || prev.Is("sequence") || prev.Is("schema") || prev.Is("type") || prev.Is("trigger") || prev.Is("column") || prev.Is("constraint"))) continue;
                 }
                 return i;
             }

@@ -13,6 +13,22 @@ Namespace ADODB
 
         Friend Link As MySqlConnection
 
+        ''' <summary>Name under which this provider registers as an ODBC driver (read back through WScript.Shell.RegRead).</summary>
+        Public Const NomeDriver As String = "MySQL ODBC 5.3 Unicode Driver"
+
+        ' Registers the driver the first time a connection object is made, as an ODBC driver installer would.
+        Shared Sub New()
+            Try
+                Dim chave As String = "HKEY_LOCAL_MACHINE\SOFTWARE\ODBC\ODBCINST.INI\ODBC Drivers"
+                If Microsoft.Win32.Registry.GetValue(chave, NomeDriver, Nothing) Is Nothing Then
+                    Microsoft.Win32.Registry.SetValue(chave, NomeDriver, "Installed")
+                End If
+            Catch ex As Exception
+                ' Without write access to the machine registry the driver stays unregistered and the
+                ' program's connection string carries no Driver part, which this provider ignores.
+            End Try
+        End Sub
+
         Public ReadOnly Property State As ObjectStateEnum
             Get
                 If Link IsNot Nothing AndAlso Link.State = ConnectionState.Open Then Return ObjectStateEnum.adStateOpen

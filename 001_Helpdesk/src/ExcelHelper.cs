@@ -4,7 +4,7 @@ using System.Web;
 using System.Web.UI;
 
 
-public class ExcelHelper
+public partial class ExcelHelper
 {
     public static void ExportToXLS(params Control[] ctList)
     {

@@ -4,7 +4,7 @@ using System.Data.SqlClient;
 
 namespace Asset.BLL
 {
-    public class AssetHelper
+    public partial class AssetHelper
     {
         static public DataSet GetAssetList(string searchkey)
         {

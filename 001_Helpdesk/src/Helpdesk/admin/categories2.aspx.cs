@@ -26,7 +26,7 @@ namespace Helpdesk.Admin
         {
             if (!this.Page.IsPostBack)
             {
-                ddl_parentcategory.DataSource = Helpdesk.BLL.CategoryHelper.GetTopCategory();
+                ddl_parentcategory.DataSource = CategoryHelper.GetTopCategory();
                 ddl_parentcategory.DataTextField = "catname";
                 ddl_parentcategory.DataValueField = "id";
                 ddl_parentcategory.DataBind();
@@ -155,7 +155,7 @@ namespace Helpdesk.Admin
             //插入类别
                   
 
-            Helpdesk.BLL.CategoryHelper.InsertCategory(catname, int.Parse(ddl_parentcategory.SelectedItem.Value), int.Parse(orderid), 1, uids, usernames);
+            CategoryHelper.InsertCategory(catname, int.Parse(ddl_parentcategory.SelectedItem.Value), int.Parse(orderid), 1, uids, usernames);
 
             // Redirects back to this page so a refresh does not post the insert again.
             Helper.Result(this, "操作成功", "categories2.aspx");

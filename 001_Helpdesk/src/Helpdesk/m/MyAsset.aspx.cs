@@ -16,7 +16,7 @@ namespace helpdesk.m
     {
         protected void Page_Load(object sender, EventArgs e)
         {
-            string loginname = Helpdesk.BLL.UserHelper.GetLoginName;
+            string loginname = UserHelper.GetLoginName;
             string sql = " select id,code itasset, name pcname from helpdesk_asset where enduser='" + (loginname ?? "").Replace("'", "''") + "' ";
             DataSet ds = Helpdesk.BLL.DBHelper.Instance.ExeDataSet(sql);
             lbl_count.Text = ds.Tables[0].Rows.Count.ToString();

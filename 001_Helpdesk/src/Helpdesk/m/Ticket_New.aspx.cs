@@ -68,7 +68,7 @@ namespace helpdesk.m
                 this.txt_contactdept.Text = row["department"].ToString();
                 this.txt_contactemail.Text = row["email"].ToString();
                 //是否为域
-                if (Desk.IsUseAd)
+                if (Helper.IsUseAd)
                 {
                     this.txt_domain.Visible = true;
                     txt_domain.Text = row["username"].ToString().Split('\\')[0];

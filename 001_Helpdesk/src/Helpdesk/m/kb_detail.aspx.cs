@@ -20,16 +20,16 @@ namespace helpdesk.m
 
             string roles= ds.Tables[0].Rows[0]["note"].ToString().ToLower();
 
-            string uid = Helpdesk.BLL.UserHelper.Role;
+            string uid = UserHelper.Role;
 
             if (roles != "")
             {
-                if (!Helpdesk.BLL.R.IsAdmin)
+                if (!R.IsAdmin)
                 {
                     if (!roles.Contains("all roles;"))
                     {
 
-                        if (!Helpdesk.BLL.R.IsInAnyRoles(roles, uid))
+                        if (!R.IsInAnyRoles(roles, uid))
                         {
                             Response.Redirect("../deny.aspx");
                         }

@@ -43,7 +43,7 @@ namespace helpdesk.m
         {
             var d1 = dt.AddMonths(-1);
             sql = "   select count(*) from helpdesk_lists where datediff(m,createdate,'" + d1.ToString() + "')=0 ; select count(*) from helpdesk_lists where datediff(m,createdate,'" + dt.ToString() + "' )=0  ;  select count(*) from helpdesk_lists where datediff(m,createdate,'" + dt.ToString() + "')=0 and (status='solved' or isclose=1);  ";
-            var ds = helpdesk.BLL.DBHelper.Instance.ExeDataSet(sql);
+            var ds = DBHelper.Instance.ExeDataSet(sql);
             lbl_pretotal.Text = ds.Tables[0].Rows[0][0].ToString();
             lbl_totalticket.Text = ds.Tables[1].Rows[0][0].ToString();
             lbl_solvedclosed.Text = ds.Tables[2].Rows[0][0].ToString();
@@ -75,7 +75,7 @@ createdate<'" + basedate.AddMonths(0).ToString() + @"'  group by status
  
  select   COUNT(*) as count, status from helpdesk_lists where createdate>='" + basedate.AddMonths(0).ToString() + @"' and 
 createdate<'" + basedate.AddMonths(1).ToString() + @"'  group by status ";
-            var ds = helpdesk.BLL.DBHelper.Instance.ExeDataSet(sql);
+            var ds = DBHelper.Instance.ExeDataSet(sql);
             var tss1 = 0; var tsus1 = 0; var tspd1 = 0;
             var tss2 = 0; var tsus2 = 0; var tspd2 = 0;
             var tss3 = 0; var tsus3 = 0; var tspd3 = 0;

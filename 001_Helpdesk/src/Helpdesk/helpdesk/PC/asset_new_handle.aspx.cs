@@ -40,7 +40,7 @@ namespace helpdesk.helpdesk.PC
                 string sql = " select count(*) from  helpdesk_asset where name='" + (asset.name ?? "").Replace("'", "''") + "'";
                 string num = (DBHelper.Instance.ExeScalar(sql))?.ToString()??"";
                 if (num != "0") { Response.Write("机器名冲突"); return; }
-                AssetDataClassesDataContext db = new AssetDataClassesDataContext(helpdesk.Helper.GetCon());
+                AssetDataClassesDataContext db = new AssetDataClassesDataContext(Helper.GetCon());
                 db.helpdesk_asset.InsertOnSubmit(asset);
                 db.SubmitChanges();
                 int ID = asset.id;
@@ -84,7 +84,7 @@ namespace helpdesk.helpdesk.PC
 
                 var jsSerializer = new JavaScriptSerializer();
                 var asset = jsSerializer.Deserialize(json, typeof(helpdesk_asset)) as helpdesk_asset;
-                AssetDataClassesDataContext db = new AssetDataClassesDataContext(helpdesk.Helper.GetCon());
+                AssetDataClassesDataContext db = new AssetDataClassesDataContext(Helper.GetCon());
                 helpdesk_asset asset2 = db.helpdesk_asset.First(c => c.id == ID);
                 ModelTools.CopyModel(asset2, asset);
                 db.SubmitChanges();

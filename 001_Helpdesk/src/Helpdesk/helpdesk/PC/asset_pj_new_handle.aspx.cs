@@ -37,7 +37,7 @@ namespace helpdesk.helpdesk.PC
                 string json2 = Request.Form["obj2"];
                 var jsSerializer = new JavaScriptSerializer();
                 var asset = jsSerializer.Deserialize(json, typeof(helpdesk_asset_pj)) as helpdesk_asset_pj;
-                AssetDataClassesDataContext db = new AssetDataClassesDataContext(helpdesk.Helper.GetCon());
+                AssetDataClassesDataContext db = new AssetDataClassesDataContext(Helper.GetCon());
                 db.helpdesk_asset_pj.InsertOnSubmit(asset);
                 db.SubmitChanges();
                 int ID = asset.id;
@@ -94,7 +94,7 @@ namespace helpdesk.helpdesk.PC
                     asset.pcassettag = "";
                 }
 
-                AssetDataClassesDataContext db = new AssetDataClassesDataContext(helpdesk.Helper.GetCon());
+                AssetDataClassesDataContext db = new AssetDataClassesDataContext(Helper.GetCon());
                 helpdesk_asset_pj asset2 = db.helpdesk_asset_pj.First(c => c.id == ID);
                 ModelTools.CopyModel(asset2, asset);
                 db.SubmitChanges();

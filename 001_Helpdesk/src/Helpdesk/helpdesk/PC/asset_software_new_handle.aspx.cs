@@ -35,7 +35,7 @@ namespace helpdesk.helpdesk.PC
                 string json2 = Request.Form["obj2"];
                 var jsSerializer = new JavaScriptSerializer();
                 var asset = jsSerializer.Deserialize(json, typeof(helpdesk_asset_software)) as helpdesk_asset_software;
-                AssetDataClassesDataContext db = new AssetDataClassesDataContext(helpdesk.Helper.GetCon());
+                AssetDataClassesDataContext db = new AssetDataClassesDataContext(Helper.GetCon());
                 db.helpdesk_asset_software.InsertOnSubmit(asset);
                 db.SubmitChanges();
                 int ID = asset.id;
@@ -60,7 +60,7 @@ namespace helpdesk.helpdesk.PC
 
                 var jsSerializer = new JavaScriptSerializer();
                 var asset = jsSerializer.Deserialize(json, typeof(helpdesk_asset_software)) as helpdesk_asset_software;
-                AssetDataClassesDataContext db = new AssetDataClassesDataContext(helpdesk.Helper.GetCon());
+                AssetDataClassesDataContext db = new AssetDataClassesDataContext(Helper.GetCon());
                 helpdesk_asset_software asset2 = db.helpdesk_asset_software.First(c => c.id == ID);
                 ModelTools.CopyModel(asset2, asset);
                 db.SubmitChanges();

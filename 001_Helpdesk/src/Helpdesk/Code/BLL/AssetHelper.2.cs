@@ -1,0 +1,21 @@
+using System;
+
+namespace Asset.BLL
+{
+    public partial class AssetHelper
+    {
+        /// <summary>
+        /// 部门 (OU) 树的根: 顶级 OU 的 pcatcode
+        /// </summary>
+        public static readonly string ROOT = Guid.Empty.ToString();
+
+        /// <summary>
+        /// 资产的部门随其计算机在域中的 OU (ad_pcs.oudept) 更新
+        /// </summary>
+        public static void Fix_VDept_OU()
+        {
+            DBHelper.Instance.ExeNonquery(@"update helpdesk_asset set dept=ad_pcs.oudept from ad_pcs
+where helpdesk_asset.name=ad_pcs.pcname and ad_pcs.oudept<>''");
+        }
+    }
+}

@@ -1,0 +1,7 @@
+namespace Purchase.Admin {
+
+    public partial class about {
+
+        protected global::System.Web.UI.WebControls.Literal copyright;
+    }
+}

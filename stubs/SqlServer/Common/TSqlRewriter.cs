@@ -485,7 +485,7 @@ namespace SqlServerStandIn
                 o.Add(new Tok(K.Sym, ")"));
                 t = o;
             }
-            else if (f < t.Count && t[f].Is("select"))
+            else if (f < t.Count && (t[f].Is("select") || t[f].Is("with")))
                 SelectInto(t, f);
             t = Rewrite(t);
             StringBuilder sb = new StringBuilder();
@@ -493,11 +493,22 @@ namespace SqlServerStandIn
             return sb.ToString().Trim();
         }
 
-        /// <summary>select ... into #t from ...  ->  create temp table tmp_t as select ... from ...</summary>
+        /// <summary>[with ...] select ... into #t from ...  ->  create temp table tmp_t as [with ...] select ... from ...</summary>
         static void SelectInto(List<Tok> t, int f)
         {
             int depth = 0;
-            for (int i = f; i < t.Count; i++)
+            int i = f;
+            if (t[f].Is("with"))
+            {
+                // the statement's own SELECT comes after the common table expressions
+                for (; i < t.Count; i++)
+                {
+                    if (t[i].IsSym("(")) depth++;
+                    else if (t[i].IsSym(")")) depth--;
+                    else if (depth == 0 && t[i].Is("select")) break;
+                }
+            }
+            for (; i < t.Count; i++)
             {
                 if (t[i].IsSym("(")) depth++;
                 else if (t[i].IsSym(")")) depth--;

@@ -99,3 +99,8 @@ do $$ begin
     create operator - (leftarg = timestamp, rightarg = integer, function = tsql_sub_days);
   end if;
 end $$;
+
+-- OBJECT_ID('tempdb..#t') / OBJECT_ID('dbo.name'): the table's oid, or null (temp tables are tmp_<name>)
+create or replace function object_id(text) returns integer language sql stable as $$
+  select to_regclass(regexp_replace(regexp_replace($1, '^.*\.', ''), '^#', 'tmp_'))::oid::integer $$;
+create or replace function object_id(text, text) returns integer language sql stable as $$ select object_id($1) $$;

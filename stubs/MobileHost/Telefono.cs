@@ -87,7 +87,12 @@ namespace MobileHost
                 var viejas = visibles;
                 visibles = nuevas;
                 foreach (var p in viejas.Where(x => !nuevas.Contains(x)).Reverse()) p.SendDisappearing();
-                foreach (var p in nuevas.Where(x => !viejas.Contains(x))) p.SendAppearing();
+                foreach (var p in nuevas.Where(x => !viejas.Contains(x)))
+                {
+                    // A renderer now stands for the page: Forms then delivers its alerts.
+                    ((IVisualElementController)p).IsPlatformEnabled = true;
+                    p.SendAppearing();
+                }
             }
         }
 
@@ -228,7 +233,7 @@ namespace MobileHost
                 }
             }
             foreach (var a in Alertas)
-                sb.AppendLine("[alerta] " + a.Title + ": " + a.Message + "  (" + (a.Accept != null ? "ok=" + a.Accept + ", " : "") + "cancel=" + a.Cancel + ")");
+                sb.AppendLine("[alerta] " + a.Title + ": " + (a.Message ?? "").Replace("\n", " / ") + "  (" + (a.Accept != null ? "ok=" + a.Accept + ", " : "") + "cancel=" + a.Cancel + ")");
             return sb.ToString();
         }
 

@@ -9,7 +9,6 @@ using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
 using System.Data.OleDb;
 using System.Net.Mail;
-using Helpdesk;
 
 public partial class ConfirmDefPage : BasePage
 {

@@ -9,7 +9,8 @@ using System.Configuration;
 using Lucene.Net.Analysis;
 using Lucene.Net.Analysis.Standard;
 using Lucene.Net.Index;
-using Lucene.Net.QueryParsers;
+using Lucene.Net.QueryParsers.Classic;
+using Lucene.Net.Util;
 using Lucene.Net.Search;
 using Lucene.Net.Store;
 using Lucene.Net.Documents;
@@ -23,7 +24,8 @@ public class FulltextSearch
 
     private string IndexLocation()
     {
-        return System.IO.Path.GetTempPath() + "SelriRo_Helpdesk_SearchIndex\\";
+        string sPath = ConfigurationManager.AppSettings["SearchIndexPath"];
+        return System.IO.Path.Combine(string.IsNullOrEmpty(sPath) ? System.IO.Path.GetTempPath() : sPath, "SelriRo_Helpdesk_SearchIndex");
     }
 
     public void Init()
@@ -41,11 +43,11 @@ public class FulltextSearch
             }
 
             bool bRebuildIndexes = false;
-            if (!IndexReader.IndexExists(sIndexPath))
+            if (!DirectoryReader.IndexExists(FSDirectory.Open(sIndexPath)))
             {
-                IndexWriter indexerWriter = new IndexWriter(sIndexPath, new StandardAnalyzer(), true);
+                IndexWriter indexerWriter = new IndexWriter(FSDirectory.Open(sIndexPath), new IndexWriterConfig(LuceneVersion.LUCENE_48, new StandardAnalyzer(LuceneVersion.LUCENE_48)) { OpenMode = OpenMode.CREATE });
                 bRebuildIndexes = true;
-                indexerWriter.Close();
+                indexerWriter.Dispose();
             }
 
             if (bRebuildIndexes == true)
@@ -70,7 +72,7 @@ public class FulltextSearch
 
     private void InsertIndexData(string sIndexPath, int nOrgUnitID, int nEntityType, string sTable, string sColumn, string sColumn1, string sColumn2, string sColumn3, string sColumn4, bool bColOrgUnit)
     {
-        IndexWriter indexerWriter = new IndexWriter(sIndexPath, new StandardAnalyzer(), false);
+        IndexWriter indexerWriter = new IndexWriter(FSDirectory.Open(sIndexPath), new IndexWriterConfig(LuceneVersion.LUCENE_48, new StandardAnalyzer(LuceneVersion.LUCENE_48)) { OpenMode = OpenMode.APPEND });
         System.Data.OleDb.OleDbConnection conn = new System.Data.OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings["Helpdesk"].ConnectionString);
         try
         {
@@ -124,33 +126,33 @@ public class FulltextSearch
                 }
 
                 Document luceneDoc = new Document();
-                luceneDoc.Add(new Field("OrgUnitID", nOrgUnitID.ToString(), Field.Store.YES, Field.Index.TOKENIZED));
-                luceneDoc.Add(new Field("EntityType", nEntityType.ToString(), Field.Store.YES, Field.Index.TOKENIZED));
-                luceneDoc.Add(new Field("EntityID", sEntityID, Field.Store.YES, Field.Index.TOKENIZED));
-                luceneDoc.Add(new Field("ParentEntityType", nParentEntityType.ToString(), Field.Store.YES, Field.Index.TOKENIZED));
-                luceneDoc.Add(new Field("ParentEntityID", nParentEntityID.ToString(), Field.Store.YES, Field.Index.TOKENIZED));
+                luceneDoc.Add(new Field("OrgUnitID", nOrgUnitID.ToString(), Field.Store.YES, Field.Index.ANALYZED));
+                luceneDoc.Add(new Field("EntityType", nEntityType.ToString(), Field.Store.YES, Field.Index.ANALYZED));
+                luceneDoc.Add(new Field("EntityID", sEntityID, Field.Store.YES, Field.Index.ANALYZED));
+                luceneDoc.Add(new Field("ParentEntityType", nParentEntityType.ToString(), Field.Store.YES, Field.Index.ANALYZED));
+                luceneDoc.Add(new Field("ParentEntityID", nParentEntityID.ToString(), Field.Store.YES, Field.Index.ANALYZED));
                 if (data1 != System.DBNull.Value && data2 != System.DBNull.Value)
                 {
-                    luceneDoc.Add(new Field("Header", sHeader, Field.Store.YES, Field.Index.TOKENIZED));
-                    luceneDoc.Add(new Field("Body", GLOBAL.ParseHtml(Encoding.Default.GetString((byte[])data1) + Encoding.Default.GetString((byte[])data2)), Field.Store.YES, Field.Index.TOKENIZED));
+                    luceneDoc.Add(new Field("Header", sHeader, Field.Store.YES, Field.Index.ANALYZED));
+                    luceneDoc.Add(new Field("Body", GLOBAL.ParseHtml(Encoding.Default.GetString((byte[])data1) + Encoding.Default.GetString((byte[])data2)), Field.Store.YES, Field.Index.ANALYZED));
                 }
                 else if (data1 != System.DBNull.Value)
                 {
-                    luceneDoc.Add(new Field("Header", sHeader, Field.Store.YES, Field.Index.TOKENIZED));
-                    luceneDoc.Add(new Field("Body", GLOBAL.ParseHtml(Encoding.Default.GetString((byte[])data1)), Field.Store.YES, Field.Index.TOKENIZED));
+                    luceneDoc.Add(new Field("Header", sHeader, Field.Store.YES, Field.Index.ANALYZED));
+                    luceneDoc.Add(new Field("Body", GLOBAL.ParseHtml(Encoding.Default.GetString((byte[])data1)), Field.Store.YES, Field.Index.ANALYZED));
                 }
                 else
                 {
-                    luceneDoc.Add(new Field("Header", sHeader, Field.Store.YES, Field.Index.TOKENIZED));
-                    luceneDoc.Add(new Field("Body", "", Field.Store.YES, Field.Index.TOKENIZED));
+                    luceneDoc.Add(new Field("Header", sHeader, Field.Store.YES, Field.Index.ANALYZED));
+                    luceneDoc.Add(new Field("Body", "", Field.Store.YES, Field.Index.ANALYZED));
                 }
                 indexerWriter.AddDocument(luceneDoc);
             }
             dr.Close(); conn.Close();
         }
         catch (Exception e) { GLOBAL.LogMsg(e.Message.ToString());  if (conn.State == ConnectionState.Open) { conn.Close(); } }
-        indexerWriter.Optimize();
-        indexerWriter.Close();
+        indexerWriter.ForceMerge(1);
+        indexerWriter.Dispose();
     }
 
     public void Delete(string sEntityType, string sEntityID)
@@ -165,12 +167,12 @@ public class FulltextSearch
             sText = sText.Substring(1, sText.Length - 1);
         }
 
-        IndexSearcher Searcher = new IndexSearcher(IndexLocation());
+        IndexSearcher Searcher = new IndexSearcher(DirectoryReader.Open(FSDirectory.Open(IndexLocation())));
         string[] ParsedFields = { "Header", "Body" };
-        MultiFieldQueryParser Parser = new MultiFieldQueryParser(ParsedFields, new StandardAnalyzer());
+        MultiFieldQueryParser Parser = new MultiFieldQueryParser(LuceneVersion.LUCENE_48, ParsedFields, new StandardAnalyzer(LuceneVersion.LUCENE_48));
         string sQuery = "(" + sText + ")";
         BooleanQuery bqQuery = new BooleanQuery();
-        bqQuery.Add(Parser.Parse(sQuery), BooleanClause.Occur.MUST);
+        bqQuery.Add(Parser.Parse(sQuery), Occur.MUST);
 
         bool bSearchTickets = Convert.ToBoolean(HttpContext.Current.Session["SearchTickets"]);
         bool bSearchEmails = Convert.ToBoolean(HttpContext.Current.Session["SearchEmails"]);
@@ -232,7 +234,7 @@ public class FulltextSearch
             }
             if (sLogicalOperator.Length > 0)
             {
-                bqQuery.Add(Parser.Parse("(" + sTypeQuery + ")"), BooleanClause.Occur.MUST);
+                bqQuery.Add(Parser.Parse("(" + sTypeQuery + ")"), Occur.MUST);
             }
         }
 
@@ -249,13 +251,13 @@ public class FulltextSearch
         }
         sOrgUnitQuery = sOrgUnitQuery + ") ";
 
-        bqQuery.Add(Parser.Parse(sOrgUnitQuery), BooleanClause.Occur.MUST);
+        bqQuery.Add(Parser.Parse(sOrgUnitQuery), Occur.MUST);
 
-        Hits Hits = Searcher.Search(bqQuery);
+        ScoreDoc[] Hits = Searcher.Search(bqQuery, Math.Max(1, Searcher.IndexReader.MaxDoc)).ScoreDocs;
 
-        for (int i2 = 0; i2 < Hits.Length(); i2++)
+        for (int i2 = 0; i2 < Hits.Length; i2++)
         {
-            Document LuceneDocument = Hits.Doc(i2);
+            Document LuceneDocument = Searcher.Doc(Hits[i2].Doc);
             CSearchResult result = new CSearchResult();
             result.EntityID = Convert.ToInt32(LuceneDocument.Get("EntityID"));
             result.EntityType = Convert.ToInt32(LuceneDocument.Get("EntityType"));
@@ -272,6 +274,6 @@ public class FulltextSearch
                 }
             }
         }
-        Searcher.Close();
+        Searcher.IndexReader.Dispose();
     }
 }

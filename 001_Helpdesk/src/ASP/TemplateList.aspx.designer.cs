@@ -25,9 +25,9 @@ namespace ASP {
         }
 
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
-        private global::listheader_ascx @__BuildControlListHeader1() {
-            global::listheader_ascx @__ctrl;
-            @__ctrl = new global::listheader_ascx();
+        private global::ASP.listheader_ascx @__BuildControlListHeader1() {
+            global::ASP.listheader_ascx @__ctrl;
+            @__ctrl = new global::ASP.listheader_ascx();
             this.ListHeader1 = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "ListHeader1";
@@ -588,7 +588,7 @@ namespace ASP {
         private void @__BuildControlContent1(System.Web.UI.Control @__ctrl) {
             System.Web.UI.IParserAccessor @__parser = ((System.Web.UI.IParserAccessor)(@__ctrl));
             @__parser.AddParsedSubObject(new System.Web.UI.LiteralControl("\r\n  "));
-            global::listheader_ascx @__ctrl1;
+            global::ASP.listheader_ascx @__ctrl1;
             @__ctrl1 = this.@__BuildControlListHeader1();
             @__parser.AddParsedSubObject(@__ctrl1);
             @__parser.AddParsedSubObject(new System.Web.UI.LiteralControl("\r\n  <br />\r\n  <br />\r\n  "));

@@ -534,7 +534,7 @@ namespace ASP {
             // Convert.ToUInt32 throws if the size is DBNull, negative, above uint.MaxValue or
             // non-numeric, and a null reference gives 0. Any such row fails the whole grid
             // binding.
-            @__ctrl.SetDataBoundString(0, global::System.Convert.ToString(ASP.GLOBAL.FormatSize(global::System.Convert.ToUInt32(global::System.Web.UI.DataBinder.Eval(Container.DataItem, "ATTACHMENT_FILESIZE")), ((uint)(0))), global::System.Globalization.CultureInfo.CurrentCulture));
+            @__ctrl.SetDataBoundString(0, global::System.Convert.ToString(global::GLOBAL.FormatSize(global::System.Convert.ToUInt32(global::System.Web.UI.DataBinder.Eval(Container.DataItem, "ATTACHMENT_FILESIZE")), ((uint)(0))), global::System.Globalization.CultureInfo.CurrentCulture));
         }
         
         #line hidden

@@ -43,9 +43,9 @@ namespace ASP
         /// The header user control must be attached to the page with InitializeAsUserControl before
         /// it is added to the tree; otherwise its own child controls are not set up.
         /// </summary>
-        private global::listheader_ascx @__BuildControlListHeader1() {
-            global::listheader_ascx @__ctrl;
-            @__ctrl = new global::listheader_ascx();
+        private global::ASP.listheader_ascx @__BuildControlListHeader1() {
+            global::ASP.listheader_ascx @__ctrl;
+            @__ctrl = new global::ASP.listheader_ascx();
             this.@ListHeader1 = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "ListHeader1";
@@ -502,7 +502,7 @@ namespace ASP
         private void @__BuildControlContent1(System.Web.UI.Control __ctrl) {
             System.Web.UI.IParserAccessor @__parser = ((System.Web.UI.IParserAccessor)(__ctrl));
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n  "));
-            global::listheader_ascx @__ctrl1;
+            global::ASP.listheader_ascx @__ctrl1;
             @__ctrl1 = this.@__BuildControlListHeader1();
             @__parser.AddParsedSubObject(@__ctrl1);
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n\r\n  "));

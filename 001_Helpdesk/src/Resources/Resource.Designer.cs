@@ -49,6 +49,24 @@ namespace Resources {
             }
         }
         
+        public static string Add {
+            get {
+                return ResourceManager.GetString("Add", resourceCulture);
+            }
+        }
+        
+        public static string NotAuthorized {
+            get {
+                return ResourceManager.GetString("NotAuthorized", resourceCulture);
+            }
+        }
+        
+        public static string PleaseSelect {
+            get {
+                return ResourceManager.GetString("PleaseSelect", resourceCulture);
+            }
+        }
+        
         public static string Access_Rights {
             get {
                 return ResourceManager.GetString("Access Rights", resourceCulture);

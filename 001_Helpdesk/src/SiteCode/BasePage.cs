@@ -1,0 +1,103 @@
+using System;
+using System.Data;
+using System.Data.OleDb;
+using System.Configuration;
+using System.Globalization;
+using System.Threading;
+using System.Web;
+using System.Web.UI;
+
+// Base class of the site's pages: it fills the session of a signed-in user (user, role, org unit,
+// name, home page) from TUser on the first request of a session, so that the pages can read
+// Session["RoleID"] and the others, and it sets the culture of the request from the user's language.
+public class BasePage : System.Web.UI.Page
+{
+    protected override void InitializeCulture()
+    {
+        string sLanguage = GLOBAL.GetObjectString(Session["UserLanguage"]);
+        if (sLanguage.Length == 0)
+        {
+            sLanguage = GLOBAL.GetLanguage();
+        }
+        try
+        {
+            CultureInfo ci = new CultureInfo(sLanguage);
+            Thread.CurrentThread.CurrentUICulture = ci;
+            Thread.CurrentThread.CurrentCulture = ci;
+        }
+        catch (ArgumentException)
+        {
+        }
+        base.InitializeCulture();
+    }
+
+    protected override void OnPreInit(EventArgs e)
+    {
+        InitSession();
+        base.OnPreInit(e);
+    }
+
+    // Fills the session of the signed-in user once per session.
+    protected void InitSession()
+    {
+        if (Session == null || !User.Identity.IsAuthenticated)
+        {
+            return;
+        }
+        if (Session["RoleID"] != null && GLOBAL.GetObjectInt(Session["UserID"]) > 0)
+        {
+            return;
+        }
+
+        OleDbConnection conn = new OleDbConnection(ConfigurationManager.ConnectionStrings["Helpdesk"].ConnectionString);
+        try
+        {
+            conn.Open();
+            OleDbCommand cmd;
+            int nUserID = GLOBAL.GetObjectInt(Session["UserID"]);
+            if (nUserID > 0)
+            {
+                cmd = new OleDbCommand("select * from TUser where USER_ID = ?", conn);
+                cmd.Parameters.AddWithValue("?", nUserID);
+            }
+            else
+            {
+                cmd = new OleDbCommand("select * from TUser where USER_USERNAME = ?", conn);
+                cmd.Parameters.AddWithValue("?", User.Identity.Name);
+            }
+            OleDbDataReader reader = cmd.ExecuteReader();
+            if (reader.Read())
+            {
+                Session["UserID"] = Convert.ToInt32(reader["USER_ID"]);
+                Session["Username"] = Convert.ToString(reader["USER_USERNAME"]);
+                Session["UserName"] = Convert.ToString(reader["USER_USERNAME"]);
+                Session["RoleID"] = GLOBAL.GetObjectInt(reader["USER_ROLE_ID"]);
+                Session["UserOrgUnit"] = GLOBAL.GetObjectInt(reader["USER_ORGUNIT_ID"]);
+                if (GLOBAL.GetObjectInt(Session["OrgUnit"]) == 0)
+                {
+                    Session["OrgUnit"] = GLOBAL.GetObjectInt(reader["USER_ORGUNIT_ID"]);
+                }
+                if (Session["HomePage"] == null)
+                {
+                    Session["HomePage"] = "Default.aspx";
+                }
+                if (Session["DateFormat"] == null)
+                {
+                    Session["DateFormat"] = Resources.Resource.DateFormat;
+                }
+            }
+            reader.Close();
+        }
+        catch (Exception ex)
+        {
+            GLOBAL.LogMsg(Resources.Resource.Error + ": " + ex.Message);
+        }
+        finally
+        {
+            if (conn.State == ConnectionState.Open)
+            {
+                conn.Close();
+            }
+        }
+    }
+}

@@ -1,0 +1,9 @@
+// Controls of ConfirmDefList that its page (markup or compiled page class) declares and no designer file holds.
+public partial class ConfirmDefList {
+    protected global::System.Web.UI.WebControls.Button Button_Delete;
+    protected global::System.Web.UI.WebControls.Button Button_Insert;
+    protected global::System.Web.UI.WebControls.GridView GridView1;
+    protected global::System.Web.UI.WebControls.Label Label1;
+    protected global::ASP.listheader_ascx ListHeader1;
+    protected global::System.Web.UI.WebControls.ObjectDataSource ObjectDataSource1;
+}

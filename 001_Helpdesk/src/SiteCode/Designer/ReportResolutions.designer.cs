@@ -1,0 +1,6 @@
+// Controls of ReportResolutions that its page (markup or compiled page class) declares and no designer file holds.
+public partial class ReportResolutions {
+    protected global::System.Web.UI.WebControls.GridView GridView1;
+    protected global::ASP.listheader_ascx ListHeader1;
+    protected global::System.Web.UI.WebControls.ObjectDataSource ObjectDataSource1;
+}

@@ -1,0 +1,63 @@
+using System;
+using System.DirectoryServices;
+
+namespace FormsAuth
+{
+    // Checks a user's password against the directory at appSettings "adPath" (LoginPage, when the
+    // setting is given): the user is looked up by account name (sAMAccountName, uid or cn) and the
+    // directory is bound with the user's own name and password.
+    public class LdapAuthentication
+    {
+        private string _path;
+
+        public LdapAuthentication(string path)
+        {
+            _path = path;
+        }
+
+        public bool IsAuthenticated(string domain, string username, string pwd, ref string error)
+        {
+            if (string.IsNullOrEmpty(username) || string.IsNullOrEmpty(pwd))
+            {
+                error = Resources.Resource.Error_BadPassword;
+                return false;
+            }
+            try
+            {
+                string sUser = username.Replace("\\", "").Replace("(", "").Replace(")", "").Replace("*", "");
+                string sDN = FindUser(sUser);
+                if (sDN == null)
+                {
+                    error = Resources.Resource.Error_UserDoesNotExist;
+                    return false;
+                }
+                DirectoryEntry entry = new DirectoryEntry(_path, sDN, pwd, AuthenticationTypes.None);
+                // reading the entry binds with the user's name and password
+                object o = entry.NativeObject;
+                return true;
+            }
+            catch (Exception ex)
+            {
+                error = Resources.Resource.Error + ": " + ex.Message;
+                return false;
+            }
+        }
+
+        // Distinguished name of the account, or null when the directory holds none of that name.
+        private string FindUser(string sUser)
+        {
+            DirectoryEntry root = new DirectoryEntry(_path);
+            DirectorySearcher search = new DirectorySearcher(root);
+            search.Filter = "(|(sAMAccountName=" + sUser + ")(uid=" + sUser + ")(cn=" + sUser + "))";
+            search.PropertiesToLoad.Add("cn");
+            SearchResult result = search.FindOne();
+            if (result == null)
+            {
+                return null;
+            }
+            string sPath = result.Path;
+            int n = sPath.IndexOf('/', "LDAP://".Length);
+            return n >= 0 ? sPath.Substring(n + 1) : sPath;
+        }
+    }
+}

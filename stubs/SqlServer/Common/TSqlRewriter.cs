@@ -487,6 +487,8 @@ namespace SqlServerStandIn
             }
             else if (f < t.Count && (t[f].Is("select") || t[f].Is("with")))
                 SelectInto(t, f);
+            else if (f < t.Count && t[f].Is("update"))
+                t = UpdateFrom(t, f);
             t = Rewrite(t);
             StringBuilder sb = new StringBuilder();
             foreach (Tok x in t) sb.Append(x.Text);
@@ -523,6 +525,112 @@ namespace SqlServerStandIn
                 }
                 else if (depth == 0 && t[i].Is("from")) return;
             }
+        }
+
+        /// <summary>Index of the first of the words at depth 0 from start on, or t.Count.</summary>
+        static int FindTop(List<Tok> t, int start, params string[] words)
+        {
+            int depth = 0;
+            for (int i = start; i < t.Count; i++)
+            {
+                if (t[i].IsSym("(")) depth++;
+                else if (t[i].IsSym(")")) depth--;
+                else if (depth == 0) foreach (string w in words) if (t[i].Is(w)) return i;
+            }
+            return t.Count;
+        }
+
+        /// <summary>UPDATE t SET t.a = x.b FROM t [alias] JOIN x ON cond [WHERE w]  ->
+        /// UPDATE t [alias] SET a = x.b FROM x WHERE cond AND (w). SET names lose their table prefix.</summary>
+        static List<Tok> UpdateFrom(List<Tok> t, int f)
+        {
+            int target = NextSig(t, f + 1);
+            int set = FindTop(t, target, "set");
+            if (target >= t.Count || set >= t.Count) return t;
+            int from = FindTop(t, set, "from");
+            int where = FindTop(t, set, "where");
+            // SET a.b = ...: PostgreSQL names the column alone
+            int setEnd = Math.Min(from, where);
+            bool assignStart = true;
+            int depth = 0;
+            for (int i = set + 1; i < setEnd; i++)
+            {
+                if (t[i].IsSym("(")) depth++;
+                else if (t[i].IsSym(")")) depth--;
+                else if (depth == 0 && t[i].IsSym(",")) { assignStart = true; continue; }
+                if (t[i].Kind == K.Space) continue;
+                if (assignStart && depth == 0 && (t[i].Kind == K.Word || t[i].Kind == K.Quoted) && i + 2 < setEnd && t[i + 1].IsSym("."))
+                {
+                    int eq = NextSig(t, i + 3);
+                    if (eq < setEnd && t[eq].IsSym("=")) { t.RemoveRange(i, 2); setEnd -= 2; from -= 2; where -= 2; }
+                }
+                assignStart = false;
+            }
+            if (from >= t.Count) return t;
+            string targetName = t[target].Text;
+            int first = NextSig(t, from + 1);
+            if (first >= t.Count || !string.Equals(t[first].Text, targetName, StringComparison.OrdinalIgnoreCase))
+            {
+                // FROM x, t ... or UPDATE alias ... FROM t alias: the target named by its alias
+                if (first < t.Count)
+                {
+                    int al = NextSig(t, first + 1);
+                    if (al < t.Count && al < where && t[al].Is("as")) al = NextSig(t, al + 1);
+                    if (!(al < where && al < t.Count && string.Equals(t[al].Text, targetName, StringComparison.OrdinalIgnoreCase))) return t;
+                }
+                else return t;
+            }
+            // the first FROM item is the target itself: it leaves the FROM list
+            int afterFirst = NextSig(t, first + 1);
+            string alias = null;
+            if (afterFirst < t.Count && afterFirst < where && t[afterFirst].Is("as")) afterFirst = NextSig(t, afterFirst + 1);
+            if (afterFirst < t.Count && afterFirst < where && t[afterFirst].Kind == K.Word && !IsJoinWord(t[afterFirst]))
+            {
+                alias = t[afterFirst].Text;
+                afterFirst = NextSig(t, afterFirst + 1);
+            }
+            List<Tok> o = new List<Tok>();
+            o.Add(new Tok(K.Word, "update " + t[first].Text + (alias != null && !alias.Equals(t[first].Text, StringComparison.OrdinalIgnoreCase) ? " " + alias : "") + " "));
+            o.AddRange(t.GetRange(set, from - set));
+            List<Tok> cond = new List<Tok>();
+            int j = afterFirst;
+            if (j < where && t[j].Is("cross")) j = NextSig(t, j + 1);
+            else while (j < where && (t[j].Is("inner") || t[j].Is("left") || t[j].Is("right") || t[j].Is("outer") || t[j].Is("full"))) j = NextSig(t, j + 1);
+            if (j < where && t[j].Is("join"))
+            {
+                int on = FindTop(t, j + 1, "on");
+                int next = FindTop(t, j + 1, "join", "inner", "left", "right", "full", "cross", "where");
+                o.Add(new Tok(K.Word, "from "));
+                if (on < next)
+                {
+                    o.AddRange(t.GetRange(j + 1, on - j - 1));
+                    cond.AddRange(t.GetRange(on + 1, next - on - 1));
+                }
+                else o.AddRange(t.GetRange(j + 1, next - j - 1));
+                o.AddRange(t.GetRange(next, where - next));
+            }
+            else if (j < where && t[j].IsSym(","))
+            {
+                o.Add(new Tok(K.Word, "from "));
+                o.AddRange(t.GetRange(j + 1, where - j - 1));
+            }
+            if (cond.Count > 0)
+            {
+                o.Add(new Tok(K.Word, " where (" + Text(cond) + ")"));
+                if (where < t.Count)
+                {
+                    o.Add(new Tok(K.Word, " and ("));
+                    o.AddRange(t.GetRange(where + 1, t.Count - where - 1));
+                    o.Add(new Tok(K.Sym, ")"));
+                }
+            }
+            else if (where < t.Count) o.AddRange(t.GetRange(where, t.Count - where));
+            return o;
+        }
+
+        static bool IsJoinWord(Tok x)
+        {
+            return x.Is("join") || x.Is("inner") || x.Is("left") || x.Is("right") || x.Is("full") || x.Is("cross") || x.Is("outer") || x.Is("where") || x.Is("on");
         }
 
         /// <summary>TOP, CONVERT and CAST type names, at every depth.</summary>

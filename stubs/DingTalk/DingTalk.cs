@@ -11,7 +11,7 @@
 //   GET  /v1.0/contact/users/me   (x-acs-dingtalk-access-token header or query)   -> {nick, unionid, openId, mobile, email}
 //   GET  /gettoken?appkey=&appsecret=                                  -> {errcode, errmsg, access_token, expires_in}
 //   POST /topapi/user/getbyunionid?access_token=   {unionid}           -> {errcode, errmsg, result: {contact_type, userid}}
-//   GET  /user/get?access_token=&userid=                               -> {errcode, errmsg, userid, name, email, mobile, department, unionid}
+//   POST /topapi/v2/user/get?access_token=   {userid}                  -> {errcode, errmsg, result: {userid, unionid, name, email, mobile, dept_id_list}}
 //   POST /topapi/message/corpconversation/asyncsend_v2?access_token=  {agent_id, userid_list, msg}  -> {errcode, errmsg, task_id, request_id}
 using System;
 using System.Collections.Generic;
@@ -105,7 +105,7 @@ static class DingTalk
                 case "/v1.0/contact/users/me": Me(ctx, q); break;
                 case "/gettoken": GetToken(ctx, q); break;
                 case "/topapi/user/getbyunionid": GetByUnionId(ctx, q); break;
-                case "/user/get": GetUser(ctx, q); break;
+                case "/topapi/v2/user/get": GetUser(ctx, q); break;
                 case "/topapi/message/corpconversation/asyncsend_v2": SendNotice(ctx, q); break;
                 default: Reply(ctx, 404, "text/plain", "not found"); break;
             }
@@ -209,12 +209,17 @@ static class DingTalk
     static void GetUser(HttpListenerContext ctx, System.Collections.Specialized.NameValueCollection q)
     {
         if (!CheckAppToken(ctx, q["access_token"])) return;
+        Dictionary<string, object> req = ReadJson(ctx);
         Member m;
-        if (!members.TryGetValue(q["userid"] ?? "", out m)) { Error(ctx, 60121, "user not found"); return; }
+        if (req == null || !members.TryGetValue(Str(req, "userid"), out m)) { Error(ctx, 60121, "user not found"); return; }
         Json(ctx, new Dictionary<string, object>
         {
-            { "errcode", 0 }, { "errmsg", "ok" }, { "userid", m.UserId }, { "name", m.Name }, { "email", m.Email },
-            { "mobile", m.Mobile }, { "department", m.Department }, { "unionid", m.UnionId }
+            { "errcode", 0 }, { "errmsg", "ok" },
+            { "result", new Dictionary<string, object>
+                {
+                    { "userid", m.UserId }, { "unionid", m.UnionId }, { "name", m.Name }, { "email", m.Email },
+                    { "mobile", m.Mobile }, { "dept_id_list", m.Department.Select(long.Parse).ToArray() }
+                } }
         });
     }
 

@@ -6,7 +6,7 @@
 CREATE TABLE users_users (
     uid             serial PRIMARY KEY,
     username        varchar(100) NOT NULL,
-    password        varchar(200),            -- as typed: no caller hashes it
+    password        varchar(200),            -- upper-case MD5 hex, as UsersHelper stores and compares it
     displayname     varchar(100),
     department      varchar(200),
     oudept          varchar(500),
@@ -110,7 +110,7 @@ CREATE TABLE helpdesk_lists (
     handleby                varchar(100),
     handledate              timestamp,
     starttime               timestamp,
-    hour                    varchar(20),    -- hours spent, kept as text (reports cast it)
+    hour                    numeric(10,2),  -- hours spent
     isclose                 integer DEFAULT 0,
     closeby                 varchar(100),
     closedate               timestamp

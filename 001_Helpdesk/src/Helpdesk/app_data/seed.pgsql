@@ -1,10 +1,10 @@
 -- Seed data of the cn helpdesk site: one administrator, the roles the code checks, ticket
 -- categories and the lists the forms bind to. Loaded after schema.pgsql.
--- The administrator logs in as admin / admin (the password is stored as typed: the login
--- and register pages hand it on unhashed).
+-- The administrator logs in as admin / admin (stored as the upper-case MD5 hex that
+-- UsersHelper.Login compares with).
 
 INSERT INTO users_users (username, password, displayname, department, email, tel, title, isenable)
-VALUES ('admin', 'admin', 'Administrator', 'IT', 'admin@localhost', '', 'IT', 1);
+VALUES ('admin', '21232F297A57A5A743894A0E4A801FC3', 'Administrator', 'IT', 'admin@localhost', '', 'IT', 1);
 
 INSERT INTO users_roles (rolename, issystem, intro) VALUES
     ('administrators', 1, '系统管理员'),

@@ -375,7 +375,7 @@ namespace SqlServerStandIn
             return TSqlRewriter.Rewrite(text, Positional);
         }
 
-        NpgsqlCommand Make(NpgsqlConnection pg, string sql, TSqlBatch batch)
+        NpgsqlCommand Make(NpgsqlConnection pg, string sql, TSqlBatch batch, Dictionary<string, object> variables)
         {
             NpgsqlCommand c = new NpgsqlCommand(sql, pg);
             c.CommandTimeout = CommandTimeout;
@@ -395,9 +395,16 @@ namespace SqlServerStandIn
                     if (p.Direction == ParameterDirection.Input || p.Direction == ParameterDirection.InputOutput)
                     {
                         string n = StandInParameterCollection.Bare(p.ParameterName);
-                        if (n.Length > 0 && !c.Parameters.Contains(n)) c.Parameters.Add(p.ToNpgsql(n));
+                        if (n.Length > 0 && !c.Parameters.Contains(n) && (variables == null || !variables.ContainsKey(n))) c.Parameters.Add(p.ToNpgsql(n));
                     }
             }
+            if (variables != null)
+                foreach (KeyValuePair<string, object> v in variables)
+                {
+                    NpgsqlParameter p = new NpgsqlParameter(v.Key, v.Value ?? DBNull.Value);
+                    if (v.Value == null || v.Value is DBNull) p.NpgsqlDbType = NpgsqlDbType.Unknown;
+                    c.Parameters.Add(p);
+                }
             return c;
         }
 
@@ -414,10 +421,10 @@ namespace SqlServerStandIn
             if (batch.IsPlain)
             {
                 if (batch.Steps.Count == 0) return -1;
-                using (NpgsqlCommand c = Make(pg, batch.JoinedSql(), batch)) return c.ExecuteNonQuery();
+                using (NpgsqlCommand c = Make(pg, batch.JoinedSql(), batch, null)) return c.ExecuteNonQuery();
             }
             int affected = -1;
-            Run(pg, batch, batch.Steps, null, ref affected);
+            Run(pg, batch, batch.Steps, null, new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase), ref affected);
             return affected;
         }
 
@@ -440,7 +447,7 @@ namespace SqlServerStandIn
             DbDataReader inner;
             if (batch.IsPlain)
             {
-                NpgsqlCommand c = Make(pg, batch.Steps.Count == 0 ? "select 1 where false" : batch.JoinedSql(), batch);
+                NpgsqlCommand c = Make(pg, batch.Steps.Count == 0 ? "select 1 where false" : batch.JoinedSql(), batch, null);
                 inner = c.ExecuteReader(behavior & ~(CommandBehavior.CloseConnection | CommandBehavior.SequentialAccess));
             }
             else
@@ -448,7 +455,7 @@ namespace SqlServerStandIn
                 // IF blocks: run step by step here and hand back the result sets
                 DataSet results = new DataSet();
                 int affected = -1;
-                Run(pg, batch, batch.Steps, results, ref affected);
+                Run(pg, batch, batch.Steps, results, new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase), ref affected);
                 DataTable[] tables = new DataTable[results.Tables.Count];
                 results.Tables.CopyTo(tables, 0);
                 inner = tables.Length > 0 ? (DbDataReader)new DataTableReader(tables) : new DataTableReader(new DataTable());
@@ -458,19 +465,36 @@ namespace SqlServerStandIn
             return reader;
         }
 
-        void Run(NpgsqlConnection pg, TSqlBatch batch, List<TSqlStep> steps, DataSet results, ref int affected)
+        void Run(NpgsqlConnection pg, TSqlBatch batch, List<TSqlStep> steps, DataSet results, Dictionary<string, object> variables, ref int affected)
         {
             foreach (TSqlStep s in steps)
             {
+                if (s.Assign != null)
+                {
+                    if (s.Sql == null)
+                    {
+                        foreach (string n in s.Assign) variables[n] = DBNull.Value;
+                        continue;
+                    }
+                    using (NpgsqlCommand c = Make(pg, s.Sql, batch, variables))
+                    using (NpgsqlDataReader r = c.ExecuteReader())
+                    {
+                        bool row = r.Read();
+                        for (int i = 0; i < s.Assign.Count; i++)
+                            if (row) variables[s.Assign[i]] = r.GetValue(i);
+                            else if (!variables.ContainsKey(s.Assign[i])) variables[s.Assign[i]] = DBNull.Value;
+                    }
+                    continue;
+                }
                 if (s.Sql == null)
                 {
                     bool exists;
-                    using (NpgsqlCommand c = Make(pg, s.ExistsSql, batch))
+                    using (NpgsqlCommand c = Make(pg, s.ExistsSql, batch, variables))
                     using (NpgsqlDataReader r = c.ExecuteReader()) exists = r.Read();
-                    Run(pg, batch, exists != s.Not ? s.Then : s.Else, results, ref affected);
+                    Run(pg, batch, exists != s.Not ? s.Then : s.Else, results, variables, ref affected);
                     continue;
                 }
-                using (NpgsqlCommand c = Make(pg, s.Sql, batch))
+                using (NpgsqlCommand c = Make(pg, s.Sql, batch, variables))
                 using (NpgsqlDataReader r = c.ExecuteReader())
                 {
                     if (r.FieldCount > 0 && results != null)

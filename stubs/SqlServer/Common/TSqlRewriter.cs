@@ -16,6 +16,8 @@ namespace SqlServerStandIn
         public bool Not;
         public List<TSqlStep> Then;
         public List<TSqlStep> Else;
+        /// <summary>DECLARE / SET @v = / SELECT @v = ...: the variables that take the first row of Sql (all null when Sql is null).</summary>
+        public List<string> Assign;
     }
 
     public sealed class TSqlBatch
@@ -28,7 +30,7 @@ namespace SqlServerStandIn
 
         public bool IsPlain
         {
-            get { foreach (TSqlStep s in Steps) if (s.Sql == null) return false; return true; }
+            get { foreach (TSqlStep s in Steps) if (s.Sql == null || s.Assign != null) return false; return true; }
         }
 
         /// <summary>The whole batch as one PostgreSQL text (only for plain batches).</summary>
@@ -377,13 +379,82 @@ namespace SqlServerStandIn
                 else
                 {
                     int end = StatementEnd(t, pos);
-                    string sql = Finish(t.GetRange(pos, end - pos));
-                    if (sql.Length > 0) steps.Add(new TSqlStep { Sql = sql });
+                    TSqlStep variables = Variables(t.GetRange(pos, end - pos));
+                    if (variables != null) steps.Add(variables);
+                    else
+                    {
+                        string sql = Finish(t.GetRange(pos, end - pos));
+                        if (sql.Length > 0) steps.Add(new TSqlStep { Sql = sql });
+                    }
                     pos = end;
                 }
                 if (single) break;
             }
             return steps;
+        }
+
+        static bool IsVariable(Tok x)
+        {
+            return x.Kind == K.Word && x.Text.StartsWith("@", StringComparison.Ordinal) && !x.Text.StartsWith("@@", StringComparison.Ordinal);
+        }
+
+        /// <summary>DECLARE @a int [= x], SET @a = x, SELECT @a = x, @b = y FROM ...: a step that fills variables
+        /// (they then go with the later statements as parameters); null for any other statement.</summary>
+        static TSqlStep Variables(List<Tok> t)
+        {
+            int f = NextSig(t, 0);
+            if (f >= t.Count) return null;
+            int v = NextSig(t, f + 1);
+            if (v >= t.Count || !IsVariable(t[v])) return null;
+            List<string> names = new List<string>();
+            List<string> exprs = new List<string>();
+            if (t[f].Is("declare"))
+            {
+                foreach (List<Tok> item in Split(t, v, t.Count))
+                {
+                    int n = NextSig(item, 0);
+                    if (n >= item.Count) continue;
+                    names.Add(item[n].Text.Substring(1));
+                    int eq = -1;
+                    for (int i = n + 1; i < item.Count; i++) if (item[i].IsSym("=")) { eq = i; break; }
+                    exprs.Add(eq < 0 ? "null" : Text(Rewrite(item.GetRange(eq + 1, item.Count - eq - 1))));
+                }
+                bool any = exprs.Exists(e => e != "null");
+                return new TSqlStep { Assign = names, Sql = any ? "select " + string.Join(", ", exprs.ToArray()) : null };
+            }
+            if (!t[f].Is("set") && !t[f].Is("select")) return null;
+            int eqs = NextSig(t, v + 1);
+            if (eqs >= t.Count || !t[eqs].IsSym("=")) return null;
+            int from = t[f].Is("select") ? FindTop(t, v, "from", "where", "group", "order") : t.Count;
+            foreach (List<Tok> item in Split(t, v, from))
+            {
+                int n = NextSig(item, 0);
+                int eq = NextSig(item, n + 1);
+                if (n >= item.Count || !IsVariable(item[n]) || eq >= item.Count || !item[eq].IsSym("=")) return null;
+                names.Add(item[n].Text.Substring(1));
+                exprs.Add(Text(item.GetRange(eq + 1, item.Count - eq - 1)));
+            }
+            List<Tok> select = new List<Tok>();
+            select.Add(new Tok(K.Word, "select " + string.Join(", ", exprs.ToArray()) + " "));
+            select.AddRange(t.GetRange(from, t.Count - from));
+            return new TSqlStep { Assign = names, Sql = Finish(select) };
+        }
+
+        /// <summary>The tokens from start to end split at top-level commas.</summary>
+        static List<List<Tok>> Split(List<Tok> t, int start, int end)
+        {
+            List<List<Tok>> items = new List<List<Tok>>();
+            List<Tok> cur = new List<Tok>();
+            int depth = 0;
+            for (int i = start; i < end; i++)
+            {
+                if (t[i].IsSym("(")) depth++;
+                else if (t[i].IsSym(")")) depth--;
+                if (depth == 0 && t[i].IsSym(",")) { items.Add(cur); cur = new List<Tok>(); continue; }
+                cur.Add(t[i]);
+            }
+            items.Add(cur);
+            return items;
         }
 
         static bool NextIs(List<Tok> t, int pos, params string[] words)

@@ -41,11 +41,11 @@ esac
 [[ "$port" =~ ^[0-9]+$ ]] || { echo "port must be a number" >&2; exit 2; }
 site_root="$(cd "$site_root" && pwd)"
 
-run="${WEBHOST_RUN:-${TMPDIR:-/tmp}/helpdesk-webhost-$site-$port}"
+run="${WEBHOST_RUN:-$root/.run/webhost-$site-$port}"
 mkdir -p "$run/logs" "$run/temp"
 fcgi_port=$((port + 10000))
 smtp_port="${SMTP_PORT:-2525}"
-mail_dir="${MAIL_DIR:-${TMPDIR:-/tmp}/helpdesk-mail}"
+mail_dir="${MAIL_DIR:-$root/.run/mail}"
 export PGPORT="${PGPORT:-5432}"
 db_user="${DB_USER:-helpdesk}"; db_password="${DB_PASSWORD:-helpdesk}"
 

@@ -58,12 +58,12 @@ namespace Helpdesk.BLL
         /// <summary>
         /// 新增分类, uids/usernames 为负责人 (以 ; 分隔)
         /// </summary>
-        public static int InsertCategory(string catname, int parentid, int orderid, int isenable, string uids, string usernames)
+        public static int InsertCategory(string catname, int parentid, int orderid, int levels, string uids, string usernames)
         {
-            string sql = "insert into helphesk_categories(catname,parentid,orderid,isenable,uids,usernames) values(@catname,@parentid,@orderid,@isenable,@uids,@usernames); select @@identity";
+            string sql = "insert into helphesk_categories(catname,parentid,orderid,levels,uids,usernames) values(@catname,@parentid,@orderid,@levels,@uids,@usernames); select @@identity";
             return Convert.ToInt32(DBHelper.Instance.ExeScalar(sql,
                 new SqlParameter("@catname", catname ?? ""), new SqlParameter("@parentid", parentid), new SqlParameter("@orderid", orderid),
-                new SqlParameter("@isenable", isenable), new SqlParameter("@uids", uids ?? ""), new SqlParameter("@usernames", usernames ?? "")));
+                new SqlParameter("@levels", levels), new SqlParameter("@uids", uids ?? ""), new SqlParameter("@usernames", usernames ?? "")));
         }
 
         /// <summary>

@@ -7,7 +7,8 @@ namespace Helpdesk.BLL
 {
     /// <summary>
     /// PC 台账 (helpdesk_pc, 明细 helpdesk_pc_details), 资材 (helpdesk_pc_asset), 软件 (helpdesk_software),
-    /// 参数表 (helpdesk_pc_param: types, paramname, orderid) 与资产日志 (helpdesk_asset_logs)
+    /// 参数表 (helpdesk_pc_param: types, paramname, orderid) 与资产日志 (helpdesk_asset_logs).
+    /// 修改人与时间记入 helpdesk_logs (调用方), 表中不存
     /// </summary>
     public class PCHelper
     {
@@ -53,8 +54,7 @@ namespace Helpdesk.BLL
         {
             string sql = @"update helpdesk_pc set pcname=@pcname, assettag=@assettag, spec=@spec, serial=@serial, dept=@dept, enduser=@enduser, usetype=@usetype,
 usestatus=@usestatus, os=@os, office=@office, buydate=@buydate, expiredate=@expiredate, display=@display, mainboardserialno=@mainboardserialno,
-mainboardmanufacture=@mainboardmanufacture, storeplace=@storeplace, ip=@ip, prev1=@prev1, prev2=@prev2, note=@note, updateby=@updateby,
-updateuid=@updateuid, updatedate=@updatedate where id=@id";
+mainboardmanufacture=@mainboardmanufacture, storeplace=@storeplace, ip=@ip, prezver1=@prev1, prezver2=@prev2, note=@note where id=@id";
             DBHelper.Instance.ExeNonquery(sql,
                 new SqlParameter("@pcname", pcname ?? ""), new SqlParameter("@assettag", assettag ?? ""), new SqlParameter("@spec", spec ?? ""),
                 new SqlParameter("@serial", serial ?? ""), new SqlParameter("@dept", dept ?? ""), new SqlParameter("@enduser", enduser ?? ""),
@@ -86,7 +86,6 @@ updateuid=@updateuid, updatedate=@updatedate where id=@id";
         public static void InsertDB(Table tb, string types, object pcid)
         {
             int id = Convert.ToInt32(pcid);
-            int order = 0;
             foreach (TableRow tr in tb.Rows)
             {
                 for (int i = 0; i + 1 < tr.Cells.Count; i += 2)
@@ -98,9 +97,9 @@ updateuid=@updateuid, updatedate=@updatedate where id=@id";
                         if (c is TextBox) box = (TextBox)c;
                     }
                     if (box == null || string.IsNullOrEmpty(pname)) continue;
-                    DBHelper.Instance.ExeNonquery("insert into helpdesk_pc_details(pcid,types,pname,pvalue,orderid) values(@pcid,@types,@pname,@pvalue,@orderid)",
+                    DBHelper.Instance.ExeNonquery("insert into helpdesk_pc_details(pcid,types,pname,pvalue) values(@pcid,@types,@pname,@pvalue)",
                         new SqlParameter("@pcid", id), new SqlParameter("@types", types ?? ""), new SqlParameter("@pname", pname),
-                        new SqlParameter("@pvalue", box.Text ?? ""), new SqlParameter("@orderid", order++));
+                        new SqlParameter("@pvalue", box.Text ?? ""));
                 }
             }
         }
@@ -119,7 +118,7 @@ updateuid=@updateuid, updatedate=@updatedate where id=@id";
         public static object AddAsset(string assetname, string manufacturer, string serialno, DateTime buydate, DateTime expiredate, string types, string usestatus,
             string storein, string prev1, string prev2, string notes, string createby)
         {
-            return DBHelper.Instance.ExeScalar(@"insert into helpdesk_pc_asset(assetname,manufacturer,serialno,buydate,expiredate,types,usestatus,storein,prev1,prev2,notes,createby,createdate)
+            return DBHelper.Instance.ExeScalar(@"insert into helpdesk_pc_asset(assetname,manufacture,serialno,buydate,expiredate,types,usestatus,storein,prev1,prev2,notes,opuser,createdate)
 values(@assetname,@manufacturer,@serialno,@buydate,@expiredate,@types,@usestatus,@storein,@prev1,@prev2,@notes,@createby,getdate()); select @@identity",
                 AssetParams(assetname, manufacturer, serialno, buydate, expiredate, types, usestatus, storein, prev1, prev2, notes, createby, 0));
         }
@@ -127,8 +126,8 @@ values(@assetname,@manufacturer,@serialno,@buydate,@expiredate,@types,@usestatus
         public static void UpdateAsset(string assetname, string manufacturer, string serialno, DateTime buydate, DateTime expiredate, string types, string usestatus,
             string storein, string prev1, string prev2, string notes, string updateby, int id)
         {
-            DBHelper.Instance.ExeNonquery(@"update helpdesk_pc_asset set assetname=@assetname, manufacturer=@manufacturer, serialno=@serialno, buydate=@buydate,
-expiredate=@expiredate, types=@types, usestatus=@usestatus, storein=@storein, prev1=@prev1, prev2=@prev2, notes=@notes, updateby=@createby, updatedate=getdate() where id=@id",
+            DBHelper.Instance.ExeNonquery(@"update helpdesk_pc_asset set assetname=@assetname, manufacture=@manufacturer, serialno=@serialno, buydate=@buydate,
+expiredate=@expiredate, types=@types, usestatus=@usestatus, storein=@storein, prev1=@prev1, prev2=@prev2, notes=@notes, opuser=@createby where id=@id",
                 AssetParams(assetname, manufacturer, serialno, buydate, expiredate, types, usestatus, storein, prev1, prev2, notes, updateby, id));
         }
 
@@ -148,7 +147,7 @@ expiredate=@expiredate, types=@types, usestatus=@usestatus, storein=@storein, pr
         public static object AddSoft(string softwarename, string manufacturer, string serialno, string types, DateTime buydate, string prev1, string prev2,
             string notes, string createby)
         {
-            return DBHelper.Instance.ExeScalar(@"insert into helpdesk_software(softwarename,manufacturer,serialno,types,buydate,prev1,prev2,notes,createby,createdate)
+            return DBHelper.Instance.ExeScalar(@"insert into helpdesk_software(softwarename,manufacture,serialno,types,buydate,prev1,prev2,notes,opuser,createdate)
 values(@softwarename,@manufacturer,@serialno,@types,@buydate,@prev1,@prev2,@notes,@createby,getdate()); select @@identity",
                 SoftParams(softwarename, manufacturer, serialno, types, buydate, prev1, prev2, notes, createby, 0));
         }
@@ -156,8 +155,8 @@ values(@softwarename,@manufacturer,@serialno,@types,@buydate,@prev1,@prev2,@note
         public static void UpdateSoft(string softwarename, string manufacturer, string serialno, string types, DateTime buydate, string prev1, string prev2,
             string notes, string updateby, int id)
         {
-            DBHelper.Instance.ExeNonquery(@"update helpdesk_software set softwarename=@softwarename, manufacturer=@manufacturer, serialno=@serialno, types=@types,
-buydate=@buydate, prev1=@prev1, prev2=@prev2, notes=@notes, updateby=@createby, updatedate=getdate() where id=@id",
+            DBHelper.Instance.ExeNonquery(@"update helpdesk_software set softwarename=@softwarename, manufacture=@manufacturer, serialno=@serialno, types=@types,
+buydate=@buydate, prev1=@prev1, prev2=@prev2, notes=@notes, opuser=@createby where id=@id",
                 SoftParams(softwarename, manufacturer, serialno, types, buydate, prev1, prev2, notes, updateby, id));
         }
 

@@ -160,8 +160,8 @@ namespace Helpdesk.BLL
         {
             username = (username ?? "").Trim();
             if (username == "" || Exists(username)) return 0;
-            string sql = @"insert into users_users(username,password,displayname,office,fax,tel,email,department,avtor,avtorbig,title,staffcode,intro,mobile,sex,isenable,createdate,logintimes)
-values(@username,@password,@displayname,@office,@fax,@tel,@email,@department,@avtor,@avtorbig,@title,@staffcode,@intro,@mobile,@sex,1,getdate(),0);
+            string sql = @"insert into users_users(username,password,displayname,office,fax,tel,email,department,avtor,title,staffcode,intro,mobile,sex,isenable,createdate,logintimes)
+values(@username,@password,@displayname,@office,@fax,@tel,@email,@department,@avtor,@title,@staffcode,@intro,@mobile,@sex,1,getdate(),0);
 select @@identity";
             SqlParameter[] para =
             {
@@ -174,7 +174,6 @@ select @@identity";
                 new SqlParameter("@email", email ?? ""),
                 new SqlParameter("@department", department ?? ""),
                 new SqlParameter("@avtor", avtor ?? ""),
-                new SqlParameter("@avtorbig", avtorbig ?? ""),
                 new SqlParameter("@title", title ?? ""),
                 new SqlParameter("@staffcode", staffcode ?? ""),
                 new SqlParameter("@intro", intro ?? ""),

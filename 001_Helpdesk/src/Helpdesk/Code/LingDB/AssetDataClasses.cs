@@ -14,31 +14,31 @@ namespace helpdesk.Code.LingDB
         [Column(IsPrimaryKey = true, IsDbGenerated = true, AutoSync = AutoSync.OnInsert, DbType = "Int NOT NULL IDENTITY")]
         public int id { get; set; }
         [Column(DbType = "NVarChar(500)")]
-        public string code { get; set; }
-        [Column(DbType = "NVarChar(500)")]
         public string name { get; set; }
         [Column(DbType = "NVarChar(500)")]
+        public string code { get; set; }
+        [Column(DbType = "NVarChar(500)")]
         public string fincode { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string catname { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string usetype { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string usestatus { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string spec { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string maker { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string serial { get; set; }
         [Column(DbType = "NVarChar(500)")]
         public string enduser { get; set; }
         [Column(DbType = "NVarChar(500)")]
         public string displayname { get; set; }
         [Column(DbType = "NVarChar(500)")]
-        public string staffcode { get; set; }
-        [Column(DbType = "NVarChar(500)")]
         public string dept { get; set; }
         [Column(DbType = "NVarChar(500)")]
-        public string usestatus { get; set; }
-        [Column(DbType = "NVarChar(500)")]
-        public string usetype { get; set; }
-        [Column(DbType = "NVarChar(500)")]
-        public string spec { get; set; }
-        [Column(DbType = "NVarChar(500)")]
-        public string cpu_name { get; set; }
-        [Column(DbType = "NVarChar(500)")]
-        public string os_name { get; set; }
-        [Column(DbType = "NVarChar(500)")]
-        public string bios_serial { get; set; }
+        public string storeplace { get; set; }
         [Column(DbType = "NVarChar(500)")]
         public string supplyname { get; set; }
         [Column(DbType = "NVarChar(500)")]
@@ -50,27 +50,67 @@ namespace helpdesk.Code.LingDB
         [Column(DbType = "NVarChar(500)")]
         public string purchaselogs { get; set; }
         [Column(DbType = "NVarChar(500)")]
-        public string lastpdresult { get; set; }
-        [Column(DbType = "NVarChar(500)")]
         public string lastpdusername { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string lastpdresult { get; set; }
         [Column(DbType = "NVarChar(500)")]
         public string lastpdnote { get; set; }
         [Column(DbType = "NVarChar(500)")]
         public string lastpdlogs { get; set; }
         [Column(DbType = "NVarChar(500)")]
-        public string note { get; set; }
-        [Column(DbType = "NVarChar(500)")]
-        public string attachments { get; set; }
-        [Column(DbType = "NVarChar(500)")]
-        public string storeplace { get; set; }
-        [Column(DbType = "NVarChar(500)")]
-        public string belongto { get; set; }
-        [Column(DbType = "NVarChar(500)")]
         public string ip { get; set; }
         [Column(DbType = "NVarChar(500)")]
         public string mac { get; set; }
         [Column(DbType = "NVarChar(500)")]
-        public string isclose { get; set; }
+        public string os { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string os_name { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string os_installdate { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string os_mem { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string os_windir { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string os_version { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string os_serial { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string os_disk { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string os_diskfree { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string cpu_name { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string cpu_maker { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string cpu_num { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string cs_maker { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string cs_model { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string board_name { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string board_maker { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string board_version { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string board_serial { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string bios_name { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string bios_maker { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string bios_serial { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string bios_smversion { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string attachments { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string note { get; set; }
+        [Column(DbType = "NVarChar(500)")]
+        public string opname { get; set; }
         [Column(DbType = "DateTime")]
         public DateTime? purchasedate { get; set; }
         [Column(DbType = "DateTime")]
@@ -78,11 +118,15 @@ namespace helpdesk.Code.LingDB
         [Column(DbType = "DateTime")]
         public DateTime? lastpddate { get; set; }
         [Column(DbType = "DateTime")]
+        public DateTime? scandate { get; set; }
+        [Column(DbType = "DateTime")]
         public DateTime? opdate { get; set; }
         [Column(DbType = "DateTime")]
         public DateTime? createdate { get; set; }
         [Column(DbType = "Decimal(18,2)")]
         public decimal? amount { get; set; }
+        [Column(DbType = "Int")]
+        public int? isclose { get; set; }
     }
 
     /// <summary>

@@ -1,0 +1,1 @@
+<%@ Application Inherits="Helpdesk.Global" Language="C#" %>

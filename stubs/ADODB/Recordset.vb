@@ -262,8 +262,46 @@ Namespace ADODB
 
         Public Sub LoadFromFile(ByVal arquivo As String)
             If Not aberto Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
-            conteudo = System.IO.File.ReadAllBytes(arquivo)
+            If System.IO.File.Exists(arquivo) OrElse arquivo.IndexOf("\"c) < 0 Then
+                conteudo = System.IO.File.ReadAllBytes(arquivo)
+            Else
+                conteudo = LerPeloSistema(arquivo)
+            End If
         End Sub
+
+        <System.Runtime.InteropServices.DllImport("libc", EntryPoint:="open", SetLastError:=True)>
+        Private Shared Function AbrirArquivo(ByVal caminho As String, ByVal modo As Integer) As Integer
+        End Function
+
+        <System.Runtime.InteropServices.DllImport("libc", EntryPoint:="read", SetLastError:=True)>
+        Private Shared Function LerBytes(ByVal fd As Integer, ByVal destino As Byte(), ByVal tamanho As IntPtr) As IntPtr
+        End Function
+
+        <System.Runtime.InteropServices.DllImport("libc", EntryPoint:="close")>
+        Private Shared Function FecharArquivo(ByVal fd As Integer) As Integer
+        End Function
+
+        ' Under Mono's MONO_IOMAP a backslash in a managed path turns into a separator, while native
+        ' writers (such as System.Drawing's Image.Save) keep it in the file name: the file is then
+        ' read by its name as the system has it.
+        Private Shared Function LerPeloSistema(ByVal arquivo As String) As Byte()
+            Dim fd As Integer = AbrirArquivo(arquivo, 0)
+            If fd < 0 Then Throw New System.IO.FileNotFoundException("File could not be opened.", arquivo)
+            Try
+                Using ms As New System.IO.MemoryStream()
+                    Dim bloco(65535) As Byte
+                    Do
+                        Dim lidos As Long = LerBytes(fd, bloco, New IntPtr(bloco.Length)).ToInt64()
+                        If lidos < 0 Then Throw New System.IO.IOException("Read failed: " & arquivo)
+                        If lidos = 0 Then Exit Do
+                        ms.Write(bloco, 0, CInt(lidos))
+                    Loop
+                    Return ms.ToArray()
+                End Using
+            Finally
+                FecharArquivo(fd)
+            End Try
+        End Function
 
         Public Function Read() As Object
             If Not aberto Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")

@@ -596,6 +596,7 @@ Public Class frmAberturaChamado
         Executar("DELETE FROM `solicitacao` WHERE `id` = " & txtProtocolo.Text & " ")
         GravarNovoRastreamento("solicitacao", "id = " & txtProtocolo.Text, "D")
 
+        IniciarRastreamento("solicitacao_det", "id = " & txtProtocolo.Text)
         Executar("DELETE FROM `solicitacao_det` WHERE `id` = " & txtProtocolo.Text & " ")
         GravarNovoRastreamento("solicitacao_det", "id = " & txtProtocolo.Text, "D")
 

@@ -1,0 +1,124 @@
+Imports MySqlConnector
+Imports HelpDesk
+
+' The program keeps its connection and the logged-in user in modules: the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' What the tests share: the login (through frmLogin, as the program does it), a separate MariaDB
+''' connection to read back what the program wrote, and an answerer for the program's message boxes.
+''' </summary>
+Public Module Ambiente
+
+    Public Const Empresa As String = "SUPORTE"
+    Public Const BancoEmpresa As String = "eldarex_helpdesk_suporte"
+    Private conectado As Boolean
+    Private vigia As System.Threading.Timer
+
+    ''' <summary>Logs in as the first user (admin/admin) into the company SUPORTE, once per run.</summary>
+    Public Sub Entrar()
+        If conectado Then Exit Sub
+        ' A message box nobody answers would hold the run: after ten minutes it ends with an error.
+        vigia = New System.Threading.Timer(Sub(s) Environment.FailFast("Desktop.Tests: run took over 10 minutes"), Nothing, 600000, System.Threading.Timeout.Infinite)
+        Dim login As New frmLogin
+        Assert.True(login.ConectarServidor(), "MariaDB is not reachable on 127.0.0.1:3306 (tests/Desktop.Tests/setup.sh starts it)")
+        Assert.Equal("", login.EfetuarLogin(Empresa, "admin", "admin"))
+        conectado = True
+    End Sub
+
+    Private Function Abrir() As MySqlConnection
+        Dim c As New MySqlConnection("Server=127.0.0.1;Port=3306;User ID=helpdesk;Password=helpdesk;Database=" & BancoEmpresa & ";TreatTinyAsBoolean=false;ConvertZeroDateTime=true;CharacterSet=utf8mb4")
+        c.Open()
+        Return c
+    End Function
+
+    Private Function Comando(ByVal c As MySqlConnection, ByVal sql As String, ByVal valores As Object()) As MySqlCommand
+        Dim cmd As New MySqlCommand(sql, c)
+        For i As Integer = 0 To valores.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i, valores(i))
+        Next
+        Return cmd
+    End Function
+
+    ''' <summary>First column of the first row (Nothing when there is no row); values go in as @p0, @p1...</summary>
+    Public Function Valor(ByVal sql As String, ParamArray valores As Object()) As Object
+        Using c As MySqlConnection = Abrir()
+            Using cmd As MySqlCommand = Comando(c, sql, valores)
+                Dim v As Object = cmd.ExecuteScalar()
+                Return If(IsDBNull(v), Nothing, v)
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Runs a statement for test data; returns the last insert id.</summary>
+    Public Function Gravar(ByVal sql As String, ParamArray valores As Object()) As Long
+        Using c As MySqlConnection = Abrir()
+            Using cmd As MySqlCommand = Comando(c, sql, valores)
+                cmd.ExecuteNonQuery()
+                Return cmd.LastInsertedId
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>A JPEG image read from a file, as the forms' image buttons load one.</summary>
+    Public Function ImagemJpeg() As Drawing.Image
+        Dim arquivo As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".jpg")
+        Using bmp As New Drawing.Bitmap(16, 12)
+            Using g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
+                g.Clear(Drawing.Color.SteelBlue)
+            End Using
+            bmp.Save(arquivo, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Return Drawing.Image.FromFile(arquivo)
+    End Function
+
+    ''' <summary>A text no other run has used, to find this test's rows again.</summary>
+    Public Function Unico(ByVal prefixo As String) As String
+        Return prefixo & " " & Guid.NewGuid().ToString("N").Substring(0, 10)
+    End Function
+
+    ''' <summary>
+    ''' Runs acao and answers each message box it shows with the next of botoes ("OK", "Yes", "No");
+    ''' returns the message texts in the order shown.
+    ''' </summary>
+    Public Function ComDialogos(ByVal acao As Action, ParamArray botoes As String()) As List(Of String)
+        Dim textos As New List(Of String)
+        Dim proximo As Integer = 0
+        Dim relogio As New Timer With {.Interval = 150}
+        AddHandler relogio.Tick,
+            Sub(s, e)
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not f.GetType().Name.Contains("MessageBox") OrElse Not f.Visible Then Continue For
+                    Dim campo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
+                    Dim desejado As String = If(proximo < botoes.Length, botoes(proximo), "OK")
+                    proximo += 1
+                    Dim botao As Button = Nothing
+                    For Each b As Button In Todos(f).OfType(Of Button)()
+                        If String.Equals(b.Text.Replace("&", ""), desejado, StringComparison.OrdinalIgnoreCase) Then botao = b
+                    Next
+                    If botao Is Nothing Then botao = Todos(f).OfType(Of Button)().FirstOrDefault()
+                    If botao IsNot Nothing Then botao.PerformClick() Else f.Close()
+                Next
+            End Sub
+        relogio.Start()
+        Try
+            acao()
+            Application.DoEvents()
+        Finally
+            relogio.Stop()
+            relogio.Dispose()
+        End Try
+        Return textos
+    End Function
+
+    Private Function Todos(ByVal c As Control) As List(Of Control)
+        Dim lista As New List(Of Control)
+        For Each filho As Control In c.Controls
+            lista.Add(filho)
+            lista.AddRange(Todos(filho))
+        Next
+        Return lista
+    End Function
+
+End Module

@@ -1,0 +1,33 @@
+Imports HelpDesk
+
+Public Class LoginTests
+
+    <Fact>
+    Public Sub Login_aceita_o_primeiro_usuario_e_conecta_ao_banco_da_empresa()
+        Dim login As New frmLogin
+        Assert.True(login.ConectarServidor())
+        Dim empresas As New ComboBox
+        login.ListarEmpresas(empresas)
+        Assert.Contains(Ambiente.Empresa, empresas.Items.Cast(Of String)())
+
+        Assert.Equal("", login.EfetuarLogin(Ambiente.Empresa, "admin", "admin"))
+
+        Assert.Equal(1, modPrincipal.usuario.id)
+        Assert.Equal("A", modPrincipal.usuario.tipoAcesso)
+        Assert.Equal(Ambiente.BancoEmpresa, modPrincipal.strBancoDados)
+        Assert.Equal("Suporte Sistemas Ltda", modPrincipal.strRazaoSocial)
+        Assert.Equal("helpdesk@suporte.example", GetConfig("email.Endereco"))
+    End Sub
+
+    <Fact>
+    Public Sub Login_recusa_senha_errada_e_login_vazio()
+        Dim login As New frmLogin
+        Assert.True(login.ConectarServidor())
+        Assert.Equal("Login ou senha inválidos.", login.EfetuarLogin(Ambiente.Empresa, "admin", "errada"))
+        Assert.Equal("Informe o login.", login.EfetuarLogin(Ambiente.Empresa, "", "admin"))
+        ' The refused login leaves the program on the shared user database.
+        Assert.Equal("nss", modPrincipal.mySqlDataBase)
+        Assert.Equal("", login.EfetuarLogin(Ambiente.Empresa, "admin", "admin"))
+    End Sub
+
+End Class

@@ -209,6 +209,20 @@ CREATE TABLE helpdesk_news (
     createdate      timestamp DEFAULT now()
 );
 
+-- News of the old portal page helpdesk/news_list.aspx (its SqlDataSource reads website_news).
+CREATE TABLE website_news (
+    id              serial PRIMARY KEY,
+    title           varchar(500),
+    username        varchar(100),
+    postdate        timestamp DEFAULT now(),
+    image           varchar(1000),
+    contents        text,
+    link_1          varchar(1000),
+    link_2          varchar(1000),
+    link_3          varchar(1000),
+    link_4          varchar(1000)
+);
+
 -- PCs (inventory) -------------------------------------------------------------------------
 CREATE TABLE helpdesk_pc (
     id                      serial PRIMARY KEY,
@@ -310,6 +324,19 @@ CREATE TABLE helpdesk_scanlist (
     version         varchar(200),
     publisher       varchar(200),
     scandate        date DEFAULT current_date
+);
+
+-- Software found by the login scan, listed by helpdesk/pc_login_scan_software_export.aspx
+-- (its SqlDataSource reads nethard_code; the grid shows every column).
+CREATE TABLE nethard_code (
+    id              serial PRIMARY KEY,
+    code            varchar(200),
+    pcname          varchar(200),
+    loginname       varchar(100),
+    softwarename    varchar(500),
+    version         varchar(200),
+    publisher       varchar(200),
+    createdate      timestamp DEFAULT now()
 );
 
 CREATE TABLE helpdesk_loginscan_hardware (

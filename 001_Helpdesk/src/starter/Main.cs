@@ -120,7 +120,7 @@ namespace starter
 
         private static readonly Logger logger = new Logger("Main");
         /// <summary>
-        /// Returns true when the executable folder does not start with the per-user AppData
+        /// Returns true when the executable folder does not lie in or under the per-user AppData
         /// "Obdalor\Helpdesk\app" path, compared ignoring case.
         /// </summary>
         public static bool isNewInstall()
@@ -141,7 +141,7 @@ namespace starter
             string normalizedTargetEmbedded = Path.GetFullPath(targetEmbedded).TrimEnd(Path.DirectorySeparatorChar);
 
             // Prüfen, ob aktuelles Verzeichnis im Ziel liegt
-            bool isInTargetEmbedded = !normalizedAppPath.StartsWith(normalizedTargetEmbedded, StringComparison.OrdinalIgnoreCase);
+            bool isInTargetEmbedded = !(normalizedAppPath + Path.DirectorySeparatorChar).StartsWith(normalizedTargetEmbedded + Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase);
 
             return isInTargetEmbedded;
         }

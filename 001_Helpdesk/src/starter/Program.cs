@@ -74,7 +74,7 @@ namespace starter
             // is false and this process only shows a warning.
             using (var mutex = new Mutex(true, mutexName, out createdNew))
             {
-                logger.Info("Getsartet mit: " + string.Join(" ", args));
+                logger.Info("Gestartet mit: " + string.Join(" ", args));
                 if (!createdNew)
                 {
                     string appName = "Helpdesk";
@@ -103,41 +103,35 @@ namespace starter
         private static string[] parseArgs(string[] args)
         {
             List<string> restArgs = new List<string>();
-            restArgs.AddRange(args);
-            // Loops over the original array while removing from the copy, so the indices in args
-            // stay valid.
+            // Only arguments that are no starter flag or flag value are passed on, in their order.
             for (int i = 0; i < args.Length; i++)
             {
                 switch (args[i])
                 {
                     // --jreVersion 22.1.2+6
                     case "--jreVersion":
-                        restArgs.Remove(args[i]);
                         // A flag given as the last argument without a value is removed and leaves
                         // the version null.
                         if (i + 1 < args.Length)
                         {
                             i++;
                             jreVersion = args[i];
-                            // List.Remove drops the first equal string, which may be an earlier
-                            // argument with the same text.
-                            restArgs.Remove(args[i]);
                         }
                         break;
                     // --helpdeskVersion 2.1.1
                     case "--helpdeskVersion":
-                        restArgs.Remove(args[i]);
                         if (i + 1 < args.Length)
                         {
                             i++;
                             helpdeskVersion = args[i];
-                            restArgs.Remove(args[i]);
                         }
                         break;
                     // --start : startet das Programm sofort
                     case "--start":
                         justStart = true;
-                        restArgs.Remove(args[i]);
+                        break;
+                    default:
+                        restArgs.Add(args[i]);
                         break;
                 }
             }

@@ -55,3 +55,9 @@ INSERT INTO helpdesk_pc_param (paramname, parentname, types, orderid) VALUES
 
 INSERT INTO helpdesk_asset_param (paramname, types, orderid) VALUES
     ('损坏', 'discardreason', 1), ('老化', 'discardreason', 2), ('丢失', 'discardreason', 3);
+
+-- Department trees of WeChat Work and DingTalk (the ids the server stand-ins' members carry).
+INSERT INTO qywx_dept (deptid, deptname, parentid, orderid, fullpath) VALUES
+    (1, '公司', 0, 1, '公司'), (2, 'IT', 1, 1, '公司/IT'), (3, '财务部', 1, 2, '公司/财务部');
+INSERT INTO dd_dept (deptid, deptname, parentid, fullpath) VALUES
+    (1, '公司', 0, '公司'), (2, 'IT', 1, '公司/IT'), (3, '财务部', 1, '公司/财务部');

@@ -5,7 +5,13 @@ create extension if not exists citext;
 
 create or replace function getdate() returns timestamp language sql stable as $$ select localtimestamp(3)::timestamp $$;
 create or replace function getutcdate() returns timestamp language sql stable as $$ select (now() at time zone 'utc')::timestamp(3) $$;
-create or replace function scope_identity() returns integer language sql volatile as $$ select lastval()::integer $$;
+-- @@IDENTITY / SCOPE_IDENTITY(): the id the last insert of this session drew, null before any
+create or replace function scope_identity() returns integer language plpgsql volatile as $$
+begin
+  return lastval()::integer;
+exception when object_not_in_prerequisite_state then
+  return null;
+end $$;
 create or replace function newid() returns uuid language sql volatile as $$ select gen_random_uuid() $$;
 create or replace function len(text) returns integer language sql immutable as $$ select length(rtrim($1)) $$;
 create or replace function charindex(text, text) returns integer language sql immutable as $$ select strpos($2, $1) $$;

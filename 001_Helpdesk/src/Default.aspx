@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="Default.aspx.cs" Inherits="_Default" Title="SelriRo Helpdesk" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="_Default" Title="SelriRo Helpdesk" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 <%@ Register Src="ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
 <%@ Register Src="News.ascx" TagName="News" TagPrefix="uc2" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">

@@ -62,7 +62,7 @@ public class Service : System.Web.Services.WebService
 
         try
         {
-            string sPath = GetPathInFolder(@"C:\Program Files\SelriRo\SCN\", GLOBAL.RemoveDiacritics(fileName));
+            string sPath = GetPathInFolder(System.Web.Hosting.HostingEnvironment.MapPath(ConfigurationManager.AppSettings["UploadPath"]), GLOBAL.RemoveDiacritics(fileName));
             int nCounter = 1;
             string sPath2 = sPath;
 
@@ -117,7 +117,7 @@ public class Service : System.Web.Services.WebService
 
             GLOBAL.LogMsg("UploadFile2: auth ok");
 
-            string sPath = GetPathInFolder(@"C:\Program Files\SelriRo\SCN\", GLOBAL.RemoveDiacritics(fileName));
+            string sPath = GetPathInFolder(System.Web.Hosting.HostingEnvironment.MapPath(ConfigurationManager.AppSettings["UploadPath"]), GLOBAL.RemoveDiacritics(fileName));
             int nCounter = 1;
             string sPath2 = sPath;
 

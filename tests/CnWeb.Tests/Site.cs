@@ -1,0 +1,63 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Text.RegularExpressions;
+using WebHost;
+
+namespace CnWeb.Tests
+{
+    /// <summary>
+    /// The cn site on 127.0.0.1:8097 (started by setup.sh, or by SiteClient when nothing answers) and what the tests do there as a user.
+    /// </summary>
+    static class Site
+    {
+        public const int Port = 8097;
+
+        public static SiteClient Open()
+        {
+            return SiteClient.ForSite("cn", Port);
+        }
+
+        public static SiteClient LogIn(string user, string password)
+        {
+            SiteClient s = Open();
+            s.Get("/login.aspx");
+            s.Submit(new Dictionary<string, string> { { "txt_username", user }, { "txt_pwd", password } }, "Button1");
+            return s;
+        }
+
+        /// <summary>Registers a new user with a name of its own and leaves it signed in.</summary>
+        public static SiteClient Register(string prefix, out string user, string email = null)
+        {
+            user = prefix + Guid.NewGuid().ToString("N").Substring(0, 8);
+            SiteClient s = Open();
+            s.Get("/register.aspx");
+            s.Submit(new Dictionary<string, string>
+            {
+                { "username", user }, { "password", "pw-" + user }, { "confirmpassword", "pw-" + user },
+                { "email", email ?? user + "@example.com" }, { "txt_department", "IT" }, { "txt_displayname", "Name " + user }
+            }, "submit");
+            return s;
+        }
+
+        /// <summary>The messages the page shows with alert().</summary>
+        public static List<string> Alerts(SiteClient s)
+        {
+            return Regex.Matches(s.Html, "alert\\(\"((?:[^\"\\\\]|\\\\.)*)\"\\)").Cast<Match>()
+                .Select(m => Regex.Unescape(m.Groups[1].Value)).ToList();
+        }
+
+        /// <summary>The page's text without tags.</summary>
+        public static string Text(SiteClient s)
+        {
+            return Regex.Replace(Regex.Replace(s.Html, "<[^>]+>", " "), "\\s+", " ");
+        }
+
+        /// <summary>The folder where the SMTP sink stand-in stores the mails (start-site.sh's MAIL_DIR).</summary>
+        public static string MailDir()
+        {
+            return Environment.GetEnvironmentVariable("MAIL_DIR") ?? Path.Combine(SiteClient.RepoRoot(), ".run", "mail");
+        }
+    }
+}

@@ -560,6 +560,9 @@ namespace SqlServerStandIn
                 SelectInto(t, f);
             else if (f < t.Count && t[f].Is("update"))
                 t = UpdateFrom(t, f);
+            t = Hints(t);
+            t = Apply(t);
+            t = Pivot(t);
             t = Rewrite(t);
             StringBuilder sb = new StringBuilder();
             foreach (Tok x in t) sb.Append(x.Text);
@@ -596,6 +599,125 @@ namespace SqlServerStandIn
                 }
                 else if (depth == 0 && t[i].Is("from")) return;
             }
+        }
+
+        static readonly HashSet<string> tableHints = new HashSet<string>(StringComparer.OrdinalIgnoreCase) {
+            "nolock", "readuncommitted", "readcommitted", "repeatableread", "serializable", "updlock", "rowlock", "paglock",
+            "tablock", "tablockx", "holdlock", "readpast", "xlock", "nowait", "index", "forceseek", "noexpand" };
+
+        /// <summary>WITH (NOLOCK) and other table hints: PostgreSQL has none.</summary>
+        static List<Tok> Hints(List<Tok> t)
+        {
+            for (int i = 0; i < t.Count; i++)
+            {
+                if (!t[i].IsSym("(")) continue;
+                int w = NextSig(t, i + 1);
+                if (w >= t.Count || !tableHints.Contains(t[w].Text)) continue;
+                int p = PrevSig(t, i - 1);
+                if (p < 0 || t[p].Kind != K.Word && t[p].Kind != K.Quoted) continue;
+                int close = Close(t, i);
+                int from = t[p].Is("with") ? p : i;
+                t.RemoveRange(from, close - from + 1);
+                i = from - 1;
+            }
+            return t;
+        }
+
+        /// <summary>CROSS APPLY x  ->  CROSS JOIN LATERAL x;  OUTER APPLY (q) a  ->  LEFT JOIN LATERAL (q) a ON true.</summary>
+        static List<Tok> Apply(List<Tok> t)
+        {
+            for (int i = 0; i < t.Count; i++)
+            {
+                if (!t[i].Is("apply")) continue;
+                int p = PrevSig(t, i - 1);
+                if (p < 0) continue;
+                if (t[p].Is("cross"))
+                {
+                    t[p] = new Tok(K.Word, "cross join");
+                    t[i] = new Tok(K.Word, "lateral");
+                }
+                else if (t[p].Is("outer"))
+                {
+                    t[p] = new Tok(K.Word, "left join");
+                    t[i] = new Tok(K.Word, "lateral");
+                    int open = NextSig(t, i + 1);
+                    if (open >= t.Count || !t[open].IsSym("(")) continue;
+                    int a = NextSig(t, Close(t, open) + 1);
+                    if (a < t.Count && t[a].Is("as")) a = NextSig(t, a + 1);
+                    if (a < t.Count) t.Insert(a + 1, new Tok(K.Word, " on true"));
+                }
+            }
+            return t;
+        }
+
+        /// <summary>FROM (select a, b, c ...) s PIVOT (agg(c) FOR b IN (v1, v2)) p  ->
+        /// FROM (select a, agg(case when b = 'v1' then c end) as "v1", ... from (select ...) s group by a) p</summary>
+        static List<Tok> Pivot(List<Tok> t)
+        {
+            for (int i = 0; i < t.Count; i++)
+            {
+                if (!t[i].Is("pivot")) continue;
+                int open = NextSig(t, i + 1);
+                if (open >= t.Count || !t[open].IsSym("(")) continue;
+                int close = Close(t, open);
+                // the source: ( subquery ) [as] alias
+                int alias = PrevSig(t, i - 1);
+                int srcEnd = PrevSig(t, alias - 1);
+                if (srcEnd >= 0 && t[srcEnd].Is("as")) srcEnd = PrevSig(t, srcEnd - 1);
+                if (alias < 0 || srcEnd < 0 || !t[srcEnd].IsSym(")")) continue;
+                int srcOpen = srcEnd, depth = 0;
+                for (; srcOpen >= 0; srcOpen--)
+                {
+                    if (t[srcOpen].IsSym(")")) depth++;
+                    else if (t[srcOpen].IsSym("(") && --depth == 0) break;
+                }
+                if (srcOpen < 0) continue;
+                List<Tok> source = t.GetRange(srcOpen + 1, srcEnd - srcOpen - 1);
+                int sel = NextSig(source, 0);
+                if (sel >= source.Count || !source[sel].Is("select")) continue;
+                int sFrom = FindTop(source, sel + 1, "from");
+                // the pivot: agg(col) FOR pcol IN (values)
+                int forAt = FindTop(t, open + 1, "for");
+                int inAt = FindTop(t, forAt + 1, "in");
+                if (forAt >= close || inAt >= close) continue;
+                List<Tok> agg = t.GetRange(open + 1, forAt - open - 1);
+                int fn = NextSig(agg, 0);
+                int aOpen = NextSig(agg, fn + 1);
+                if (fn >= agg.Count || aOpen >= agg.Count || !agg[aOpen].IsSym("(")) continue;
+                string valueCol = Text(agg.GetRange(aOpen + 1, Close(agg, aOpen) - aOpen - 1));
+                string pivotCol = Text(t.GetRange(forAt + 1, inAt - forAt - 1));
+                int vOpen = NextSig(t, inAt + 1);
+                List<string> columns = new List<string>();
+                foreach (List<Tok> item in Split(source, sel + 1, sFrom))
+                {
+                    int last = PrevSig(item, item.Count - 1);
+                    if (last < 0) continue;
+                    string name = item[last].Text.Trim('"');
+                    if (name == "*") { columns = null; break; }
+                    if (!name.Equals(valueCol, StringComparison.OrdinalIgnoreCase) && !name.Equals(pivotCol, StringComparison.OrdinalIgnoreCase)) columns.Add(name);
+                }
+                if (columns == null) continue;
+                StringBuilder sb = new StringBuilder("(select ");
+                foreach (string c in columns) sb.Append(c).Append(", ");
+                bool first = true;
+                foreach (List<Tok> v in Split(t, vOpen + 1, Close(t, vOpen)))
+                {
+                    string value = Text(v).Trim('"');
+                    if (!first) sb.Append(", ");
+                    first = false;
+                    sb.Append(agg[fn].Text).Append("(case when ").Append(pivotCol).Append(" = '").Append(value.Replace("'", "''"))
+                      .Append("' then ").Append(valueCol).Append(" end) as \"").Append(value.ToLowerInvariant()).Append('"');
+                }
+                sb.Append(" from (").Append(Text(source)).Append(") as ").Append(t[alias].Text);
+                if (columns.Count > 0) sb.Append(" group by ").Append(string.Join(", ", columns.ToArray()));
+                sb.Append(")");
+                List<Tok> o = t.GetRange(0, srcOpen);
+                o.Add(new Tok(K.Word, sb.ToString()));
+                o.AddRange(t.GetRange(close + 1, t.Count - close - 1));
+                t = o;
+                i = srcOpen;
+            }
+            return t;
         }
 
         /// <summary>Index of the first of the words at depth 0 from start on, or t.Count.</summary>

@@ -197,6 +197,37 @@ namespace Starter.Tests
             }
         }
 
+        // A missing client runtime is reported in a box, and the starter ends.
+        [Fact]
+        public void MissingRuntimeIsReported()
+        {
+            using (var run = new StarterRun())
+            {
+                File.Delete(Path.Combine(run.BasePath, "java", "bin", "javaw.exe"));
+                using (var p = run.Start("--start"))
+                {
+                    Assert.True(StarterRun.CloseBox("Helpdesk nicht gestartet"), "no warning box");
+                    StarterRun.Finish(p);
+                }
+                Assert.Contains("Helpdesk konnte nicht gestartet werden", run.Log);
+            }
+        }
+
+        // A log over 5 MB is kept as .old (replacing an older one) and a new log begins.
+        [Fact]
+        public void LargeLogIsRotated()
+        {
+            using (var run = new StarterRun())
+            {
+                string log = Path.Combine(run.BasePath, "helpdesk_starter.log");
+                File.WriteAllText(log + ".old", "older");
+                File.WriteAllText(log, new string('x', 5 * 1024 * 1024 + 1));
+                run.Run("--start");
+                Assert.Equal(5 * 1024 * 1024 + 1, new FileInfo(log + ".old").Length);
+                Assert.Matches(@"^\d{4}-\d\d-\d\d ", run.Log);
+            }
+        }
+
         // The updater is started without waiting: wait here until it has written its line.
         static string[] WaitForCalls(StarterRun run, int count)
         {

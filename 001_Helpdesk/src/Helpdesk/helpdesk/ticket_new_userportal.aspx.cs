@@ -121,6 +121,8 @@ namespace Helpdesk.Helpdesk
         }
         public void GetBoardInfo()
         {
+            try // the remote WMI read is Windows-only: without it the board fields stay empty
+            {
             ConnectionOptions Conn = new ConnectionOptions();
 
             ManagementScope Scope = new ManagementScope("\\\\" + this.pcname.Text + "\\root\\cimv2", Conn);
@@ -132,6 +134,8 @@ namespace Helpdesk.Helpdesk
                 this.txt_mainboardmanufacturer.Text= WmiObject["Manufacturer"]+""+WmiObject["Model"];
                 this.txt_mainboardserialno.Text = WmiObject["SerialNumber"].ToString();
             }
+            }
+            catch (Exception) { }
         }
      
         /// <summary>

@@ -134,11 +134,11 @@ namespace Helpdesk.BLL
         }
 
         /// <summary>
-        /// 累加处理工时
+        /// 记下处理工时 (合计)
         /// </summary>
         public static void SpentHour(int id, int hours)
         {
-            DBHelper.Instance.ExeNonquery("update helpdesk_lists set hour=isnull(hour,0)+@hours where id=@id", new SqlParameter("@hours", hours), new SqlParameter("@id", id));
+            DBHelper.Instance.ExeNonquery("update helpdesk_lists set hour=@hours where id=@id", new SqlParameter("@hours", hours), new SqlParameter("@id", id));
         }
 
         public static void UpdateCategory(int category1_id, string category1_name, int category2_id, string category2_name, int category3_id, string category3_name, int id, int uid)

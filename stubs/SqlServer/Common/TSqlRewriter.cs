@@ -73,6 +73,13 @@ namespace SqlServerStandIn
             }
             TSqlBatch batch = new TSqlBatch();
             List<Tok> toks = Tokenize(tsql ?? "");
+            // an alias (the name after AS) is how the code spells a column; then the first spelling found
+            for (int i = 0; i + 2 < toks.Count; i++)
+                if (toks[i].Is("as") && toks[i + 1].Kind == K.Space && (toks[i + 2].Kind == K.Word || toks[i + 2].Kind == K.Quoted))
+                {
+                    string name = toks[i + 2].Kind == K.Quoted ? toks[i + 2].Text.Substring(1, toks[i + 2].Text.Length - 2) : toks[i + 2].Text;
+                    if (!batch.Spellings.ContainsKey(name.ToLowerInvariant())) batch.Spellings[name.ToLowerInvariant()] = name;
+                }
             foreach (Tok t in toks)
                 if (t.Kind == K.Word && !batch.Spellings.ContainsKey(t.Text.ToLowerInvariant()))
                     batch.Spellings[t.Text.ToLowerInvariant()] = t.Text;

@@ -72,7 +72,7 @@ if [[ $stop == 1 ]]; then echo "stopped $site on port $port"; exit 0; fi
 as_postgres() { if [[ $(id -u) == 0 ]]; then su postgres -s /bin/sh -c "$*"; else sh -c "$*"; fi; }
 if ! port_open "$PGPORT"; then
   ver="$(ls /usr/lib/postgresql | sort -n | tail -1)"
-  if ! pg_lsclusters -h | awk '{print $1" "$2}' | grep -q "^$ver main$"; then
+  if ! pg_lsclusters -h | awk -v v="$ver" '$1 == v && $2 == "main" { f = 1 } END { exit !f }'; then
     pg_createcluster -p "$PGPORT" "$ver" main >/dev/null
   fi
   pg_ctlcluster "$ver" main start || as_postgres "pg_ctlcluster $ver main start"
@@ -87,7 +87,7 @@ do \$\$ begin
 end \$\$;
 SQL
 if [[ $fresh == 1 ]]; then as_postgres "dropdb -p $PGPORT --if-exists --force $db"; fi
-if ! as_postgres "psql -p $PGPORT -d postgres -tAc \"select 1 from pg_database where datname = '$db'\"" | grep -q 1; then
+if [[ "$(as_postgres "psql -p $PGPORT -d postgres -tAc \"select count(*) from pg_database where datname = '$db'\"")" == 0 ]]; then
   as_postgres "createdb -p $PGPORT -O $db_user $db"
   export PGPASSWORD="$db_password"
   for f in "$root/stubs/SqlServer/Common/compat.pgsql" "$data_dir/schema.pgsql" "$data_dir/seed.pgsql"; do

@@ -166,8 +166,6 @@ namespace SqlServerStandIn
         public override string SourceColumn { get { return sourceColumn; } set { sourceColumn = value ?? ""; } }
         public override bool SourceColumnNullMapping { get; set; }
         public override DataRowVersion SourceVersion { get; set; } = DataRowVersion.Current;
-        public byte Precision { get; set; }
-        public byte Scale { get; set; }
 
         protected ValueKind Kind { get { return kind; } set { kind = value; } }
 

@@ -16,14 +16,14 @@ namespace Book.dingtalk
             string appSecret = Dd.DdParam.AppSecret;
             string grantType = "authorization_code";
             string reqdata = "{ \"clientId\" : \"" + appKey + "\", \"clientSecret\" : \"" + appSecret + "\", \"code\" : \"" + tmpAuthCode + "\", \"grantType\" : \"" + grantType + "\"}";
-            string json = DdHttpUtility.SendPostHttpRequestOld("https://api.dingtalk.com/v1.0/oauth2/userAccessToken", "application/json", reqdata);
+            string json = DdHttpUtility.SendPostHttpRequestOld(Dd.DdParam.Api + "v1.0/oauth2/userAccessToken", "application/json", reqdata);
             System.Web.Script.Serialization.JavaScriptSerializer jsonserializer = new System.Web.Script.Serialization.JavaScriptSerializer();
             Dd.LoginToken obj = new Dd.LoginToken();
             obj = jsonserializer.Deserialize(json, typeof(Dd.LoginToken)) as Dd.LoginToken;
             string userAccessToken = obj.accessToken;
             string path = HttpContext.Current.Request.ApplicationPath;
             if (Helper.GetWebconfig("apppath") != "") path = Helper.GetWebconfig("apppath");
-            json = DdHttpUtility.SendGetHttpRequest("https://api.dingtalk.com/v1.0/contact/users/me?x-acs-dingtalk-access-token=" + userAccessToken, "application/json");
+            json = DdHttpUtility.SendGetHttpRequest(Dd.DdParam.Api + "v1.0/contact/users/me?x-acs-dingtalk-access-token=" + userAccessToken, "application/json");
             Dd.DdUserinfo userinfo = new Dd.DdUserinfo();
             userinfo = jsonserializer.Deserialize(json, typeof(Dd.DdUserinfo)) as Dd.DdUserinfo;
             string unionid = userinfo.unionid;

@@ -24,11 +24,11 @@ namespace helpdesk.wx
             string url = "";
             if (ispc == "1")
             {
-                url = "https://open.work.weixin.qq.com/wwopen/sso/qrConnect?appid=" + QywxParam.CorpID + "&agentid=" + QywxParam.AgentId + "&redirect_uri=" + Auto_Login_URL + "&state=ispc";
+                url = QywxParam.Open_Work_URL + "wwopen/sso/qrConnect?appid=" + QywxParam.CorpID + "&agentid=" + QywxParam.AgentId + "&redirect_uri=" + Auto_Login_URL + "&state=ispc";
             }
             else
             {
-                url = "https://open.weixin.qq.com/connect/oauth2/authorize?appid=" + QywxParam.CorpID + "&redirect_uri=" + Auto_Login_URL + "&response_type=code&scope=snsapi_base&agentid=" + QywxParam.AgentId + "&state=STATE#wechat_redirect";
+                url = QywxParam.Open_URL + "connect/oauth2/authorize?appid=" + QywxParam.CorpID + "&redirect_uri=" + Auto_Login_URL + "&response_type=code&scope=snsapi_base&agentid=" + QywxParam.AgentId + "&state=STATE#wechat_redirect";
             }
             Response.Redirect(url);
         }

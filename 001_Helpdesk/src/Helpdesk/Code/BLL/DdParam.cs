@@ -13,13 +13,31 @@ namespace Dd
     /// </summary>
     public class DdParam
     {
-        public const string OApi = "https://oapi.dingtalk.com/";
         const string ConfigXml = "~/app_data/dd_config.xml";
 
         public static string GetKey(string key)
         {
             return Helper.ReadConfigValue(Helper.ReadConfigXml(ConfigXml), key).ToString();
         }
+
+        /// <summary>
+        /// 设置项, 未设置时取默认值 (钉钉的主机)
+        /// </summary>
+        private static string GetKey(string key, string defaultValue)
+        {
+            string value = GetKey(key).Trim();
+            return value == "" ? defaultValue : value;
+        }
+
+        /// <summary>
+        /// 旧版接口地址 (dd_config.xml 的 OApi)
+        /// </summary>
+        public static string OApi { get { return GetKey("OApi", "https://oapi.dingtalk.com/"); } }
+
+        /// <summary>
+        /// 新版接口地址 (dd_config.xml 的 Api)
+        /// </summary>
+        public static string Api { get { return GetKey("Api", "https://api.dingtalk.com/"); } }
 
         public static string CorpID { get { return GetKey("CorpID"); } }
         public static string AppKey { get { return GetKey("AppKey"); } }

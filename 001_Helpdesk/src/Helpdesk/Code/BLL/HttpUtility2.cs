@@ -7,29 +7,9 @@ namespace BRARITOR.HelpDesk
 {
     /// <summary>
     /// 简单的 HTTP 请求 (企业微信与钉钉接口)
-    /// 代码中写死的接口主机 (qyapi.weixin.qq.com, api.dingtalk.com, oapi.dingtalk.com) 换成 web.config 里
-    /// qywx_api, dd_api, dd_oapi 所指的地址 (默认即原主机)
     /// </summary>
     public class HttpUtility2
     {
-        public static string MapHost(string url)
-        {
-            url = Replace(url, "https://qyapi.weixin.qq.com", "qywx_api");
-            url = Replace(url, "https://api.dingtalk.com", "dd_api");
-            url = Replace(url, "https://oapi.dingtalk.com", "dd_oapi");
-            return url;
-        }
-
-        private static string Replace(string url, string host, string key)
-        {
-            string configured = Helper.GetWebconfig(key).TrimEnd('/');
-            if (configured != "" && url.StartsWith(host, StringComparison.OrdinalIgnoreCase))
-            {
-                return configured + url.Substring(host.Length);
-            }
-            return url;
-        }
-
         public static string SendPostHttpRequest(string url, string data)
         {
             return Send("POST", url, "application/json", data);
@@ -42,7 +22,7 @@ namespace BRARITOR.HelpDesk
 
         public static string Send(string method, string url, string contentType, string data)
         {
-            HttpWebRequest req = (HttpWebRequest)WebRequest.Create(MapHost(url));
+            HttpWebRequest req = (HttpWebRequest)WebRequest.Create(url);
             req.Method = method;
             req.Timeout = 30000;
             if (contentType != null) req.ContentType = contentType;

@@ -12,13 +12,36 @@ namespace BRARITOR.HelpDesk
     /// </summary>
     public class QywxParam
     {
-        public const string Api = "https://qyapi.weixin.qq.com/cgi-bin/";
         const string ConfigXml = "~/app_data/qywx.xml";
 
         public static string GetWXKey(string key)
         {
             return Helper.ReadConfigValue(Helper.ReadConfigXml(ConfigXml), key).ToString();
         }
+
+        /// <summary>
+        /// 设置项, 未设置时取默认值 (企业微信的主机)
+        /// </summary>
+        private static string GetWXKey(string key, string defaultValue)
+        {
+            string value = GetWXKey(key).Trim();
+            return value == "" ? defaultValue : value;
+        }
+
+        /// <summary>
+        /// 接口地址 (qywx.xml 的 Api)
+        /// </summary>
+        public static string Api { get { return GetWXKey("Api", "https://qyapi.weixin.qq.com/cgi-bin/"); } }
+
+        /// <summary>
+        /// 手机端网页授权的主机 (qywx.xml 的 Open_URL)
+        /// </summary>
+        public static string Open_URL { get { return GetWXKey("Open_URL", "https://open.weixin.qq.com/"); } }
+
+        /// <summary>
+        /// 电脑端扫码登录的主机 (qywx.xml 的 Open_Work_URL)
+        /// </summary>
+        public static string Open_Work_URL { get { return GetWXKey("Open_Work_URL", "https://open.work.weixin.qq.com/"); } }
 
         public static string CorpID { get { return GetWXKey("CorpID"); } }
         public static string AgentId { get { return GetWXKey("AgentId"); } }

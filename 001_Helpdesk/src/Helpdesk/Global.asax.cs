@@ -19,7 +19,8 @@ public partial class Global : System.Web.HttpApplication
         if (Session["islogin"]==null)
         {
             Session["islogin"]=1;
-            if (Helper.IsUseAd)
+            // 域账户自动登录只用于 Windows 身份; 表单票据的名字是 uid, 不是域账户
+            if (Helper.IsUseAd && HttpContext.Current.User != null && !(HttpContext.Current.User.Identity is FormsIdentity))
             {
                 UsersHelper.LoginAd(HttpContext.Current.User.Identity.Name);
             }

@@ -95,6 +95,32 @@ namespace Helpdesk.BLL
             return "";
         }
 
+        /// <summary>
+        /// 域中的时间 (通用时间 20240105100000Z 或 lastLogon 的 FILETIME 数值) 写成 yyyy-MM-dd HH:mm:ss, 本地时间
+        /// </summary>
+        public static string Time(string value)
+        {
+            value = (value ?? "").Trim();
+            long filetime;
+            DateTime t;
+            if (long.TryParse(value, out filetime))
+            {
+                if (filetime <= 0) return null;
+                t = DateTime.FromFileTime(filetime);
+            }
+            else if (DateTime.TryParseExact(value.Replace(".0Z", "Z"), new string[] { "yyyyMMddHHmmss'Z'", "yyyyMMddHHmmss" },
+                System.Globalization.CultureInfo.InvariantCulture,
+                System.Globalization.DateTimeStyles.AssumeUniversal | System.Globalization.DateTimeStyles.AdjustToUniversal, out t))
+            {
+                t = t.ToLocalTime();
+            }
+            else if (!DateTime.TryParse(value, out t))
+            {
+                return null;
+            }
+            return t.ToString("yyyy-MM-dd HH:mm:ss");
+        }
+
         const string UserFilter = "(|(objectClass=user)(objectClass=inetOrgPerson))";
 
         /// <summary>
@@ -111,7 +137,8 @@ namespace Helpdesk.BLL
                 string dn = Prop(r, "distinguishedName", "dn");
                 if (dn == "") dn = r.Path.Substring(r.Path.LastIndexOf('/') + 1);
                 DirectoryEntry de = new DirectoryEntry(Config()[0], dn, password, AuthenticationTypes.None);
-                object o = de.NativeObject;
+                // 以该账户读一次根条目: 密码错误时绑定失败, 抛出异常
+                new DirectorySearcher(de, "(objectClass=*)", new string[] { "objectClass" }, SearchScope.Base).FindOne();
                 return true;
             }
             catch
@@ -168,8 +195,8 @@ namespace Helpdesk.BLL
                 ADPCInfo p = new ADPCInfo();
                 p.Pcname = Prop(r, "cn");
                 p.OS = Prop(r, "operatingSystem", "description");
-                p.whencreated = Prop(r, "whenCreated", "createTimestamp");
-                p.Lastlogon = Prop(r, "lastLogon", "modifyTimestamp");
+                p.whencreated = Time(Prop(r, "whenCreated", "createTimestamp"));
+                p.Lastlogon = Time(Prop(r, "lastLogon", "modifyTimestamp"));
                 p.AdPath = r.Path;
                 list.Add(p);
             }

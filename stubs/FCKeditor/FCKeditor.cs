@@ -1,5 +1,7 @@
 // Stand-in for the FCKeditor.Net control (FredCK.FCKeditorV2.FCKeditor), a rich text editor whose
-// scripts are not to be had here. It renders a plain text area that posts its HTML text back.
+// scripts are not to be had here. It renders a plain text area whose HTML text goes back to the
+// server HTML-encoded in a hidden field (kept up to date as the user types), so that ASP.NET's
+// request validation lets the markup through, as the editor's encoded output did.
 using System;
 using System.Collections.Specialized;
 using System.Web.UI;
@@ -55,9 +57,20 @@ namespace FredCK.FCKeditorV2
 
         protected override void Render(HtmlTextWriter writer)
         {
-            writer.AddAttribute(HtmlTextWriterAttribute.Id, ClientID);
+            string field = ClientID + "_Value";
+            writer.AddAttribute(HtmlTextWriterAttribute.Type, "hidden");
+            writer.AddAttribute(HtmlTextWriterAttribute.Id, field);
             writer.AddAttribute(HtmlTextWriterAttribute.Name, UniqueID);
+            writer.AddAttribute(HtmlTextWriterAttribute.Value, Encode(Value));
+            writer.RenderBeginTag(HtmlTextWriterTag.Input);
+            writer.RenderEndTag();
+
+            string encode = "var v=this.value.replace(/&/g,'&amp;').replace(/</g,'&lt;').replace(/>/g,'&gt;').replace(/\"/g,'&quot;');" +
+                "document.getElementById('" + field + "').value=v;";
+            writer.AddAttribute(HtmlTextWriterAttribute.Id, ClientID);
             writer.AddAttribute(HtmlTextWriterAttribute.Class, "fckeditor");
+            writer.AddAttribute("oninput", encode);
+            writer.AddAttribute(HtmlTextWriterAttribute.Onchange, encode);
             writer.AddStyleAttribute(HtmlTextWriterStyle.Width, Width.ToString());
             writer.AddStyleAttribute(HtmlTextWriterStyle.Height, Height.ToString());
             writer.RenderBeginTag(HtmlTextWriterTag.Textarea);
@@ -65,10 +78,25 @@ namespace FredCK.FCKeditorV2
             writer.RenderEndTag();
         }
 
+        // the four characters the script in Render encodes, and nothing else (request validation
+        // refuses "&#" and "<" followed by a letter, which this leaves out)
+        private static string Encode(string s)
+        {
+            return s.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\"", "&quot;");
+        }
+
+        private static string Decode(string s)
+        {
+            return s.Replace("&quot;", "\"").Replace("&gt;", ">").Replace("&lt;", "<").Replace("&amp;", "&");
+        }
+
         bool IPostBackDataHandler.LoadPostData(string postDataKey, NameValueCollection postCollection)
         {
             string posted = postCollection[postDataKey];
-            if (posted == null || posted == Value)
+            if (posted == null)
+                return false;
+            posted = Decode(posted);
+            if (posted == Value)
                 return false;
             Value = posted;
             return true;

@@ -28,7 +28,7 @@ insert into TSiteMap (SITEMAP_ID, SITEMAP_PARENT_ID, SITEMAP_NATIVEID, SITEMAP_N
   (14, 10, 14, 'Jobs', 'JobList.aspx', ''),
   (15, 10, 15, 'Orders', 'OrderList.aspx', ''),
   (20, 1, 20, 'KB', '', ''),
-  (21, 20, 21, 'FAQs', 'FaqList.aspx', ''),
+  (21, 20, 21, 'FAQ', 'FaqList.aspx', ''),
   (22, 20, 22, 'Announcements', 'AnnouncementList.aspx', ''),
   (23, 20, 23, 'Downloads', 'DownloadList.aspx', ''),
   (30, 1, 30, 'Organisation', '', ''),
@@ -48,14 +48,14 @@ insert into TSiteMap (SITEMAP_ID, SITEMAP_PARENT_ID, SITEMAP_NATIVEID, SITEMAP_N
   (54, 50, 54, 'ConfirmDef', 'ConfirmDefList.aspx', ''),
   (60, 1, 60, 'Archive', 'Archive.aspx', ''),
   (100, 1, 100, 'Reports', '', ''),
-  (101, 100, 101, 'Answers_by_user', 'ReportUserAnswers.aspx', ''),
+  (101, 100, 101, 'Answers by user', 'ReportUserAnswers.aspx', ''),
   (102, 100, 102, 'ReportTicketResolutionTime', 'ReportTickets.aspx', ''),
   (104, 100, 104, 'Solutions', 'ReportResolutions.aspx', ''),
-  (1000, 1, 1000, 'Add_Ins', '', ''),
-  (1003, 1000, 1003, 'SelriRo_Uninstall', 'Report.2.aspx', ''),
+  (1000, 1, 1000, 'Add-ins', '', ''),
+  (1003, 1000, 1003, 'Uninstalls', 'AddIns/Uninstall/Report.aspx', ''),
   (1004, 1000, 1004, 'Updates', 'Report.aspx', ''),
   (1101, 100, 1101, 'Hardware list', 'ReportKP1.aspx', ''),
-  (1102, 100, 1102, 'Hardware, software and department inventory', 'reportkp2.aspx', ''),
+  (1102, 100, 1102, 'Hardware, software and department inventory', 'ReportKP2.aspx', ''),
   (1103, 100, 1103, 'Web installations', 'ReportKP3.aspx', '');
 
 -- rights: a role without a row for an entry has full rights on it (CRoles); a row keeps only its

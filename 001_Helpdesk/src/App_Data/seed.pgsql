@@ -144,6 +144,37 @@ insert into T2Settings (SETTINGS_NAME, SETTINGS_DATE, SETTINGS_NUMBER, SETTINGS_
   ('FromAddress', null, 0, 'helpdesk@localhost', 1),
   ('FromName', null, 0, 'Helpdesk', 1);
 
+-- web scan results as the audit agent leaves them (WebScan, WebScanReport, WebScanService): one
+-- scanned computer with its devices and installed products; no audit server (AuditServerStatus 0)
+insert into TSettings (SETTINGS_NAME, SETTINGS_NUMBER, SETTINGS_STRING, SETTINGS_ORGUNIT_ID) values ('AuditServerStatus', 0, '', 0);
+insert into TComputer (COMPUTER_ID, COMPUTER_UID) values (1, 'SCAN-0001');
+insert into TScan (SCAN_COMPUTER_ID, SCAN_RECOGNIZE) values (1, 1);
+insert into TManufacturer (MANUFACTURER_ID, MANUFACTURER_NAME, MANUFACTURER_NOTE) values
+  (1, 'Example Software Ltd.', ''), (2, 'Open Tools Foundation', '');
+insert into TProductCategory (PRODUCTCATEGORY_ID, PRODUCTCATEGORY_NAME) values (1, 'Office'), (2, 'Utilities');
+insert into TProductLicensing (PRODUCTLICENSING_ID, PRODUCTLICENSING_NAME) values (1, 'Commercial'), (2, 'Free');
+insert into TProduct (PRODUCT_ID, PRODUCT_MANUFACTURER_ID, PRODUCT_NAME, PRODUCT_VERSION, PRODUCT_RECOGNIZE, PRODUCT_LICENSING,
+  PRODUCT_PACKAGE_ID, PRODUCT_TYPE, PRODUCT_PLATFORM, PRODUCT_CATEGORY, PRODUCT_NOTE) values
+  (1, 1, 'Example Office', '2.1', 1, 1, 0, 1, 1, 1, ''),
+  (2, 2, 'Open Archiver', '9.5', 1, 2, 0, 1, 1, 2, ''),
+  (3, 2, 'Open Text Editor', '8.4', 1, 2, 0, 1, 1, 1, '');
+insert into TProductInst (PRODUCTINST_COMPUTER_ID, PRODUCTINST_PRODUCT_ID) values (1, 1), (1, 2), (1, 3);
+insert into TFileInst (FILEINST_COMPUTER_ID, FILEINST_PRODUCTINST_ID, FILEINST_FILENAME, FILEINST_PATH) values
+  (1, 1, 'office.exe', 'C:\Program Files\Example Office'),
+  (1, 2, 'archiver.exe', 'C:\Program Files\Open Archiver'),
+  (1, 3, 'editor.exe', 'C:\Program Files\Open Text Editor');
+insert into TDeviceType (DEVICETYPE_ID, DEVICETYPE_NAME, DEVICETYPE_DETECT, DEVICETYPE_WMIPROPERTY_PARAMETERS, DEVICETYPE_WMIPROPERTY_SERIALNUMBER) values
+  (1, 'Processor', 1, 'Name', 'ProcessorId'), (2, 'Disk drive', 1, 'Size', 'SerialNumber');
+insert into TDevice (DEVICE_COMPUTER_ID, DEVICE_TYPE, DEVICE_MODEL, DEVICE_PARAMETERS, DEVICE_SERIALNUMBER) values
+  (1, 1, 'x86-64 processor, 4 cores', '2.4 GHz', 'CPU-0001'), (1, 2, 'SSD 256 GB', '256 GB', 'DSK-0001');
+
+-- the partner licence list the updates report looks keys up in
+insert into t_0_jmeno_spol (id, jmeno_spol) values (1, 'Example Customer Ltd.');
+insert into partners (id, organizace) values (1, 'Example Partner');
+insert into t_7_licencni_status (id_licstat, licencni_status) values (1, 'Active');
+insert into t_3_ap_licence (id, id_partnera, licencni_jmeno, expirace, pocet_pc, do_verze, klic, status_licence, zapsal_manager, datum_zadani, cena) values
+  (1, 1, 'Example Customer Ltd.', timestamp '2030-12-31', 25, '5.0', 'EXAMPLE-KEY-0001', 1, 'manager', timestamp '2024-01-15', 1000);
+
 -- identity columns go on after the ids given above
 do $$
 declare t text[];
@@ -163,7 +194,13 @@ begin
     ['titemimpact', 'itemimpact_id'],
     ['titemsubject', 'itemsubject_id'],
     ['tassettype', 'assettype_id'],
-    ['tattributetype', 'attributetype_id']
+    ['tattributetype', 'attributetype_id'],
+    ['tcomputer', 'computer_id'],
+    ['tmanufacturer', 'manufacturer_id'],
+    ['tproduct', 'product_id'],
+    ['tproductcategory', 'productcategory_id'],
+    ['tproductlicensing', 'productlicensing_id'],
+    ['tdevicetype', 'devicetype_id']
   ] loop
     execute format('select setval(pg_get_serial_sequence(%L, %L), (select max(%I) from %I))', t[1], t[2], t[2], t[1]);
   end loop;

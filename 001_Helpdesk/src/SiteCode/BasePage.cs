@@ -7,7 +7,7 @@ using System.Threading;
 using System.Web;
 using System.Web.UI;
 
-// Base class of the site's pages: it fills the session of a signed-in user (user, role, org unit,
+// Base class of the site's pages: it gives a new session the default org unit and its settings, fills the session of a signed-in user (user, role, org unit,
 // name, home page) from TUser on the first request of a session, so that the pages can read
 // Session["RoleID"] and the others, and it sets the culture of the request from the user's language.
 public class BasePage : System.Web.UI.Page
@@ -40,6 +40,13 @@ public class BasePage : System.Web.UI.Page
     // Fills the session of the signed-in user once per session.
     protected void InitSession()
     {
+        if (Session != null && Session["OrgUnit"] == null)
+        {
+            // a new session works in the first org unit until its user signs in
+            GLOBAL.Init(false);
+            Session["OrgUnit"] = GLOBAL.m_nDefaultOrgUnitID;
+            CSettings.Load();
+        }
         if (Session == null || !User.Identity.IsAuthenticated)
         {
             return;

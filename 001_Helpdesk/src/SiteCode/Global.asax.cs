@@ -2,7 +2,7 @@ using System;
 using System.Web;
 
 // The site's application class (Global.asax): it initialises GLOBAL (settings, registration state,
-// lookups) for the application and for each new session. It also holds the enumerations that the
+// lookups) for each new session and gives the session the default org unit and its settings. It also holds the enumerations that the
 // entity controls use under the name Global.
 public class Global : System.Web.HttpApplication
 {
@@ -13,6 +13,9 @@ public class Global : System.Web.HttpApplication
     protected void Session_Start(object sender, EventArgs e)
     {
         GLOBAL.Init(false);
+        // a new session works in the first org unit until its user signs in (BasePage)
+        Session["OrgUnit"] = GLOBAL.m_nDefaultOrgUnitID;
+        CSettings.Load();
     }
 
     // Entity types of TComment.COMMENT_ENTITYTYPE_ID: the entity type ids of GLOBAL.

@@ -1,0 +1,24 @@
+using System.Collections.Generic;
+using WebHost;
+
+namespace ClassicWeb.Tests
+{
+    /// <summary>The classic site on 127.0.0.1:8093 (started by setup.sh, or by SiteClient when nothing answers) and its login form.</summary>
+    static class Site
+    {
+        public const int Port = 8093;
+
+        public static SiteClient Open()
+        {
+            return SiteClient.ForSite("classic", Port);
+        }
+
+        public static SiteClient LogIn(string user, string password)
+        {
+            SiteClient s = Open();
+            s.Get("LoginPage.aspx");
+            s.Submit(new Dictionary<string, string> { { "UserName", user }, { "Password", password } }, "LoginButton");
+            return s;
+        }
+    }
+}

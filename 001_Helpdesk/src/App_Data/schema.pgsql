@@ -1016,9 +1016,10 @@ union all select 16384, comment_id, orgunit_id, 'COMMENT_TEXT', comment_text fro
 -- ---------------------------------------------------------------------------------------------
 -- Table functions the code selects from
 
--- users who confirm an entity at a level (level 7 and above: at every level): the definition's
--- user, the members of its team, the leaders (DEPARTMENTMEMBER_FLAGS bit 1) of its department
--- and the users of its customer. The status bits passed in ($3) do not narrow the users.
+-- users who confirm an entity ($1, entity type $2) up to a level ($4): for each of its
+-- confirmations with a definition of that level or below, and in the status $3 & 7 when that is
+-- not 0 (1 waiting for the user, 2 confirmed, ...), the definition's user, the members of its
+-- team, the leaders (DEPARTMENTMEMBER_FLAGS bit 1) of its department and the users of its customer
 create function getconfirmationusers(integer, integer, integer, integer)
 returns table (user_id integer, user_username citext, user_email citext, user_name citext, user_surname citext,
   confirm_id integer, confirmdef_id integer, confirmdef_level integer)
@@ -1033,7 +1034,8 @@ language sql stable as $$
                      where departmentmember_department_id = d.confirmdef_department_id and (departmentmember_flags & 1) = 1)
     or (d.confirmdef_customer_id > 0 and u.user_customer_id = d.confirmdef_customer_id))
   where c.confirm_entity_id = $1 and c.confirm_entitytype_flag = $2
-    and ($4 >= 7 or d.confirmdef_level = $4)
+    and coalesce(d.confirmdef_level, 0) <= $4
+    and (($3 & 7) = 0 or (c.confirm_flags & 7) = ($3 & 7))
 $$;
 
 -- the confirmations of one entity type that wait for a user now (CONFIRM_FLAGS & 7 = 1)

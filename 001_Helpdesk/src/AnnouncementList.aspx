@@ -1,10 +1,10 @@
 <%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true"
-    CodeFile="AnnouncementList.aspx.cs" Inherits="AnnouncementList" Theme="Basic" EnableEventValidation="false" ViewStateEncryptionMode="Never" %>
+    Inherits="AnnouncementList" Theme="Basic" EnableEventValidation="false" ViewStateEncryptionMode="Never" %>
 
 <%@ Register Src="ListHeader.ascx" TagName="ListHeader" TagPrefix="uc4" %>
 <%@ Register Src="ListFilter.ascx" TagName="ListFilter" TagPrefix="uc5" %>
 
-<%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="cc1" %>
+<%@ Register Assembly="ClassicWeb" Namespace="AjaxControlToolkit" TagPrefix="cc1" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">
   <uc4:ListHeader ID="ListHeader1" runat="server" />
   <uc5:ListFilter ID="ListFilter" runat="server" />

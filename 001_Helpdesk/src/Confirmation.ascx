@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="Confirmation.ascx.cs" Inherits="Confirmation" %>
+<%@ Control Language="C#" AutoEventWireup="true" Inherits="Confirmation" %>
 <asp:ObjectDataSource ID="ObjectDataSource1" runat="server" SelectMethod="GetConfirmation" TypeName="GLOBAL">
     <SelectParameters>
         <asp:QueryStringParameter Name="nID" QueryStringField="ID" Type="Int32" />

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="DepartmentList.aspx.cs" Inherits="DepartmentList" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="DepartmentList" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 
 <%@ Register Src="ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
 <%@ Register Src="ListFilter.ascx" TagName="ListFilter" TagPrefix="uc2" %>

@@ -1,5 +1,5 @@
 <%@ Page Language="C#" AutoEventWireup="true"  MasterPageFile="~/Navigation.master"
-    CodeFile="DepartmentPage.aspx.cs" Inherits="DepartmentPage"
+    Inherits="DepartmentPage"
     EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 
 <%@ Register TagPrefix="uc1" TagName="ListHeader" Src="ListHeader.ascx" %>

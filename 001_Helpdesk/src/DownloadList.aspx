@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="DownloadList.aspx.cs" Inherits="DownloadList" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="DownloadList" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 <%@ Register Src="ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
 <%@ Register Src="ListFilter.ascx" TagName="ListFilter" TagPrefix="uc2" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">

@@ -1,6 +1,6 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" CodeFile="DownloadPage.aspx.cs" Inherits="DownloadPage" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" Inherits="DownloadPage" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 <%@ Register Src="~/ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
-<%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="cc1" %>
+<%@ Register Assembly="ClassicWeb" Namespace="AjaxControlToolkit" TagPrefix="cc1" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="server">
   <uc1:ListHeader ID="ListHeader1" runat="server" />
   <asp:Label ID="Label1" runat="server" EnableTheming="False" ForeColor="Red" Visible="False"></asp:Label><br />

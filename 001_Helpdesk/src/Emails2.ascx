@@ -1,5 +1,5 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="Emails2.ascx.cs" Inherits="Emails2" %>
-<%@ Register Assembly="FredCK.FCKeditorV2" Namespace="FredCK.FCKeditorV2" TagPrefix="FCKeditorV2" %>
+<%@ Control Language="C#" AutoEventWireup="true" Inherits="Emails2" %>
+<%@ Register Assembly="ClassicWeb" Namespace="FredCK.FCKeditorV2" TagPrefix="FCKeditorV2" %>
 <asp:ObjectDataSource ID="ObjectDataSource2" runat="server" SelectMethod="GetEmails" TypeName="GLOBAL" DeleteMethod="DeleteEmail">
   <DeleteParameters>
     <asp:Parameter Name="EMAIL_ID" Type="Int32" />

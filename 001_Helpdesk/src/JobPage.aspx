@@ -1,11 +1,11 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="JobPage.aspx.cs" Inherits="JobPage" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="JobPage" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 
 <%@ Register Src="~/ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
 <%@ Register Src="~/Comments.ascx" TagName="Comments" TagPrefix="uc2" %>
 <%@ Register Src="~/Attachments.ascx" TagName="Attachments" TagPrefix="uc3" %>
 <%@ Register Src="~/Logging.ascx" TagName="Logging" TagPrefix="uc4" %>
-<%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="ajaxToolkit" %>
-<%@ Register Assembly="FredCK.FCKeditorV2" Namespace="FredCK.FCKeditorV2" TagPrefix="FCKeditorV2" %>
+<%@ Register Assembly="ClassicWeb" Namespace="AjaxControlToolkit" TagPrefix="ajaxToolkit" %>
+<%@ Register Assembly="ClassicWeb" Namespace="FredCK.FCKeditorV2" TagPrefix="FCKeditorV2" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="server">
   <uc1:ListHeader ID="ListHeader1" runat="server" />

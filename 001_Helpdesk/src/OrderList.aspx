@@ -1,10 +1,10 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="OrderList.aspx.cs" Inherits="OrderList" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="OrderList" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 
 <%@ Register Src="ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
 <%@ Register Src="ListColumns.ascx" TagName="ListColumns" TagPrefix="uc2" %>
 <%@ Register Src="ListFilter.ascx" TagName="ListFilter" TagPrefix="uc3" %>
 <%@ Register Namespace="MyGridView" TagPrefix="mgv" %>
-<%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="cc1" %>
+<%@ Register Assembly="ClassicWeb" Namespace="AjaxControlToolkit" TagPrefix="cc1" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">
 <uc1:ListHeader ID="ListHeader1" runat="server" />

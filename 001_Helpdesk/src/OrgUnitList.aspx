@@ -1,6 +1,6 @@
-<%@ Page Language="C#" AutoEventWireup="true" CodeFile="OrgUnitList.aspx.cs" Inherits="OrgUnitList" MasterPageFile="~/Navigation.master" Theme="Basic" enableEventValidation="false" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" AutoEventWireup="true" Inherits="OrgUnitList" MasterPageFile="~/Navigation.master" Theme="Basic" enableEventValidation="false" ViewStateEncryptionMode="Never" %>
 <%@ Register src="ListHeader.ascx" tagname="ListHeader" tagprefix="uc2" %>
-<%@ Register Assembly="System.Web.Extensions, Version=3.5.0.0, Culture=neutral, PublicKeyToken=31bf3856ad364e35" Namespace="System.Web.UI" TagPrefix="asp" %>
+<%@ Register Assembly="System.Web.Extensions, Version=4.0.0.0, Culture=neutral, PublicKeyToken=31bf3856ad364e35" Namespace="System.Web.UI" TagPrefix="asp" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">
       <uc2:ListHeader ID="ListHeader1" runat="server" />

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="Report.aspx.cs" Inherits="AddIns_Uninstall_Report" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="AddIns_Uninstall_Report" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" Runat="Server">
   <asp:Label ID="Label12" runat="server" 
     Text='<%$ Resources:Resource,Org unit %>' Width="50px"></asp:Label>&nbsp;&nbsp;&nbsp;

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="Report.aspx.cs" Inherits="AddIns_Updates_Report" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="AddIns_Updates_Report" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" Runat="Server">
   <br />
   <asp:ObjectDataSource ID="ObjectDataSource1" runat="server" SelectMethod="GetUpdatesReport"

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="ReportTickets.aspx.cs" Inherits="ReportTickets" Title="" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="ReportTickets" Title="" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 <%@ Register Src="~/ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="server">

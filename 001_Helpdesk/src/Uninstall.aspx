@@ -1,4 +1,4 @@
-<%@ Page Language="C#" AutoEventWireup="true" CodeFile="Uninstall.aspx.cs" EnableEventValidation="false" ViewStateEncryptionMode="Never" Theme="Basic" Inherits="AddIn_Uninstall" meta:resourcekey="PageResource1" %>
+<%@ Page Language="C#" AutoEventWireup="true" EnableEventValidation="false" ViewStateEncryptionMode="Never" Theme="Basic" Inherits="AddIn_Uninstall" meta:resourcekey="PageResource1" %>
 
 <!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
 

@@ -1,8 +1,8 @@
-<%@ Page Language="C#" AutoEventWireup="true" CodeFile="WebScan.aspx.cs" Inherits="AddIns_WebScan_WebScan" EnableEventValidation="false" Theme="Basic" %>
+<%@ Page Language="C#" AutoEventWireup="true" Inherits="AddIns_WebScan_WebScan" EnableEventValidation="false" Theme="Basic" %>
 
 <%@ Register Src="~/ListHeader.ascx" TagName="ListHeader" TagPrefix="Header"%>
 
-<%@ Register Assembly="FredCK.FCKeditorV2" Namespace="FredCK.FCKeditorV2" TagPrefix="FCKeditorV2" %> 
+<%@ Register Assembly="ClassicWeb" Namespace="FredCK.FCKeditorV2" TagPrefix="FCKeditorV2" %> 
 
 <!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
 <html xmlns="http://www.w3.org/1999/xhtml" >

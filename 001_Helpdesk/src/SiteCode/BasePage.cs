@@ -10,7 +10,7 @@ using System.Web.UI;
 // Base class of the site's pages: it gives a new session the default org unit and its settings, fills the session of a signed-in user (user, role, org unit,
 // name, home page) from TUser on the first request of a session, so that the pages can read
 // Session["RoleID"] and the others, and it sets the culture of the request from the user's language.
-public class BasePage : System.Web.UI.Page
+public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSessionState
 {
     protected override void InitializeCulture()
     {

@@ -67,6 +67,9 @@ port_open() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
 stop_pid "$run/nginx.pid"
 stop_pid "$run/fastcgi.pid"
 if [[ $stop == 1 ]]; then echo "stopped $site on port $port"; exit 0; fi
+for p in "$port" "$fcgi_port"; do
+  if port_open "$p"; then echo "port $p on 127.0.0.1 is taken by another program: choose another port" >&2; exit 1; fi
+done
 
 # ---- PostgreSQL
 as_postgres() { if [[ $(id -u) == 0 ]]; then su postgres -s /bin/sh -c "$*"; else sh -c "$*"; fi; }

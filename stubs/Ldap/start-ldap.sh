@@ -10,6 +10,7 @@
 # nothing is done. Each start loads the directory anew from helpdesk.ldif.
 # Bind as cn=admin,dc=helpdesk,dc=local / admin (LDAP_ROOT_PASSWORD) to read and write
 # everything; anonymous binds may search (passwords excepted); users bind with their own DN.
+# Needs the Debian packages slapd and ldap-utils.
 # Config, data, pid and log in LDAP_RUN (default $TMPDIR/helpdesk-ldap-<port>).
 set -euo pipefail
 
@@ -57,7 +58,8 @@ if running; then
 fi
 
 slapd_bin="$(command -v slapd || echo /usr/sbin/slapd)"
-[[ -x "$slapd_bin" ]] || { echo "ldap: slapd not found (Debian package slapd)" >&2; exit 1; }
+slapadd_bin="$(command -v slapadd || echo /usr/sbin/slapadd)"
+[[ -x "$slapd_bin" && -x "$slapadd_bin" ]] || { echo "ldap: slapd not found (Debian package slapd)" >&2; exit 1; }
 schema_dir=/etc/ldap/schema
 module_dir=/usr/lib/ldap
 
@@ -91,7 +93,7 @@ access to *
   by * read
 CONF
 
-slapadd -q -f "$run/slapd.conf" -l "$here/helpdesk.ldif" >"$run/slapadd.log" 2>&1 \
+"$slapadd_bin" -q -f "$run/slapd.conf" -l "$here/helpdesk.ldif" >"$run/slapadd.log" 2>&1 \
   || { cat "$run/slapadd.log" >&2; echo "ldap: loading helpdesk.ldif failed" >&2; exit 1; }
 
 "$slapd_bin" -f "$run/slapd.conf" -h "$url" >"$run/slapd.log" 2>&1 \

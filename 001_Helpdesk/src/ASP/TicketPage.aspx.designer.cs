@@ -62,9 +62,9 @@ namespace ASP {
         /// Auto-generated field.
         /// To modify move field declaration from designer file to code-behind file.
         /// </remarks>
-        global::listheader_ascx @__BuildControlListHeader1() {
-            global::listheader_ascx @__ctrl;
-            @__ctrl = new global::listheader_ascx();
+        global::ASP.listheader_ascx @__BuildControlListHeader1() {
+            global::ASP.listheader_ascx @__ctrl;
+            @__ctrl = new global::ASP.listheader_ascx();
             this.ListHeader1 = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             
@@ -1926,9 +1926,9 @@ namespace ASP {
         /// Auto-generated field.
         /// To modify move field declaration from designer file to code-behind file.
         /// </remarks>
-        global::caltevo_ascx @__BuildControlCalteVo1() {
-            global::caltevo_ascx @__ctrl;
-            @__ctrl = new global::caltevo_ascx();
+        global::ASP.caltevo_ascx @__BuildControlCalteVo1() {
+            global::ASP.caltevo_ascx @__ctrl;
+            @__ctrl = new global::ASP.caltevo_ascx();
             this.CalteVo1 = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             
@@ -1981,7 +1981,7 @@ namespace ASP {
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n  "));
             
             #line 90 "TicketPage.aspx"
-            global::caltevo_ascx @__parser1 = this.@__BuildControlCalteVo1();
+            global::ASP.caltevo_ascx @__parser1 = this.@__BuildControlCalteVo1();
             @__parser.AddParsedSubObject(@__parser1);
             
             #line 90 "TicketPage.aspx"
@@ -2353,9 +2353,9 @@ namespace ASP {
         /// Auto-generated field.
         /// To modify move field declaration from designer file to code-behind file.
         /// </remarks>
-        global::emails2_ascx @__BuildControlEmails2() {
-            global::emails2_ascx @__ctrl;
-            @__ctrl = new global::emails2_ascx();
+        global::ASP.emails2_ascx @__BuildControlEmails2() {
+            global::ASP.emails2_ascx @__ctrl;
+            @__ctrl = new global::ASP.emails2_ascx();
             this.Emails2 = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             
@@ -2382,7 +2382,7 @@ namespace ASP {
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n      "));
             
             #line 110 "TicketPage.aspx"
-            global::emails2_ascx @__parser1 = this.@__BuildControlEmails2();
+            global::ASP.emails2_ascx @__parser1 = this.@__BuildControlEmails2();
             @__parser.AddParsedSubObject(@__parser1);
             
             #line 112 "TicketPage.aspx"
@@ -2426,9 +2426,9 @@ namespace ASP {
         /// Auto-generated field.
         /// To modify move field declaration from designer file to code-behind file.
         /// </remarks>
-        global::jobs_ascx @__BuildControlJobs() {
-            global::jobs_ascx @__ctrl;
-            @__ctrl = new global::jobs_ascx();
+        global::ASP.jobs_ascx @__BuildControlJobs() {
+            global::ASP.jobs_ascx @__ctrl;
+            @__ctrl = new global::ASP.jobs_ascx();
             this.Jobs = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             
@@ -2455,7 +2455,7 @@ namespace ASP {
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n      "));
             
             #line 127 "TicketPage.aspx"
-            global::jobs_ascx @__parser1 = this.@__BuildControlJobs();
+            global::ASP.jobs_ascx @__parser1 = this.@__BuildControlJobs();
             @__parser.AddParsedSubObject(@__parser1);
             
             #line 128 "TicketPage.aspx"
@@ -2499,9 +2499,9 @@ namespace ASP {
         /// Auto-generated field.
         /// To modify move field declaration from designer file to code-behind file.
         /// </remarks>
-        global::comments_ascx @__BuildControlComments() {
-            global::comments_ascx @__ctrl;
-            @__ctrl = new global::comments_ascx();
+        global::ASP.comments_ascx @__BuildControlComments() {
+            global::ASP.comments_ascx @__ctrl;
+            @__ctrl = new global::ASP.comments_ascx();
             this.Comments = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             
@@ -2528,7 +2528,7 @@ namespace ASP {
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n      "));
             
             #line 137 "TicketPage.aspx"
-            global::comments_ascx @__parser1 = this.@__BuildControlComments();
+            global::ASP.comments_ascx @__parser1 = this.@__BuildControlComments();
             @__parser.AddParsedSubObject(@__parser1);
             
             #line 138 "TicketPage.aspx"
@@ -2645,9 +2645,9 @@ namespace ASP {
         /// Auto-generated field.
         /// To modify move field declaration from designer file to code-behind file.
         /// </remarks>
-        global::logging_ascx @__BuildControlLogging1() {
-            global::logging_ascx @__ctrl;
-            @__ctrl = new global::logging_ascx();
+        global::ASP.logging_ascx @__BuildControlLogging1() {
+            global::ASP.logging_ascx @__ctrl;
+            @__ctrl = new global::ASP.logging_ascx();
             this.Logging1 = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             
@@ -2674,7 +2674,7 @@ namespace ASP {
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n      "));
             
             #line 155 "TicketPage.aspx"
-            global::logging_ascx @__parser1 = this.@__BuildControlLogging1();
+            global::ASP.logging_ascx @__parser1 = this.@__BuildControlLogging1();
             @__parser.AddParsedSubObject(@__parser1);
             
             #line 156 "TicketPage.aspx"
@@ -2718,9 +2718,9 @@ namespace ASP {
         /// Auto-generated field.
         /// To modify move field declaration from designer file to code-behind file.
         /// </remarks>
-        global::confirmation_ascx @__BuildControlConfirmation1() {
-            global::confirmation_ascx @__ctrl;
-            @__ctrl = new global::confirmation_ascx();
+        global::ASP.confirmation_ascx @__BuildControlConfirmation1() {
+            global::ASP.confirmation_ascx @__ctrl;
+            @__ctrl = new global::ASP.confirmation_ascx();
             this.Confirmation1 = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             
@@ -2747,7 +2747,7 @@ namespace ASP {
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n      "));
             
             #line 164 "TicketPage.aspx"
-            global::confirmation_ascx @__parser1 = this.@__BuildControlConfirmation1();
+            global::ASP.confirmation_ascx @__parser1 = this.@__BuildControlConfirmation1();
             @__parser.AddParsedSubObject(@__parser1);
             
             #line 165 "TicketPage.aspx"
@@ -2791,9 +2791,9 @@ namespace ASP {
         /// Auto-generated field.
         /// To modify move field declaration from designer file to code-behind file.
         /// </remarks>
-        global::resolutiontime_ascx @__BuildControlResolutionTime1() {
-            global::resolutiontime_ascx @__ctrl;
-            @__ctrl = new global::resolutiontime_ascx();
+        global::ASP.resolutiontime_ascx @__BuildControlResolutionTime1() {
+            global::ASP.resolutiontime_ascx @__ctrl;
+            @__ctrl = new global::ASP.resolutiontime_ascx();
             this.ResolutionTime1 = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             
@@ -2820,7 +2820,7 @@ namespace ASP {
             @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n      "));
             
             #line 172 "TicketPage.aspx"
-            global::resolutiontime_ascx @__parser1 = this.@__BuildControlResolutionTime1();
+            global::ASP.resolutiontime_ascx @__parser1 = this.@__BuildControlResolutionTime1();
             @__parser.AddParsedSubObject(@__parser1);
             
             #line 173 "TicketPage.aspx"
@@ -3837,7 +3837,7 @@ namespace ASP {
         private void @__BuildControlContent1(System.Web.UI.Control @__ctrl) {
             
             #line 3 "TicketPage.aspx"
-            global::listheader_ascx @__parser1 = this.@__BuildControlListHeader1();
+            global::ASP.listheader_ascx @__parser1 = this.@__BuildControlListHeader1();
             global::System.Web.UI.IParserAccessor @__parser;
             @__parser = ((global::System.Web.UI.IParserAccessor)(@__ctrl));
             @__parser.AddParsedSubObject(@__parser1);

@@ -3,7 +3,7 @@
 <%@ Register Src="ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
 <%@ Register Src="ListColumns.ascx" TagName="ListColumns" TagPrefix="uc2" %>
 <%@ Register Src="ListFilter.ascx" TagName="ListFilter" TagPrefix="uc3" %>
-<%@ Register Namespace="MyGridView" TagPrefix="mgv" %>
+<%@ Register Assembly="ClassicWeb" Namespace="MyGridView" TagPrefix="mgv" %>
 <%@ Register Assembly="ClassicWeb" Namespace="AjaxControlToolkit" TagPrefix="cc1" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">

@@ -21,19 +21,19 @@
         <ItemTemplate><asp:ImageButton ID="Button_Edit" runat="server" ImageUrl="images/edit.gif" ToolTip="<%$ Resources:Resource, Update %>" AlternateText="<%$ Resources:Resource, Update %>" PostBackUrl='<%# "SlaPage.aspx?ID=" + Eval("SLA_ID") %>' /></ItemTemplate>
       </asp:TemplateField>
       <asp:TemplateField SortExpression="SLA_NAME" HeaderText="<%$ Resources:Resource, Name %>">
-        <ItemTemplate><%#: Eval("SLA_NAME") %></ItemTemplate>
+        <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(Eval("SLA_NAME"))) %></ItemTemplate>
       </asp:TemplateField>
       <asp:TemplateField SortExpression="SLA_DESCRIPTION" HeaderText="<%$ Resources:Resource, Description %>">
-        <ItemTemplate><%#: Eval("SLA_DESCRIPTION") %></ItemTemplate>
+        <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(Eval("SLA_DESCRIPTION"))) %></ItemTemplate>
       </asp:TemplateField>
       <asp:TemplateField SortExpression="ITEMTYPE_NAME" HeaderText="<%$ Resources:Resource, Type %>">
-        <ItemTemplate><%#: Eval("ITEMTYPE_NAME") %></ItemTemplate>
+        <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(Eval("ITEMTYPE_NAME"))) %></ItemTemplate>
       </asp:TemplateField>
       <asp:TemplateField SortExpression="ITEMCATEGORY_NAME" HeaderText="<%$ Resources:Resource, Category %>">
-        <ItemTemplate><%#: Eval("ITEMCATEGORY_NAME") %></ItemTemplate>
+        <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(Eval("ITEMCATEGORY_NAME"))) %></ItemTemplate>
       </asp:TemplateField>
       <asp:TemplateField SortExpression="SLA_RESOLUTIONTIME" HeaderText="<%$ Resources:Resource, Response time %>">
-        <ItemTemplate><%#: Eval("SLA_RESOLUTIONTIME") %></ItemTemplate>
+        <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(Eval("SLA_RESOLUTIONTIME"))) %></ItemTemplate>
       </asp:TemplateField>
       <asp:TemplateField SortExpression="SLA_DATESTART" HeaderText="<%$ Resources:Resource, DateStart %>">
         <ItemTemplate><%# Eval("SLA_DATESTART", Convert.ToString(Session["DateFormat"])) %></ItemTemplate>
@@ -42,7 +42,7 @@
         <ItemTemplate><%# Eval("SLA_DATEEND", Convert.ToString(Session["DateFormat"])) %></ItemTemplate>
       </asp:TemplateField>
       <asp:TemplateField SortExpression="SLA_ORGUNIT_ID" HeaderText="<%$ Resources:Resource, OrgUnit %>">
-        <ItemTemplate><%#: GLOBAL.GetOrgUnitNameByID(Convert.ToInt32(Eval("SLA_ORGUNIT_ID"))) %></ItemTemplate>
+        <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(GLOBAL.GetOrgUnitNameByID(Convert.ToInt32(Eval("SLA_ORGUNIT_ID"))))) %></ItemTemplate>
       </asp:TemplateField>
       <asp:TemplateField HeaderText="<%$ Resources:Resource, Select %>">
         <ItemTemplate><asp:CheckBox ID="chkSelect" runat="server" ToolTip="<%$ Resources:Resource, Select %>" /></ItemTemplate>

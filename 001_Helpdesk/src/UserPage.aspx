@@ -56,7 +56,7 @@
               <asp:GridView ID="GridViewCustomers" runat="server" AllowSorting="True" AllowPaging="True" DataSourceID="ObjectDataSourceCustomers" DataKeyNames="CUSTOMER_ID" ShowFooter="True" AutoGenerateColumns="False" OnRowDataBound="GridViewCustomers_RowDataBound">
                 <Columns>
                   <asp:TemplateField HeaderText="<%$ Resources:Resource, Name %>" SortExpression="CUSTOMER_NAME">
-                    <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "CUSTOMER_NAME") %></ItemTemplate>
+                    <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "CUSTOMER_NAME"))) %></ItemTemplate>
                   </asp:TemplateField>
                   <asp:TemplateField HeaderText="<%$ Resources:Resource, Select %>">
                     <ItemTemplate><asp:CheckBox ID="chkSelect" runat="server" ToolTip="<%$ Resources:Resource, Select %>" /></ItemTemplate>
@@ -133,19 +133,19 @@
             <asp:GridView ID="GridView_UserDepartments" runat="server" PageSize="15" AutoGenerateColumns="False" DataKeyNames="DEPARTMENT_ID" ShowFooter="True" DataSourceID="ObjectDataSourceUserDepartments" AllowPaging="True" AllowSorting="True" OnRowDataBound="GridView_UserDepartments_RowDataBound">
               <Columns>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Name %>" SortExpression="DEPARTMENT_NAME">
-                  <ItemTemplate><a id="PageLink" runat="server" href='<%# "DepartmentPage.aspx?ID=" + DataBinder.Eval(Container.DataItem, "DEPARTMENT_ID") %>'><%#: DataBinder.Eval(Container.DataItem, "DEPARTMENT_NAME") %></a></ItemTemplate>
+                  <ItemTemplate><a id="PageLink" runat="server" href='<%# "DepartmentPage.aspx?ID=" + DataBinder.Eval(Container.DataItem, "DEPARTMENT_ID") %>'><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "DEPARTMENT_NAME"))) %></a></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Description %>" SortExpression="DEPARTMENT_DESCRIPTION">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "DEPARTMENT_DESCRIPTION") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "DEPARTMENT_DESCRIPTION"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Leader %>">
                   <ItemTemplate><%# GLOBAL.GetDepartmentLeaders(Convert.ToInt32(DataBinder.Eval(Container.DataItem, "DEPARTMENT_ID")), Convert.ToInt32(DataBinder.Eval(Container.DataItem, "LEADERSCOUNT"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Users %>" SortExpression="USERS">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "USERS") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "USERS"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, OrgUnit %>" SortExpression="ORGUNIT_NAME">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "ORGUNIT_NAME") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "ORGUNIT_NAME"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Select %>">
                   <ItemTemplate><asp:CheckBox ID="chkSelect" runat="server" ToolTip="<%$ Resources:Resource, Select %>" /></ItemTemplate>
@@ -171,19 +171,19 @@
             <asp:GridView ID="GridView_UserDepartments2" runat="server" PageSize="15" AutoGenerateColumns="False" DataKeyNames="DEPARTMENT_ID" ShowFooter="True" DataSourceID="ObjectDataSourceDepartments2" AllowPaging="True" AllowSorting="True" OnRowDataBound="GridView_UserDepartments2_RowDataBound">
               <Columns>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Name %>" SortExpression="DEPARTMENT_NAME">
-                  <ItemTemplate><a id="PageLink" runat="server" href='<%# "DepartmentPage.aspx?ID=" + DataBinder.Eval(Container.DataItem, "DEPARTMENT_ID") %>'><%#: DataBinder.Eval(Container.DataItem, "DEPARTMENT_NAME") %></a></ItemTemplate>
+                  <ItemTemplate><a id="PageLink" runat="server" href='<%# "DepartmentPage.aspx?ID=" + DataBinder.Eval(Container.DataItem, "DEPARTMENT_ID") %>'><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "DEPARTMENT_NAME"))) %></a></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Description %>" SortExpression="DEPARTMENT_DESCRIPTION">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "DEPARTMENT_DESCRIPTION") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "DEPARTMENT_DESCRIPTION"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Leader %>">
                   <ItemTemplate><%# GLOBAL.GetDepartmentLeaders(Convert.ToInt32(DataBinder.Eval(Container.DataItem, "DEPARTMENT_ID")), Convert.ToInt32(DataBinder.Eval(Container.DataItem, "LEADERSCOUNT"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Users %>" SortExpression="USERS">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "USERS") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "USERS"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, OrgUnit %>" SortExpression="ORGUNIT_NAME">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "ORGUNIT_NAME") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "ORGUNIT_NAME"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Select %>">
                   <ItemTemplate><asp:CheckBox ID="chkSelect" runat="server" ToolTip="<%$ Resources:Resource, Select %>" /></ItemTemplate>
@@ -216,13 +216,13 @@
             <asp:GridView ID="GridView_UserTeams" runat="server" PageSize="15" AutoGenerateColumns="False" DataKeyNames="TEAM_ID" ShowFooter="True" DataSourceID="ObjectDataSource3" AllowPaging="True" AllowSorting="True" OnRowDataBound="GridView_UserTeams_RowDataBound">
               <Columns>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Name %>" SortExpression="TEAM_NAME">
-                  <ItemTemplate><a id="PageLink" runat="server" href='<%# "TeamPage.aspx?ID=" + DataBinder.Eval(Container.DataItem, "TEAM_ID") %>'><%#: DataBinder.Eval(Container.DataItem, "TEAM_NAME") %></a></ItemTemplate>
+                  <ItemTemplate><a id="PageLink" runat="server" href='<%# "TeamPage.aspx?ID=" + DataBinder.Eval(Container.DataItem, "TEAM_ID") %>'><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "TEAM_NAME"))) %></a></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Description %>" SortExpression="TEAM_DESCRIPTION">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "TEAM_DESCRIPTION") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "TEAM_DESCRIPTION"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, OrgUnit %>" SortExpression="ORGUNIT_NAME">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "ORGUNIT_NAME") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "ORGUNIT_NAME"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Select %>">
                   <ItemTemplate><asp:CheckBox ID="chkSelect" runat="server" ToolTip="<%$ Resources:Resource, Select %>" /></ItemTemplate>
@@ -248,13 +248,13 @@
             <asp:GridView ID="GridView_UserTeams2" runat="server" PageSize="15" AutoGenerateColumns="False" DataKeyNames="TEAM_ID" ShowFooter="True" DataSourceID="ObjectDataSource4" AllowPaging="True" AllowSorting="True" OnRowDataBound="GridView_UserTeams2_RowDataBound">
               <Columns>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Name %>" SortExpression="TEAM_NAME">
-                  <ItemTemplate><a id="PageLink" runat="server" href='<%# "TeamPage.aspx?ID=" + DataBinder.Eval(Container.DataItem, "TEAM_ID") %>'><%#: DataBinder.Eval(Container.DataItem, "TEAM_NAME") %></a></ItemTemplate>
+                  <ItemTemplate><a id="PageLink" runat="server" href='<%# "TeamPage.aspx?ID=" + DataBinder.Eval(Container.DataItem, "TEAM_ID") %>'><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "TEAM_NAME"))) %></a></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Description %>" SortExpression="TEAM_DESCRIPTION">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "TEAM_DESCRIPTION") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "TEAM_DESCRIPTION"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, OrgUnit %>" SortExpression="ORGUNIT_NAME">
-                  <ItemTemplate><%#: DataBinder.Eval(Container.DataItem, "ORGUNIT_NAME") %></ItemTemplate>
+                  <ItemTemplate><%# HttpUtility.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "ORGUNIT_NAME"))) %></ItemTemplate>
                 </asp:TemplateField>
                 <asp:TemplateField HeaderText="<%$ Resources:Resource, Select %>">
                   <ItemTemplate><asp:CheckBox ID="chkSelect" runat="server" ToolTip="<%$ Resources:Resource, Select %>" /></ItemTemplate>

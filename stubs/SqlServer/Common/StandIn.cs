@@ -7,6 +7,7 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.Common;
 using System.Globalization;
+using System.IO;
 using Npgsql;
 using NpgsqlTypes;
 
@@ -88,6 +89,32 @@ namespace SqlServerStandIn
             translated = PgConnectionString.Translate(connectionString);
             pg = new NpgsqlConnection(translated);
             pg.Open();
+            uint oid;
+            try { oid = DatabaseOid(pg); }
+            catch (Exception e) when (e is NpgsqlException || e is IOException)
+            {
+                // a pooled connection that the server ended (restarted, or the database dropped and made anew)
+                pg.Dispose();
+                NpgsqlConnection.ClearPool(new NpgsqlConnection(translated));
+                pg = new NpgsqlConnection(translated);
+                pg.Open();
+                oid = DatabaseOid(pg);
+            }
+            lock (databases)
+            {
+                // a database made anew has new type ids (citext, domains): Npgsql must load them again
+                uint known;
+                if (databases.TryGetValue(translated, out known) && known != oid) pg.ReloadTypes();
+                databases[translated] = oid;
+            }
+        }
+
+        static readonly Dictionary<string, uint> databases = new Dictionary<string, uint>();
+
+        static uint DatabaseOid(NpgsqlConnection c)
+        {
+            using (NpgsqlCommand cmd = new NpgsqlCommand("select oid from pg_database where datname = current_database()", c))
+                return (uint)cmd.ExecuteScalar();
         }
 
         public override void Close()

@@ -78,7 +78,8 @@ Public Module Ambiente
     End Function
 
     ''' <summary>
-    ''' Runs acao and answers each message box it shows with the next of botoes ("OK", "Yes", "No");
+    ''' Runs acao and answers each message box it shows with the next of botoes ("OK", "Yes", "No"),
+    ''' and each file dialog with the next of botoes as the file name;
     ''' returns the message texts in the order shown.
     ''' </summary>
     Public Function ComDialogos(ByVal acao As Action, ParamArray botoes As String()) As List(Of String)
@@ -88,6 +89,15 @@ Public Module Ambiente
         AddHandler relogio.Tick,
             Sub(s, e)
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If f.Visible AndAlso f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" AndAlso proximo < botoes.Length Then
+                        ' A file dialog: the answer is the file name, typed in and confirmed.
+                        textos.Add(f.Text)
+                        Dim nome As ComboBox = Todos(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                        nome.Text = botoes(proximo)
+                        proximo += 1
+                        Todos(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open").PerformClick()
+                        Continue For
+                    End If
                     If Not f.GetType().Name.Contains("MessageBox") OrElse Not f.Visible Then Continue For
                     Dim campo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))

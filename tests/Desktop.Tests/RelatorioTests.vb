@@ -36,6 +36,14 @@ Public Class RelatorioTests
         Assert.False(rel.btProxima.Enabled)
         Assert.NotNull(ImagemDaPagina(rel))
         If Environment.GetEnvironmentVariable("DESKTOP_TESTS_PAGE") <> "" Then ImagemDaPagina(rel).Save(Environment.GetEnvironmentVariable("DESKTOP_TESTS_PAGE"))
+
+        Dim pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+        Dim xls As String = IO.Path.ChangeExtension(pdf, ".xls")
+        Assert.Equal(New String() {"Save As", "Exportação concluída!"}, Ambiente.ComDialogos(Sub() rel.btExportarPdf.PerformClick(), pdf, "OK").ToArray())
+        Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(pdf), 0, 4))
+        Assert.Equal(New String() {"Save As", "Exportação concluída!"}, Ambiente.ComDialogos(Sub() rel.btExportarXls.PerformClick(), xls, "OK").ToArray())
+        Dim planilha As New NPOI.HSSF.UserModel.HSSFWorkbook(IO.File.OpenRead(xls))
+        Assert.Equal(descricao, planilha.GetSheetAt(0).GetRow(1).GetCell(7).StringCellValue)
         rel.Close()
         frm.Close()
     End Sub

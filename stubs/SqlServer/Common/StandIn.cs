@@ -8,6 +8,7 @@ using System.Data;
 using System.Data.Common;
 using System.Globalization;
 using System.IO;
+using System.Text;
 using Npgsql;
 using NpgsqlTypes;
 
@@ -439,9 +440,25 @@ namespace SqlServerStandIn
             return connection.ForCommand(transaction != null);
         }
 
+        /// <summary>A statement PostgreSQL refused goes to the host's error log with the T-SQL it came from.</summary>
+        void Report(PostgresException e, TSqlBatch batch)
+        {
+            StringBuilder sb = new StringBuilder();
+            sb.Append("SQL stand-in: ").Append(e.SqlState).Append(": ").Append(e.MessageText).Append('\n');
+            sb.Append("  T-SQL: ").Append(commandText).Append('\n');
+            foreach (TSqlStep step in batch.Steps) sb.Append("  PostgreSQL: ").Append(step.Sql ?? "IF " + step.ExistsSql).Append('\n');
+            Console.Error.Write(sb.ToString());
+        }
+
         public override int ExecuteNonQuery()
         {
             TSqlBatch batch = Batch();
+            try { return ExecuteNonQuery(batch); }
+            catch (PostgresException e) { Report(e, batch); throw; }
+        }
+
+        int ExecuteNonQuery(TSqlBatch batch)
+        {
             NpgsqlConnection pg = Pg();
             if (batch.IsPlain)
             {
@@ -468,6 +485,12 @@ namespace SqlServerStandIn
         protected override DbDataReader ExecuteDbDataReader(CommandBehavior behavior)
         {
             TSqlBatch batch = Batch();
+            try { return ExecuteReader(batch, behavior); }
+            catch (PostgresException e) { Report(e, batch); throw; }
+        }
+
+        DbDataReader ExecuteReader(TSqlBatch batch, CommandBehavior behavior)
+        {
             NpgsqlConnection pg = Pg();
             DbDataReader inner;
             if (batch.IsPlain)

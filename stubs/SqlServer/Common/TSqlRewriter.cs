@@ -162,8 +162,17 @@ namespace SqlServerStandIn
                 }
                 else if (char.IsDigit(c) || (c == '.' && i + 1 < s.Length && char.IsDigit(s[i + 1])))
                 {
-                    while (i < s.Length && (char.IsLetterOrDigit(s[i]) || s[i] == '.')) i++;
+                    if (c == '0' && i + 1 < s.Length && (s[i + 1] == 'x' || s[i + 1] == 'X'))
+                        for (i += 2; i < s.Length && Uri.IsHexDigit(s[i]); i++) { }
+                    else
+                    {
+                        while (i < s.Length && (char.IsDigit(s[i]) || s[i] == '.')) i++;
+                        if (i + 1 < s.Length && (s[i] == 'e' || s[i] == 'E') && (char.IsDigit(s[i + 1]) || s[i + 1] == '-' || s[i + 1] == '+'))
+                            for (i += 2; i < s.Length && char.IsDigit(s[i]); i++) { }
+                    }
                     list.Add(new Tok(K.Num, s.Substring(start, i - start)));
+                    // T-SQL reads "= 2order by" as "= 2 order by"
+                    if (i < s.Length && (char.IsLetter(s[i]) || s[i] == '_')) list.Add(new Tok(K.Space, " "));
                 }
                 else if (char.IsLetter(c) || c == '_' || c == '@' || c == '#')
                 {
@@ -277,6 +286,11 @@ namespace SqlServerStandIn
                     o.Add(new Tok(K.Quoted, simple && !alias ? "\"" + inner.ToLowerInvariant() + "\"" : x.Text));
                     continue;
                 }
+                if (x.Kind == K.Num && x.Text.StartsWith("0x", StringComparison.OrdinalIgnoreCase))
+                {
+                    o.Add(new Tok(K.Str, "'\\x" + x.Text.Substring(2) + "'::bytea"));
+                    continue;
+                }
                 if (x.Kind != K.Word) { o.Add(x); continue; }
 
                 string w = x.Text;
@@ -361,12 +375,14 @@ namespace SqlServerStandIn
                     {
                         // IF <condition>: evaluated by PostgreSQL
                         int e = pos;
-                        int depth = 0;
+                        int depth = 0, cases = 0;
                         while (e < t.Count)
                         {
                             if (t[e].IsSym("(")) depth++;
                             else if (t[e].IsSym(")")) depth--;
-                            else if (depth == 0 && t[e].Kind == K.Word && starters.Contains(t[e].Text)) break;
+                            else if (depth == 0 && t[e].Is("case")) cases++;
+                            else if (depth == 0 && cases > 0 && t[e].Is("end")) cases--;
+                            else if (depth == 0 && cases == 0 && t[e].Kind == K.Word && starters.Contains(t[e].Text)) break;
                             e++;
                         }
                         step.ExistsSql = "select 1 where " + Finish(t.GetRange(pos, e - pos));
@@ -489,6 +505,7 @@ namespace SqlServerStandIn
                 if (x.Kind != K.Word) continue;
                 if (x.Is("case")) { cases++; continue; }
                 if (x.Is("end") && cases > 0) { cases--; continue; }
+                if (x.Is("else") && cases > 0) continue;
                 if (x.Is("values")) sawValues = true;
                 if (!starters.Contains(x.Text)) continue;
                 int p = PrevSig(t, i - 1);

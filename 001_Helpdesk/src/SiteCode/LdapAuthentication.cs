@@ -32,8 +32,11 @@ namespace FormsAuth
                     return false;
                 }
                 DirectoryEntry entry = new DirectoryEntry(_path, sDN, pwd, AuthenticationTypes.None);
-                // reading the entry binds with the user's name and password
-                object o = entry.NativeObject;
+                // a search through the entry binds with the user's name and password
+                DirectorySearcher search = new DirectorySearcher(entry);
+                search.Filter = "(objectClass=*)";
+                search.SearchScope = SearchScope.Base;
+                search.FindOne();
                 return true;
             }
             catch (Exception ex)

@@ -78,37 +78,45 @@ Public Module Ambiente
     End Function
 
     ''' <summary>
-    ''' Runs acao and answers each message box it shows with the next of botoes ("OK", "Yes", "No"),
-    ''' and each file dialog with the next of botoes as the file name;
-    ''' returns the message texts in the order shown.
+    ''' Runs acao and answers what it shows, in order, with respostas: a message box with a button
+    ''' text ("OK", "Yes", "No"), a file dialog with a file name, any other window opened meanwhile
+    ''' with an Action(Of Form) that works it. Returns the texts of the message boxes and dialogs.
     ''' </summary>
-    Public Function ComDialogos(ByVal acao As Action, ParamArray botoes As String()) As List(Of String)
+    Public Function ComDialogos(ByVal acao As Action, ParamArray respostas As Object()) As List(Of String)
         Dim textos As New List(Of String)
         Dim proximo As Integer = 0
+        Dim antes As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim tratadas As New HashSet(Of Form)
         Dim relogio As New Timer With {.Interval = 150}
         AddHandler relogio.Tick,
             Sub(s, e)
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If f.Visible AndAlso f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" AndAlso proximo < botoes.Length Then
+                    If Not f.Visible OrElse antes.Contains(f) OrElse tratadas.Contains(f) Then Continue For
+                    Dim resposta As Object = If(proximo < respostas.Length, respostas(proximo), Nothing)
+                    If f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" Then
+                        If resposta Is Nothing Then Continue For
                         ' A file dialog: the answer is the file name, typed in and confirmed.
-                        textos.Add(f.Text)
-                        Dim nome As ComboBox = Todos(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                        nome.Text = botoes(proximo)
+                        tratadas.Add(f)
                         proximo += 1
+                        textos.Add(f.Text)
+                        Dim nome As ComboBox = Todos(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                        nome.Text = CStr(resposta)
                         Todos(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open").PerformClick()
-                        Continue For
+                    ElseIf f.GetType().Name.Contains("MessageBox") Then
+                        tratadas.Add(f)
+                        proximo += 1
+                        Dim campo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                        textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
+                        Dim desejado As String = If(TypeOf resposta Is String, CStr(resposta), "OK")
+                        Dim botao As Button = Todos(f).OfType(Of Button)().FirstOrDefault(Function(b) String.Equals(b.Text.Replace("&", ""), desejado, StringComparison.OrdinalIgnoreCase))
+                        If botao Is Nothing Then botao = Todos(f).OfType(Of Button)().FirstOrDefault()
+                        If botao IsNot Nothing Then botao.PerformClick() Else f.Close()
+                    ElseIf TypeOf resposta Is Action(Of Form) Then
+                        tratadas.Add(f)
+                        proximo += 1
+                        textos.Add(f.Text)
+                        DirectCast(resposta, Action(Of Form))(f)
                     End If
-                    If Not f.GetType().Name.Contains("MessageBox") OrElse Not f.Visible Then Continue For
-                    Dim campo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                    textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
-                    Dim desejado As String = If(proximo < botoes.Length, botoes(proximo), "OK")
-                    proximo += 1
-                    Dim botao As Button = Nothing
-                    For Each b As Button In Todos(f).OfType(Of Button)()
-                        If String.Equals(b.Text.Replace("&", ""), desejado, StringComparison.OrdinalIgnoreCase) Then botao = b
-                    Next
-                    If botao Is Nothing Then botao = Todos(f).OfType(Of Button)().FirstOrDefault()
-                    If botao IsNot Nothing Then botao.PerformClick() Else f.Close()
                 Next
             End Sub
         relogio.Start()
@@ -121,6 +129,11 @@ Public Module Ambiente
         End Try
         Return textos
     End Function
+
+    ''' <summary>Raises a control's LostFocus, as leaving the field does.</summary>
+    Public Sub SairDoCampo(ByVal campo As Control)
+        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(campo, New Object() {EventArgs.Empty})
+    End Sub
 
     Private Function Todos(ByVal c As Control) As List(Of Control)
         Dim lista As New List(Of Control)

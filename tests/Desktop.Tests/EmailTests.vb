@@ -1,0 +1,65 @@
+Imports HelpDesk
+
+''' <summary>Mail goes to the SMTP sink stand-in (stubs/SmtpSink) on 127.0.0.1:587, where the program sends it.</summary>
+Public Class EmailTests
+    Implements IDisposable
+
+    Private ReadOnly pasta As String = IO.Path.Combine(IO.Path.GetTempPath(), "desktop-mail-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly sink As Process
+
+    Public Sub New()
+        Ambiente.Entrar()
+        Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(My.Application.Info.DirectoryPath, "..", "..", "..", "..", "stubs", "SmtpSink", "bin", "SmtpSink", "SmtpSink.exe"))
+        Assert.True(IO.File.Exists(exe), "SMTP sink not built: " & exe)
+        sink = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 587 """ & pasta & """") With {.UseShellExecute = False})
+        ' Wait until the sink listens.
+        For i As Integer = 1 To 50
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", 587)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not sink.HasExited Then sink.Kill()
+        sink.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Abertura_de_chamado_envia_o_protocolo_ao_solicitante_com_as_copias_escolhidas()
+        Dim copia As String = Guid.NewGuid().ToString("N").Substring(0, 8) & "@cliente.example"
+        Dim frm As New frmAberturaChamado
+        frm.Show()
+        frm.LocalizarCliente(1)
+        frm.cmbSolicitante.SelectedIndex = frm.cmbSolicitante.FindString("00001")
+        frm.cmbSistema.SelectedIndex = 0
+        frm.txtDescricao.Text = Ambiente.Unico("Com copia")
+
+        Dim escolherCopias As Action(Of Form) =
+            Sub(f)
+                Dim sel As frmSelecionarEmail = DirectCast(f, frmSelecionarEmail)
+                Assert.Equal("joao@cliente.example", sel.txtEmailPara.Text)
+                sel.txtNomeSol.Text = "Copia"
+                sel.txtEmail.Text = copia
+                sel.btAdd.PerformClick()
+                sel.btEnviar.PerformClick()
+            End Sub
+        Dim mensagens = Ambiente.ComDialogos(Sub() frm.btSalvar.PerformClick(), "Yes", escolherCopias)
+        Assert.Equal(2, mensagens.Count)
+        Assert.Equal("Email enviado com sucesso.", frm.lblStatusEmail.Text)
+
+        ' The new contact is stored for the client, in upper case.
+        Assert.Equal("COPIA", Ambiente.Valor("SELECT nome FROM solicitante WHERE email = @p0 AND id_cliente = 1", copia))
+        Dim eml As String = IO.File.ReadAllText(IO.Directory.GetFiles(pasta, "*.eml").Single())
+        Assert.Contains("To: joao@cliente.example", eml)
+        Assert.Contains("Cc: " & copia, eml)
+        Assert.Contains("Protocolo", eml)
+        Assert.Contains(frm.txtProtocolo.Text, eml)
+        frm.Close()
+    End Sub
+
+End Class

@@ -175,7 +175,7 @@ namespace CnWeb.Tests
                 if (started) return;
                 Run("stubs/WeChatWork/start.sh", "");
                 Run("stubs/DingTalk/start.sh", "");
-                Run("stubs/Ldap/start-ldap.sh", "");
+                Run("stubs/Ldap/start-ldap.sh", "3389");   // the port app_data/ad.xml names
                 started = true;
             }
         }

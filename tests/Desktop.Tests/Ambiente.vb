@@ -20,6 +20,10 @@ Public Module Ambiente
         If conectado Then Exit Sub
         ' A message box nobody answers would hold the run: after ten minutes it ends with an error.
         vigia = New System.Threading.Timer(Sub(s) Environment.FailFast("Desktop.Tests: run took over 10 minutes"), Nothing, 600000, System.Threading.Timeout.Infinite)
+        ' Files the program writes by a relative name (frmBugReport's capture) land in a scratch folder.
+        Dim pasta As String = IO.Path.Combine(IO.Path.GetTempPath(), "desktop-tests")
+        IO.Directory.CreateDirectory(pasta)
+        Environment.CurrentDirectory = pasta
         Dim login As New frmLogin
         Assert.True(login.ConectarServidor(), "MariaDB is not reachable on 127.0.0.1:3306 (tests/Desktop.Tests/setup.sh starts it)")
         Assert.Equal("", login.EfetuarLogin(Empresa, "admin", "admin"))

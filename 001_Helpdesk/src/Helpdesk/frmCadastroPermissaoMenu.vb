@@ -304,7 +304,7 @@ Public Class frmCadastroPermissaoMenu
 
     Private Sub frmCadastroPermissaoMenu_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The explorer theme gives the tree the Windows Explorer look.
-        SetWindowTheme(tvPermissoes.Handle, "explorer", Nothing)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetWindowTheme(tvPermissoes.Handle, "explorer", Nothing)
     End Sub
 
     Private Sub txtCodigo_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCodigo.LostFocus

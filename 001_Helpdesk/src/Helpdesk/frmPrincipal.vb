@@ -26,7 +26,8 @@ Public Class frmPrincipal
     Public Sub AplicarPermissoes()
         Dim rs As New ADODB.Recordset
 
-        For Each item As ToolStripItem In TodosOsItens(MenuStrip1.Items)
+        Dim itens As List(Of ToolStripItem) = TodosOsItens(MenuStrip1.Items)
+        For Each item As ToolStripItem In itens
             item.Available = True
         Next
         If usuario.tipoAcesso = "A" Then Exit Sub
@@ -34,8 +35,8 @@ Public Class frmPrincipal
         If Consultar("SELECT `id_permissao`, `name`, `habilitado` FROM `wellatia674_nss`.`permissao_menu_det` ", rs) Then
             Do While Not rs.EOF
                 If Not IsDBNull(rs.Fields("id_permissao").Value) AndAlso rs.Fields("id_permissao").Value = usuario.perfil_menus Then
-                    For Each item As ToolStripItem In MenuStrip1.Items.Find(rs.Fields("name").Value.ToString, True)
-                        item.Available = (rs.Fields("habilitado").Value <> 0)
+                    For Each item As ToolStripItem In itens
+                        If item.Name = rs.Fields("name").Value.ToString Then item.Available = (rs.Fields("habilitado").Value <> 0)
                     Next
                 End If
                 rs.MoveNext()

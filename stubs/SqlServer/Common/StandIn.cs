@@ -62,8 +62,8 @@ namespace SqlServerStandIn
         NpgsqlConnection pg;
         string translated;
         readonly List<NpgsqlConnection> extra = new List<NpgsqlConnection>();
-        internal StandInDataReader ActiveReader;
-        internal NpgsqlConnection ForCommandMain { get { return pg; } }
+        // the PostgreSQL connections that an open reader holds
+        readonly Dictionary<NpgsqlConnection, StandInDataReader> busy = new Dictionary<NpgsqlConnection, StandInDataReader>();
 
         protected StandInConnection() { }
         protected StandInConnection(string connectionString) { ConnectionString = connectionString; }
@@ -120,9 +120,11 @@ namespace SqlServerStandIn
 
         public override void Close()
         {
+            List<StandInDataReader> readers = new List<StandInDataReader>(busy.Values);
+            busy.Clear();
+            foreach (StandInDataReader r in readers) r.CloseInner();
             foreach (NpgsqlConnection c in extra) c.Dispose();
             extra.Clear();
-            if (ActiveReader != null) { StandInDataReader r = ActiveReader; ActiveReader = null; r.CloseInner(); }
             if (pg != null) { pg.Dispose(); pg = null; }
         }
 
@@ -140,16 +142,25 @@ namespace SqlServerStandIn
         protected abstract DbTransaction WrapTransaction(NpgsqlTransaction transaction);
 
         /// <summary>The PostgreSQL connection a command runs on: while a reader is still open on this
-        /// connection, a second one (as the OLE DB provider does).</summary>
+        /// connection, another one (as the OLE DB provider does), the same one for the commands that follow.</summary>
         internal NpgsqlConnection ForCommand(bool inTransaction)
         {
             if (State != ConnectionState.Open)
                 throw new InvalidOperationException("ExecuteReader requires an open and available Connection. The connection's current state is closed.");
-            if (inTransaction || ActiveReader == null) return pg;
+            if (inTransaction || !busy.ContainsKey(pg)) return pg;
+            foreach (NpgsqlConnection free in extra) if (!busy.ContainsKey(free)) return free;
             NpgsqlConnection c = new NpgsqlConnection(translated);
             c.Open();
             extra.Add(c);
             return c;
+        }
+
+        internal void Hold(NpgsqlConnection c, StandInDataReader reader) { busy[c] = reader; }
+
+        internal void Release(StandInDataReader reader)
+        {
+            foreach (KeyValuePair<NpgsqlConnection, StandInDataReader> b in new List<KeyValuePair<NpgsqlConnection, StandInDataReader>>(busy))
+                if (ReferenceEquals(b.Value, reader)) busy.Remove(b.Key);
         }
 
         protected override void Dispose(bool disposing)
@@ -509,7 +520,7 @@ namespace SqlServerStandIn
                 inner = tables.Length > 0 ? (DbDataReader)new DataTableReader(tables) : new DataTableReader(new DataTable());
             }
             StandInDataReader reader = WrapReader(inner, batch, connection, behavior);
-            if (pg != null && ReferenceEquals(pg, connection.ForCommandMain)) connection.ActiveReader = reader;
+            if (batch.IsPlain) connection.Hold(pg, reader);
             return reader;
         }
 
@@ -589,7 +600,7 @@ namespace SqlServerStandIn
             CloseInner();
             if (connection != null)
             {
-                if (ReferenceEquals(connection.ActiveReader, this)) connection.ActiveReader = null;
+                connection.Release(this);
                 if ((behavior & CommandBehavior.CloseConnection) != 0) connection.Close();
             }
         }

@@ -95,12 +95,24 @@ namespace WebHost
             if (button != null)
             {
                 string name = button, value = "";
+                bool image = false;
                 foreach (Match m in Regex.Matches(form.Groups[2].Value, "<input\\b[^>]*>", RegexOptions.IgnoreCase))
                 {
                     string n = Attr(m.Value, "name");
-                    if (n != null && (n == button || n.EndsWith("$" + button, StringComparison.Ordinal))) { name = n; value = Attr(m.Value, "value") ?? ""; }
+                    if (n != null && (n == button || n.EndsWith("$" + button, StringComparison.Ordinal)))
+                    {
+                        name = n;
+                        value = Attr(m.Value, "value") ?? "";
+                        image = string.Equals(Attr(m.Value, "type"), "image", StringComparison.OrdinalIgnoreCase);
+                    }
                 }
-                Set(fields, name, value);
+                if (image)
+                {
+                    // an image button sends where it was clicked
+                    Set(fields, name + ".x", "1");
+                    Set(fields, name + ".y", "1");
+                }
+                else Set(fields, name, value);
             }
             StringBuilder body = new StringBuilder();
             foreach (KeyValuePair<string, string> f in fields)

@@ -62,4 +62,23 @@ Public Class EmailTests
         frm.Close()
     End Sub
 
+    <Fact>
+    Public Sub Chamado_liberado_ha_mais_de_15_dias_e_encerrado_e_o_solicitante_avisado()
+        Dim email As String = Guid.NewGuid().ToString("N").Substring(0, 8) & "@cliente.example"
+        Dim idSolicitante As Long = Ambiente.Gravar("INSERT INTO solicitante (id_cliente, nome, email) VALUES (1, 'MARIA', @p0)", email)
+        Dim protocolo As Long = CLng(Format(Now, "yyyyMMddHHmm")) * 100 + 99
+        Dim recente As Long = protocolo - 1
+        Ambiente.Gravar("DELETE FROM solicitacao WHERE id IN (@p0, @p1)", protocolo, recente)
+        Ambiente.Gravar("INSERT INTO solicitacao (id, id_cliente, nome_sistema, id_solicitante, nome_solicitante, descricao, status, data_hora, data_hora_liberacao) VALUES (@p0, 1, 'Almoxarifado', @p1, 'MARIA', 'Liberado para testes', 'L', NOW() - INTERVAL 20 DAY, NOW() - INTERVAL 16 DAY)", protocolo, idSolicitante)
+        Ambiente.Gravar("INSERT INTO solicitacao (id, id_cliente, nome_sistema, id_solicitante, nome_solicitante, descricao, status, data_hora, data_hora_liberacao) VALUES (@p0, 1, 'Almoxarifado', @p1, 'MARIA', 'Liberado ontem', 'L', NOW() - INTERVAL 2 DAY, NOW() - INTERVAL 1 DAY)", recente, idSolicitante)
+
+        Assert.Empty(Ambiente.ComDialogos(Sub() CancelarSolicitacoesAutomaticamente()))
+
+        Assert.Equal("E", Ambiente.Valor("SELECT status FROM solicitacao WHERE id = @p0", protocolo))
+        Assert.Equal("L", Ambiente.Valor("SELECT status FROM solicitacao WHERE id = @p0", recente))
+        Assert.EndsWith("automaticamente por exceder o prazo de 15 dias sem resposta do cliente.", CStr(Ambiente.Valor("SELECT historico FROM solicitacao_det WHERE id = @p0", protocolo)))
+        Dim eml As String = IO.Directory.GetFiles(pasta, "*.eml").Select(Function(f) IO.File.ReadAllText(f)).Single(Function(t) t.Contains("To: " & email))
+        Assert.Contains("Encerramento", eml)
+    End Sub
+
 End Class

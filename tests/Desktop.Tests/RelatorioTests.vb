@@ -48,4 +48,83 @@ Public Class RelatorioTests
         frm.Close()
     End Sub
 
+    Private Function NovoProtocolo() As String
+        Return Format(Now, "yyyyMMdd") & Format(CInt(Environment.TickCount And &HFFFFFF) Mod 1000000, "000000")
+    End Function
+
+    <Fact>
+    Public Sub Relatorio_de_bugs_traz_o_historico_quando_ha_detalhes()
+        Dim descricao As String = Ambiente.Unico("Bug do relatorio")
+        Dim idBug As Long = Ambiente.Gravar("INSERT INTO bug (data_hora, nome_empresa, descricao, similar, status) VALUES (NOW(), 'PREF', @p0, @p1, 'I')", descricao, CInt(Environment.TickCount And &HFFFFFF))
+        Ambiente.Gravar("INSERT INTO bug_det (id_bug, data_hora, nome_tecnico, historico) VALUES (@p0, NOW(), 'Administrador', 'ANALISADO')", idBug)
+
+        Dim frm As New frmRelBug
+        frm.Show()
+        frm.txtDataInicial.Value = Now.AddDays(-1)
+        frm.txtDataFinal.Value = Now.AddMinutes(1)
+        frm.txtNumProtocolo.Text = idBug.ToString()
+        Assert.Empty(Ambiente.ComDialogos(Sub() frm.btImprimir.PerformClick()))
+        Dim rel As frmRelatorio = RelatorioAberto()
+        Assert.Equal("Relatório de Bugs", rel.Text)
+        Dim xls As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
+        Ambiente.ComDialogos(Sub() rel.btExportarXls.PerformClick(), xls, "OK")
+        Dim planilha As New NPOI.HSSF.UserModel.HSSFWorkbook(IO.File.OpenRead(xls))
+        Assert.Equal(descricao, planilha.GetSheetAt(0).GetRow(1).GetCell(7).StringCellValue)
+        rel.Close()
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Relatorio_de_horas_filtra_pelo_protocolo()
+        Dim protocolo As String = NovoProtocolo()
+        Ambiente.Gravar("INSERT INTO time_sheet (id_usuario, nome_usuario, protocolo, sigla_empresa, data, hora_total, descricao, manutencao_desenvolvimento) VALUES (1, 'Administrador', @p0, 'PREF', CURDATE(), '02:00', 'Horas do protocolo', 'M')", protocolo)
+        Dim frm As New frmRelHoras
+        frm.Show()
+        frm.txtDataInicial.Value = Now.AddDays(-1)
+        frm.txtDataFinal.Value = Now
+        frm.txtProtocolo.Text = protocolo
+        Assert.Empty(Ambiente.ComDialogos(Sub() frm.btImprimir.PerformClick()))
+        Dim rel As frmRelatorio = RelatorioAberto()
+        Assert.Equal("Relatório de Gerenciamento de Horas", rel.Text)
+        rel.Close()
+
+        ' Another type than the one recorded: nothing to print.
+        frm.cmbStatus.SelectedIndex = 2
+        Assert.Equal(New String() {"Sem registros para imprimir!"}, Ambiente.ComDialogos(Sub() frm.btImprimir.PerformClick(), "OK").ToArray())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Time_sheet_longo_pagina_e_amplia_no_visualizador()
+        Dim protocolo As String = NovoProtocolo()
+        For i As Integer = 1 To 130
+            Ambiente.Gravar("INSERT INTO time_sheet (id_usuario, protocolo, razao_empresa, data, hora_inicio, hora_termino, hora_total, descricao) VALUES (1, @p0, 'Prefeitura de Exemplo', CURDATE(), '08:00', '09:00', '01:00', @p1)", protocolo, "Linha " & i)
+        Next
+        Dim frm As New frmRelTimeSheet
+        frm.Show()
+        frm.txtNumProtocolo.Text = protocolo
+        Assert.Empty(Ambiente.ComDialogos(Sub() frm.btImprimir.PerformClick()))
+        Dim rel As frmRelatorio = RelatorioAberto()
+        Assert.Equal("Time Sheet", rel.Text)
+        Assert.True(rel.btProxima.Enabled)
+        Assert.False(rel.btAnterior.Enabled)
+
+        rel.btProxima.PerformClick()
+        Assert.Equal(2, rel.crViewer.GetCurrentPageNumber())
+        rel.btUltima.PerformClick()
+        Assert.Equal(3, rel.crViewer.GetCurrentPageNumber())
+        Assert.False(rel.btProxima.Enabled)
+        rel.btAnterior.PerformClick()
+        Assert.Equal(2, rel.crViewer.GetCurrentPageNumber())
+        rel.btPrimeira.PerformClick()
+        Assert.Equal(1, rel.crViewer.GetCurrentPageNumber())
+
+        Dim larguraAjustada As Integer = ImagemDaPagina(rel).Width
+        rel.cbZoom.SelectedItem = "200%"
+        Assert.Equal(CInt(827 * 0.96 * 2), ImagemDaPagina(rel).Width)
+        Assert.NotEqual(larguraAjustada, ImagemDaPagina(rel).Width)
+        rel.Close()
+        frm.Close()
+    End Sub
+
 End Class

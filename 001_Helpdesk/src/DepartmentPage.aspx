@@ -2,6 +2,7 @@
     Inherits="DepartmentPage"
     EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 
+<%@ Register Assembly="ClassicWeb" Namespace="AjaxControlToolkit" TagPrefix="ajaxToolkit" %>
 <%@ Register TagPrefix="uc1" TagName="ListHeader" Src="ListHeader.ascx" %>
 <%@ Register TagPrefix="uc1" TagName="Comments" Src="Comments.ascx" %>
 <%@ Register TagPrefix="uc1" TagName="ListFilter" Src="ListFilter.ascx" %>

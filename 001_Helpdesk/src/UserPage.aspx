@@ -1,4 +1,5 @@
 <%@ Page Language="C#" Theme="Basic" EnableEventValidation="false" ViewStateEncryptionMode="Never" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="UserPage" %>
+<%@ Register Assembly="ClassicWeb" Namespace="AjaxControlToolkit" TagPrefix="cc1" %>
 <%@ Register Src="ListHeader.ascx" TagName="ListHeader" TagPrefix="uc1" %>
 <%@ Register Src="Comments.ascx" TagName="Comments" TagPrefix="uc8" %>
 <%@ Register Src="Attachments.ascx" TagName="Attachments" TagPrefix="uc4" %>

@@ -103,7 +103,7 @@ public static class COLUMN_TYPES
 }
 public static class COLUMNTYPE { public const int TEXT = 2, COMMAND = 4; }
 public static class FColType { public const int ColType_Date = 0, ColType_Text = 2, ColType_OrgUnit = 5, ColType_CheckBox = 7; }
-public static class CListFilter2 { public const int TEXT = 2, COMBO = 3, FILTERTEAMMEMBERS = GLOBAL.ET_Team; }
+public static class CListFilter2 { public const int TEXT = 2, COMBO = 4, FILTERTEAMMEMBERS = GLOBAL.ET_Team; }
 public static class COLUMN_FLAGS { public const int ARCHIVE = GLOBAL.ET_User; }
 // site map entries
 public static class ACTION { public const int TICKETS = GLOBAL.SITEMAP_Tickets, TICKETS_ARCHIVE = GLOBAL.SITEMAP_Archive, FAQ = GLOBAL.SITEMAP_FAQ, VIEWS = GLOBAL.SITEMAP_General; }

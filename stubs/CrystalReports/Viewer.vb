@@ -124,6 +124,10 @@ Namespace CrystalDecisions.Windows.Forms
 
         Public Sub PrintReport()
             If rpt Is Nothing Then Exit Sub
+            If PrinterSettings.InstalledPrinters.Count = 0 Then
+                MessageBox.Show(Me, "No printers are installed.", "Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
             Dim doc As New PrintDocument()
             doc.DocumentName = rpt.Name
             doc.DefaultPageSettings.Landscape = Not rpt.Retrato

@@ -97,7 +97,7 @@ Public Module Ambiente
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If Not f.Visible OrElse antes.Contains(f) OrElse tratadas.Contains(f) Then Continue For
                     Dim resposta As Object = If(proximo < respostas.Length, respostas(proximo), Nothing)
-                    If f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" Then
+                    If f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" AndAlso Not TypeOf resposta Is Action(Of Form) Then
                         If resposta Is Nothing Then Continue For
                         ' A file dialog: the answer is the file name, typed in and confirmed.
                         tratadas.Add(f)

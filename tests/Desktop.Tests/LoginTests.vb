@@ -30,4 +30,12 @@ Public Class LoginTests
         Assert.Equal("", login.EfetuarLogin(Ambiente.Empresa, "admin", "admin"))
     End Sub
 
+    <Fact>
+    Public Sub Conexao_acha_no_registro_o_driver_ODBC_do_MySQL()
+        ' The provider registers its driver once a connection is made (the login above).
+        Ambiente.Entrar()
+        Assert.True(RegKeyExists("HKEY_LOCAL_MACHINE\SOFTWARE\ODBC\ODBCINST.INI\ODBC Drivers\MySQL ODBC 5.3 Unicode Driver"))
+        Assert.False(RegKeyExists("HKEY_LOCAL_MACHINE\SOFTWARE\ODBC\ODBCINST.INI\ODBC Drivers\MySQL ODBC 5.1 Driver"))
+    End Sub
+
 End Class

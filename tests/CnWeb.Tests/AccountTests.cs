@@ -85,16 +85,6 @@ namespace CnWeb.Tests
         }
 
         [Fact]
-        public void Access_denied_page_tells_the_user_and_links_back()
-        {
-            SiteClient s = Site.Open();
-            s.Get("/accessdeny.aspx");
-            Assert.Equal(200, s.Status);
-            Assert.Contains("拒绝访问", Site.Text(s));
-            Assert.Contains("login.aspx", s.Html);
-        }
-
-        [Fact]
         public void My_profile_saves_the_changes_and_shows_them_again()
         {
             string user;

@@ -1,0 +1,97 @@
+using System;
+using System.Collections.Generic;
+using System.Text.RegularExpressions;
+using WebHost;
+using Xunit;
+
+namespace CnWeb.Tests
+{
+    /// <summary>
+    /// Issue 12 (desktop pages): a user files a ticket and follows it; a supporter handles it.
+    /// </summary>
+    public class TicketTests
+    {
+        const string Main = "ctl00$ContentPlaceHolder1$";
+
+        /// <summary>Files a ticket as the signed-in user and returns its id from the user's list.</summary>
+        static int NewTicket(SiteClient s, string title)
+        {
+            s.Get("/helpdesk/ticket_new.aspx");
+            s.Submit(new Dictionary<string, string> { { "txt_title", title }, { "txt_contents", "details of " + title }, { "txt_contacttel", "555" } }, "Button1");
+            Assert.Contains("提交成功", Site.Alerts(s));
+            s.Get("/helpdesk/Ticket_my.aspx");
+            Match m = Regex.Match(s.Html, "ticket_view\\.aspx\\?id=(\\d+)\">" + Regex.Escape(title) + "<");
+            Assert.True(m.Success, "the new ticket is listed in my tickets");
+            return int.Parse(m.Groups[1].Value);
+        }
+
+        [Fact]
+        public void A_user_files_a_ticket_and_finds_it_in_my_tickets_with_its_counts()
+        {
+            string user;
+            SiteClient s = Site.Register("tk", out user);
+            string title = "Printer of " + user + " jams";
+            int id = NewTicket(s, title);
+
+            string text = Site.Text(s);
+            Assert.Contains("全部 ( 1 )", text);
+            Assert.Contains("未处理 ( 1 )", text);
+            s.Get("/helpdesk/Ticket_my.aspx?processstatus=solved");
+            Assert.DoesNotContain(title, s.Html);
+
+            s.Get("/helpdesk/ticket_view.aspx?id=" + id);
+            Assert.Contains("details of " + title, Site.Text(s));
+            Assert.Contains("Name " + user, Site.Text(s));   // contact filled in from the profile
+        }
+
+        [Fact]
+        public void A_supporter_replies_sets_priority_status_and_hours_then_closes_and_reopens()
+        {
+            string user;
+            SiteClient owner = Site.Register("sup", out user);
+            int id = NewTicket(owner, "Mail of " + user + " fails");
+            string page = "/helpdesk/ticket_view.aspx?id=" + id;
+
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get(page);
+            admin.Submit(new Dictionary<string, string> { { "txtNewComment", "Restart the client, " + user } }, "btnreply");
+            Assert.Contains("操作成功", Site.Alerts(admin));
+
+            admin.Get(page);
+            admin.PostBack(Main + "ddl_priority", "", new Dictionary<string, string> { { "ddl_priority", "紧急" } });
+            admin.Get(page);
+            admin.PostBack(Main + "ddl_status", "", new Dictionary<string, string> { { "ddl_status", "pending" } });
+            admin.Get(page);
+            admin.Submit(new Dictionary<string, string> { { "txt_spenthours", "2" } }, "btnok");
+
+            admin.Get(page);
+            Assert.Contains("Restart the client, " + user, Site.Text(admin));
+            Assert.Matches("<option selected=\"selected\" value=\"紧急\">", admin.Html);
+            Assert.Matches("<option selected=\"selected\" value=\"pending\">", admin.Html);
+            Assert.StartsWith("2", admin.Field("txt_spenthours"));
+
+            admin.Submit(null, "btnclose");
+            admin.Get(page);
+            Assert.Contains("该问题已经关闭", Site.Text(admin));
+            admin.Submit(null, "btnclose");   // now "重新开启"
+            admin.Get(page);
+            Assert.DoesNotContain("该问题已经关闭", Site.Text(admin));
+
+            owner.Get("/helpdesk/Ticket_my.aspx?processstatus=pending");
+            Assert.Contains("Mail of " + user + " fails", owner.Html);
+        }
+
+        [Fact]
+        public void A_user_opening_someone_elses_ticket_is_sent_to_the_access_denied_page()
+        {
+            string owner, other;
+            int id = NewTicket(Site.Register("own", out owner), "Secret of " + owner);
+
+            SiteClient s = Site.Register("oth", out other);
+            s.Get("/helpdesk/ticket_view.aspx?id=" + id);
+            Assert.EndsWith("/helpdesk/deny.aspx", s.Url.AbsolutePath);
+            Assert.Contains("拒绝访问", Site.Text(s));
+            Assert.DoesNotContain("Secret of " + owner, s.Html);
+        }
+    }
+}

@@ -158,17 +158,22 @@ namespace Helpdesk.BLL
             return DBHelper.Instance.ExeDataSet("select * from helpdesk_lists where isclose=0 and (handleid=@uid or assignuid=@uid) order by id desc", new SqlParameter("@uid", uid));
         }
 
+        /// <summary>
+        /// 指派给我的工单 (helpdesk_assigntome), 带工单标题 ttitle 与提交人 username
+        /// </summary>
         public static DataSet GetMyTicketAssignme(int uid)
         {
-            return DBHelper.Instance.ExeDataSet("select * from helpdesk_lists where assignuid=@uid order by id desc", new SqlParameter("@uid", uid));
+            return DBHelper.Instance.ExeDataSet(@"select a.*, t.title as ttitle, t.username, t.status, t.isclose from helpdesk_assigntome a
+left join helpdesk_lists t on a.tid=t.id where a.touid=@uid order by a.id desc", new SqlParameter("@uid", uid));
         }
 
         /// <summary>
-        /// 我经手后指派给别人的工单
+        /// 我指派给别人的工单 (helpdesk_iassign)
         /// </summary>
         public static DataSet GetMyTicketIAssign(int uid)
         {
-            return DBHelper.Instance.ExeDataSet("select * from helpdesk_lists where handleid=@uid and assignuid>0 and assignuid<>@uid order by id desc", new SqlParameter("@uid", uid));
+            return DBHelper.Instance.ExeDataSet(@"select a.*, t.title as ttitle, t.username, t.status, t.isclose from helpdesk_iassign a
+left join helpdesk_lists t on a.tid=t.id where a.fromuid=@uid order by a.id desc", new SqlParameter("@uid", uid));
         }
 
         /// <summary>

@@ -69,6 +69,20 @@ namespace Helpdesk.BLL
         static readonly string[][] Priorities = { new[] { "低", "green" }, new[] { "中", "blue" }, new[] { "高", "orange" }, new[] { "紧急", "red" } };
         static readonly string[][] Statuses = { new[] { "unsolved", "unsolved", "red" }, new[] { "pending", "pending", "orange" }, new[] { "solved", "solved", "green" } };
 
+        /// <summary>
+        /// 处理状态的显示文字
+        /// </summary>
+        public static string GetStatusByCode(string code)
+        {
+            switch (code)
+            {
+                case "unsolved": return "待处理";
+                case "pending": return "处理中";
+                case "solved": return "已处理";
+                default: return code;
+            }
+        }
+
         public static void FillDropdown(DropDownList ddl, string kind)
         {
             Fill(ddl, kind, true);

@@ -58,11 +58,6 @@
         </itemtemplate>
       </asp:templatefield>
 
-      <asp:templatefield HeaderText="<%$Resources:Resource, Subject %>" SortExpression="ITEMSUBCATEGORY_NAME">
-        <itemtemplate>
-           <%# Server.HtmlEncode(Convert.ToString(DataBinder.Eval(Container.DataItem, "ITEMSUBCATEGORY_NAME")))%>
-        </itemtemplate>
-      </asp:templatefield> 
       
       <asp:templatefield HeaderText="<%$Resources:Resource, Visitors %>" SortExpression="VISITORS">
         <itemtemplate>

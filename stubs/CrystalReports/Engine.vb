@@ -271,16 +271,16 @@ Namespace CrystalDecisions.CrystalReports.Engine
         End Function
 
         ''' <summary>Header texts: company and report name from the header subreport's first row.</summary>
-        Friend Sub TextosCabecalho(ByRef empresa As String, ByRef titulo As String)
+        Friend Sub TextosCabecalho(ByRef empresa As String, ByRef nomeRelatorio As String)
             empresa = ""
-            titulo = Titulo
+            nomeRelatorio = Titulo
             For Each s As ReportDocument In subs.Lista
                 If s.Tipo = "cabecalho" AndAlso s.Dados IsNot Nothing AndAlso s.Dados.Rows.Count > 0 Then
                     Dim r As DataRow = s.Dados.Rows(0)
                     empresa = Formatar(Valor(r, "razao_social"), "")
                     If empresa = "" Then empresa = Formatar(Valor(r, "nome"), "")
                     Dim t As String = Formatar(Valor(r, "nome_relatorio"), "")
-                    If t <> "" Then titulo = t
+                    If t <> "" Then nomeRelatorio = t
                 End If
             Next
         End Sub
@@ -288,11 +288,11 @@ Namespace CrystalDecisions.CrystalReports.Engine
         ''' <summary>Draws one page through the given text and line painters (coordinates in hundredths of an inch).</summary>
         Friend Sub DesenharPagina(ByVal indice As Integer, ByVal texto As Action(Of String, Single, Single, Single, Boolean, Single), ByVal linha As Action(Of Single, Single, Single, Single))
             Dim paginas As List(Of List(Of Linha)) = Me.Paginas()
-            Dim empresa As String = "", titulo As String = ""
-            TextosCabecalho(empresa, titulo)
+            Dim empresa As String = "", nomeRelatorio As String = ""
+            TextosCabecalho(empresa, nomeRelatorio)
             Dim direita As Single = LarguraPagina - Margem
             texto(empresa, Margem, Margem, direita - Margem, True, 12)
-            texto(titulo, Margem, Margem + 22, direita - Margem, True, 11)
+            texto(nomeRelatorio, Margem, Margem + 22, direita - Margem, True, 11)
             texto("Emitido em " & Format(Now, "dd/MM/yyyy HH:mm") & "   Página " & (indice + 1) & " de " & paginas.Count, Margem, Margem + 44, direita - Margem, False, 8)
             Dim y As Single = Margem + 60
             Dim titulos As Linha = LinhaDeTitulos(Colunas, 0)
@@ -310,13 +310,18 @@ Namespace CrystalDecisions.CrystalReports.Engine
         End Sub
 
         Friend Sub DesenharPagina(ByVal g As Graphics, ByVal indice As Integer)
-            Dim formato As New StringFormat(StringFormatFlags.NoWrap) With {.Trimming = StringTrimming.EllipsisCharacter}
             Dim fontes As New Dictionary(Of String, Font)
             DesenharPagina(indice,
                 Sub(t, x, y, w, negrito, tamanho)
                     Dim chave As String = negrito & "|" & tamanho
                     If Not fontes.ContainsKey(chave) Then fontes(chave) = New Font(FontFamily.GenericSansSerif, tamanho, If(negrito, FontStyle.Bold, FontStyle.Regular))
-                    g.DrawString(t, fontes(chave), Brushes.Black, New RectangleF(x, y, w - 4, AlturaLinha + 8), formato)
+                    ' Text is cut to its column and drawn at a point: printers' surfaces drop text
+                    ' drawn into a layout rectangle.
+                    Dim texto As String = t
+                    While texto.Length > 1 AndAlso g.MeasureString(texto, fontes(chave)).Width > w - 4
+                        texto = texto.Substring(0, texto.Length - 1)
+                    End While
+                    g.DrawString(texto, fontes(chave), Brushes.Black, x, y)
                 End Sub,
                 Sub(x1, y1, x2, y2) g.DrawLine(Pens.Black, x1, y1, x2, y2))
             For Each f As Font In fontes.Values

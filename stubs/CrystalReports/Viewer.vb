@@ -135,7 +135,17 @@ Namespace CrystalDecisions.Windows.Forms
             AddHandler doc.BeginPrint, Sub(s, e) proxima = 0
             AddHandler doc.PrintPage,
                 Sub(s, e)
-                    rpt.DesenharPagina(e.Graphics, proxima)
+                    ' The page goes to the printer as the image the viewer shows (at 200 dpi):
+                    ' printer surfaces place and size text apart from the screen.
+                    Using bmp As New Bitmap(CInt(rpt.LarguraPagina * 2), CInt(rpt.AlturaPagina * 2))
+                        bmp.SetResolution(200, 200)
+                        Using g As Graphics = Graphics.FromImage(bmp)
+                            g.Clear(Color.White)
+                            g.ScaleTransform(2, 2)
+                            rpt.DesenharPagina(g, proxima)
+                        End Using
+                        e.Graphics.DrawImage(bmp, New RectangleF(0, 0, rpt.LarguraPagina, rpt.AlturaPagina))
+                    End Using
                     proxima += 1
                     e.HasMorePages = proxima < TotalPaginas
                 End Sub

@@ -139,7 +139,7 @@ Public Module Ambiente
         GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(campo, New Object() {EventArgs.Empty})
     End Sub
 
-    Private Function Todos(ByVal c As Control) As List(Of Control)
+    Public Function Todos(ByVal c As Control) As List(Of Control)
         Dim lista As New List(Of Control)
         For Each filho As Control In c.Controls
             lista.Add(filho)

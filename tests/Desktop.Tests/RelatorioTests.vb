@@ -119,6 +119,21 @@ Public Class RelatorioTests
         rel.btPrimeira.PerformClick()
         Assert.Equal(1, rel.crViewer.GetCurrentPageNumber())
 
+        ' Printed on the default printer (tests/Desktop.Tests/setup.sh sets up a PDF printer).
+        Dim saida As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Dim antes As New HashSet(Of String)(If(IO.Directory.Exists(saida), IO.Directory.GetFiles(saida), New String() {}))
+        Dim confirmar As Action(Of Form) = Sub(f) Ambiente.Todos(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+        Assert.Equal(New String() {"Print"}, Ambiente.ComDialogos(Sub() rel.btImprimir.PerformClick(), confirmar).ToArray())
+        Dim impresso As String = Nothing
+        For i As Integer = 1 To 120
+            If IO.Directory.Exists(saida) Then impresso = IO.Directory.GetFiles(saida).FirstOrDefault(Function(f) Not antes.Contains(f))
+            If impresso IsNot Nothing AndAlso Not IO.File.Exists(impresso & ".tmp") Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Assert.NotNull(impresso)
+        Threading.Thread.Sleep(1000)
+        Assert.Equal(3, PdfSharp.Pdf.IO.PdfReader.Open(impresso, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount)
+
         Dim larguraAjustada As Integer = ImagemDaPagina(rel).Width
         rel.cbZoom.SelectedItem = "200%"
         Assert.Equal(CInt(827 * 0.96 * 2), ImagemDaPagina(rel).Width)

@@ -137,6 +137,6 @@ public class ItemCategory : BasePage, System.Web.SessionState.IRequiresSessionSt
         }
         // The postback deletes the items, then we show the updated list
         ViewState["Type"] = Types.SelectedValue;
-        Response.Redirect("Items.aspx");
+        Response.Redirect("ItemCategory.aspx");
     }
 }

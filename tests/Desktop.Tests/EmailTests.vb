@@ -11,18 +11,24 @@ Public Class EmailTests
         Ambiente.Entrar()
         Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(My.Application.Info.DirectoryPath, "..", "..", "..", "..", "stubs", "SmtpSink", "bin", "SmtpSink", "SmtpSink.exe"))
         Assert.True(IO.File.Exists(exe), "SMTP sink not built: " & exe)
+        Assert.False(Ocupada(587), "Port 587, where the program sends mail, is taken by another process")
         sink = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 587 """ & pasta & """") With {.UseShellExecute = False})
         ' Wait until the sink listens.
         For i As Integer = 1 To 50
-            Try
-                Using c As New Net.Sockets.TcpClient("127.0.0.1", 587)
-                End Using
-                Exit For
-            Catch ex As Net.Sockets.SocketException
-                Threading.Thread.Sleep(100)
-            End Try
+            If Ocupada(587) Then Exit For
+            Threading.Thread.Sleep(100)
         Next
     End Sub
+
+    Private Shared Function Ocupada(ByVal porta As Integer) As Boolean
+        Try
+            Using c As New Net.Sockets.TcpClient("127.0.0.1", porta)
+            End Using
+            Return True
+        Catch ex As Net.Sockets.SocketException
+            Return False
+        End Try
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not sink.HasExited Then sink.Kill()

@@ -40,6 +40,16 @@ INSERT INTO helpdesk_kbcategory (catname, parentid, orderid, note) VALUES ('常�
 INSERT INTO helpdesk_newscat (catname, orderid) VALUES ('公告', 1);
 INSERT INTO helpdesk_news (catid, title, contents, author, istop)
 VALUES (1, '欢迎使用 Helpdesk', '在这里提交和跟踪您的 IT 问题。', 'admin', 1);
+-- Knowledge base categories read by every role and by the support roles only (note: the roles, each ended by ";").
+INSERT INTO helpdesk_kbcategory (catname, parentid, orderid, note) VALUES ('使用指南', 0, 2, 'all roles;'), ('内部知识', 0, 3, 'supporter;');
+-- Document tree (kb_cat, path = ids from the root).
+INSERT INTO kb_cat (pid, catname, path, orderid) VALUES (0, '文档', '.1.', 1), (1, '制度', '.1.2.', 1), (1, '手册', '.1.3.', 2), (3, '网络', '.1.3.4.', 1);
+
+-- An open survey (1900-01-01: no start or end), one vote per user: a single-choice question and a text question.
+INSERT INTO survery_defineactive (title, intro, begintime, endtime, ispublic, allowmultivote)
+VALUES ('IT 服务满意度调查', '', '1900-01-01', '1900-01-01', 1, 0);
+INSERT INTO survery_subjects (id, activeid, subject, types) VALUES (1, 1, '您对 IT 服务满意吗?', 'RadioButtonList'), (2, 1, '建议', 'TextBox');
+INSERT INTO survery_options (itemid, id, activeid, item) VALUES (1, 1, 1, '满意'), (2, 1, 1, '一般'), (3, 1, 1, '不满意');
 
 -- Lists of the PC and asset forms (helpdesk_pc_param.types names the list).
 INSERT INTO helpdesk_pc_param (paramname, types, orderid) VALUES

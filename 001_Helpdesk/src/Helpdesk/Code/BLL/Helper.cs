@@ -302,7 +302,7 @@ namespace Helpdesk.BLL
                 if (i == currentpage)
                     sb.Append("<b>" + i + "</b> ");
                 else
-                    sb.Append("<a href=\"" + url + "page=" + i + "\">" + i + "</a> ");
+                    sb.Append("<a href=\"" + url + "currentpage=" + i + "\">" + i + "</a> ");
             }
             sb.Append("</div>");
             return sb.ToString();

@@ -1,0 +1,1 @@
+<%@ WebHandler Language="C#" Class="helpdesk.helpdesk.ajax.get_kbright" %>

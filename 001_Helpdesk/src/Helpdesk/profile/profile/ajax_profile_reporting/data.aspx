@@ -1,0 +1,1 @@
+<%@ Page Language="C#" AutoEventWireup="true" Inherits="profile.profile.ajax_profile_reporting.data" %>

@@ -49,6 +49,6 @@ public partial class AddIns_Uninstall_Report : BasePage
 
 		// Redirecting rebinds the grid without the deleted rows and keeps a browser refresh from
 		// resending the delete.
-		Response.Redirect("/support/AddIns/Uninstall/Report.aspx");
+		Response.Redirect("~/AddIns/Uninstall/Report.aspx");
 	}
 }

@@ -215,8 +215,8 @@ public partial class AddIn_Uninstall : BasePage, IRequiresSessionState
             System.Net.Mail.MailMessage msg = new System.Net.Mail.MailMessage();
 
             // smtp
-            smtp.Host = "localhost";
-            smtp.Port = 25;
+            smtp.Host = CSettings.GetString("SmtpServer");
+            smtp.Port = CSettings.GetNumber("SmtpPort");
 
             // adressees
             string sFrom = "uninstall@vendor.example";
@@ -272,7 +272,7 @@ public partial class AddIn_Uninstall : BasePage, IRequiresSessionState
         // Redirect happens after the connection is closed, because Response.Redirect ends the
         // request.
         if (bRedirect == true)
-            Response.Redirect("http://www.vendor.example");
+            Response.Redirect(ConfigurationManager.AppSettings["Uninstall_DoneUrl"] ?? "http://www.vendor.example");
     }
 
 }

@@ -30,7 +30,7 @@ public partial class GLOBAL
     // TRule.RULE_FLAGS: what a rule does when it fires
     public static class RULE_FLAGS
     {
-        public const int SEND_MAIL_TO_USER = 1, SEND_MAIL_TO_ADMIN = 2, SEND_MAIL_TO_TEAM = 4, SEND_MAIL_TO_DEPARTMENT = 8,
+        public const int SEND_MAIL_TO_USER = 1, SEND_MAIL_TO_ADMIN = 2, SEND_MAIL_TO_TEAM = 4, SEND_MAIL_TO_DEPARTMENT = 1024,
             SEND_MAIL_TO_CREATOR = 16, ADD_TICKET = 32, SET_TICKET = 64, ATTACHMENT_DESCRIPTION_EMAIL = 128;
     }
     // TConfirmDef.CONFIRMDEF_FLAGS / TConfirm.CONFIRM_FLAGS: notifications sent (bits 32, 64, 256 as ConfirmDef.aspx sets them)

@@ -98,10 +98,19 @@ namespace Helpdesk.Helpdesk
             DataSet ds = DBHelper.Instance.ExeDataSet(" select * from survery_subjects where activeid=" + long.Parse(Request.QueryString["activeid"]));
             int subcount = ds.Tables[0].Rows.Count;
 
+            int n = 0;
             foreach (DataRow row in ds.Tables[0].Rows)
             {
 
                 lt.Text += "<th scope=col>" + row["subject"] + "</th>";
+                n++;
+                if (GridView2.Columns.Count < 4 + n)
+                {
+                    BoundField answer = new BoundField();
+                    answer.HeaderText = row["subject"].ToString();
+                    answer.DataField = "ctrl" + n;
+                    GridView2.Columns.Add(answer);
+                }
             }
             sql = "select username,dept,email,mobile, ";
             for (int i = 1; i <= subcount; i++)

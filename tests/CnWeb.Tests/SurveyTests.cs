@@ -1,0 +1,79 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Text.RegularExpressions;
+using WebHost;
+using Xunit;
+
+namespace CnWeb.Tests
+{
+    /// <summary>
+    /// Issue 13: surveys (helpdesk/survery_my, Survery/Pages, helpdesk/Voteresult, Survery/admin/step2).
+    /// </summary>
+    public class SurveyTests
+    {
+        /// <summary>The seeded open survey, as the survey list links it.</summary>
+        static string SurveyId(SiteClient s)
+        {
+            s.Get("/helpdesk/survery_my.aspx");
+            Match m = Regex.Match(s.Html, "Pages\\.aspx\\?activeid=(\\d+)\"[^>]*>IT 服务满意度调查<");
+            Assert.True(m.Success, "the open survey is listed");
+            return m.Groups[1].Value;
+        }
+
+        [Fact]
+        public void A_user_answers_a_survey_once_a_second_vote_is_refused_and_the_result_shows()
+        {
+            string user;
+            SiteClient s = Site.Register("sv", out user);
+            string id = SurveyId(s);
+            string page = "/Survery/Pages.aspx?activeid=" + id;
+            s.Get(page);
+            Assert.Contains("您对 IT 服务满意吗?", s.Html);
+            Assert.Contains("value=\"一般\"", s.Html);
+            Dictionary<string, string> answer = new Dictionary<string, string>
+            {
+                { "truename", "Voter " + user }, { "dept", "IT" }, { "email", user + "@example.com" }, { "mobile", "555" },
+                { "ctrl1", "一般" }, { "ctrl2", "More printers, " + user }
+            };
+            s.Submit(answer, "Button1");
+            Assert.Contains("投票成功", Site.Alerts(s));
+
+            s.Get(page);
+            Assert.Contains("您已经投过票了", Site.Alerts(s));
+            Assert.Matches("name=\"Button1\"[^>]*disabled", s.Html);
+            s.Submit(answer, "Button1");
+            Assert.DoesNotContain("投票成功", Site.Alerts(s));
+
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/helpdesk/Voteresult.aspx?activeid=" + id);
+            List<string> rows = Regex.Matches(admin.Html, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast<Match>()
+                .Select(m => Regex.Replace(m.Groups[1].Value, "<[^>]+>", "|")).Where(r => r.Contains("Voter " + user)).ToList();
+            Assert.Single(rows);
+            Assert.Contains("|一般|", rows[0]);
+            Assert.Contains("|More printers, " + user + "|", rows[0]);
+            Assert.Contains("<th scope=\"col\">您对 IT 服务满意吗?</th>", admin.Html);
+        }
+
+        [Fact]
+        public void A_question_added_in_step_two_is_asked_on_the_survey_page()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string id = SurveyId(admin);
+            string question = "Which room, " + Guid.NewGuid().ToString("N").Substring(0, 6) + "?";
+            admin.Get("/Survery/admin/step2.aspx?activeid=" + id);
+            admin.Submit(new Dictionary<string, string> { { "subject", question }, { "types", "TextBox" } }, "btn_insert");
+            Assert.Contains(question, admin.Html);
+            Assert.Contains("文本框", admin.Html);
+
+            admin.Get("/Survery/Pages.aspx?activeid=" + id);
+            Assert.Contains(question, admin.Html);
+
+            // the question is taken out again so that the survey stays as seeded
+            Match row = Regex.Match(admin.Get("/Survery/admin/step2.aspx?activeid=" + id), Regex.Escape(question) + ".*?__doPostBack\\(&#39;([^&]+)&#39;,&#39;(Delete\\$\\d+)&#39;\\)", RegexOptions.Singleline);
+            Assert.True(row.Success, "a delete link for the question");
+            admin.PostBack(row.Groups[1].Value, row.Groups[2].Value, null);
+            Assert.DoesNotContain(question, admin.Html);
+        }
+    }
+}

@@ -2,17 +2,19 @@ using System;
 using System.Web;
 
 // The site's application class (Global.asax): it initialises GLOBAL (settings, registration state,
-// lookups) for each new session and gives the session the default org unit and its settings. It also holds the enumerations that the
+// lookups) and gives each new session the default org unit and its settings. It also holds the enumerations that the
 // entity controls use under the name Global.
 public class Global : System.Web.HttpApplication
 {
-    protected void Application_Start(object sender, EventArgs e)
+    // GLOBAL.Init reads the settings once (again on a new day); web services have no session, so
+    // it runs for every request
+    protected void Application_BeginRequest(object sender, EventArgs e)
     {
+        GLOBAL.Init(false);
     }
 
     protected void Session_Start(object sender, EventArgs e)
     {
-        GLOBAL.Init(false);
         // a new session works in the first org unit until its user signs in (BasePage)
         Session["OrgUnit"] = GLOBAL.m_nDefaultOrgUnitID;
         CSettings.Load();

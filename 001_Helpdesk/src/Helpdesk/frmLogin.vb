@@ -80,7 +80,7 @@ Public Class frmLogin
             Return "Login ou senha inválidos."
         End If
 
-        If Not IsDBNull(rsUsuarios.Fields("administrador").Value) Then administrador = (rsUsuarios.Fields("administrador").Value <> 0)
+        If Not IsDBNull(rsUsuarios.Fields("administrador").Value) Then administrador = (CInt(rsUsuarios.Fields("administrador").Value) <> 0)
 
         ' Sem ser administrador, o usuário precisa de permissão na empresa (cadastro de usuários).
         permitido = administrador
@@ -89,7 +89,7 @@ Public Class frmLogin
                 Do While Not rsEmpresas.EOF
                     If rsEmpresas.Fields("id_usuario").Value = rsUsuarios.Fields("id").Value _
                        AndAlso UCase(rsEmpresas.Fields("empresa").Value.ToString) = UCase(empresa) _
-                       AndAlso Not IsDBNull(rsEmpresas.Fields("id_permissao").Value) AndAlso rsEmpresas.Fields("id_permissao").Value <> 0 Then
+                       AndAlso Not IsDBNull(rsEmpresas.Fields("id_permissao").Value) AndAlso CInt(rsEmpresas.Fields("id_permissao").Value) <> 0 Then
                         permitido = True
                     End If
                     rsEmpresas.MoveNext()

@@ -36,7 +36,7 @@ Public Class frmPrincipal
             Do While Not rs.EOF
                 If Not IsDBNull(rs.Fields("id_permissao").Value) AndAlso rs.Fields("id_permissao").Value = usuario.perfil_menus Then
                     For Each item As ToolStripItem In itens
-                        If item.Name = rs.Fields("name").Value.ToString Then item.Available = (rs.Fields("habilitado").Value <> 0)
+                        If item.Name = rs.Fields("name").Value.ToString Then item.Available = (CInt(rs.Fields("habilitado").Value) <> 0)
                     Next
                 End If
                 rs.MoveNext()

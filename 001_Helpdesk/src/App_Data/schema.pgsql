@@ -899,7 +899,8 @@ create function fngetbusinesshoursbetweendates(timestamp, timestamp) returns int
     end
 $$;
 
--- the day $2 working days after $1 (Saturdays and Sundays skipped; $2 <= 0 gives the next working day from $1 on)
+-- the next working day after $1, then $2 working days further (Saturdays and Sundays skipped): the
+-- callers ask for n working days ahead with $2 = n - 1
 create function fngetnextworkingday(timestamp, integer) returns timestamp language plpgsql immutable as $$
 declare
   d timestamp := $1;
@@ -908,6 +909,7 @@ begin
   if d is null then
     return null;
   end if;
+  d := d + interval '1 day';
   while extract(isodow from d) > 5 loop
     d := d + interval '1 day';
   end loop;

@@ -144,6 +144,11 @@ insert into T2Settings (SETTINGS_NAME, SETTINGS_DATE, SETTINGS_NUMBER, SETTINGS_
   ('FromAddress', null, 0, 'helpdesk@localhost', 1),
   ('FromName', null, 0, 'Helpdesk', 1);
 
+-- service level: hardware tickets are due 16 working hours after they come in (the due date that
+-- TicketPage proposes, vTicketDue); SLA_FLAGS bit 1: active
+insert into TSla (SLA_NAME, SLA_DESCRIPTION, SLA_CATEGORY_ID, SLA_TYPE_ID, SLA_RESOLUTIONTIME, SLA_ORGUNIT_ID, SLA_FLAGS) values
+  ('Hardware', 'Hardware is repaired within two working days', 1, 0, 16, 1, 1);
+
 -- web scan results as the audit agent leaves them (WebScan, WebScanReport, WebScanService): one
 -- scanned computer with its devices and installed products; no audit server (AuditServerStatus 0)
 insert into TSettings (SETTINGS_NAME, SETTINGS_NUMBER, SETTINGS_STRING, SETTINGS_ORGUNIT_ID) values ('AuditServerStatus', 0, '', 0);

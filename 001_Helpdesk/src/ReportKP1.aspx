@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" CodeFile="ReportKP1.aspx.cs" Inherits="ReportKP1" Title="" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
+<%@ Page Language="C#" MasterPageFile="~/Navigation.master" AutoEventWireup="true" Inherits="ReportKP1" Title="" EnableEventValidation="false" Theme="Basic" ViewStateEncryptionMode="Never" %>
 <%@ Register src="ListHeader.ascx" tagname="ListHeader" tagprefix="uc1" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">

@@ -1,0 +1,1 @@
+<%@ Page Language="C#" AutoEventWireup="true" Inherits="helpdesk.helpdesk.PC.asset_new_handle" %>

@@ -35,20 +35,19 @@
       DataKeyNames="USER_ID" DataSourceID="ObjectDataSource1" ShowFooter="True" 
       AllowPaging="True" AllowSorting="True">
       <Columns>
-        <asp:TemplateField HeaderText='<%# Convert.ToString(GetGlobalResourceObject("Resource","Name")) %>' 
+        <asp:TemplateField HeaderText="<%$ Resources:Resource, Name %>" 
           SortExpression="NAME1">
           <ItemTemplate>
             <%# DataBinder.Eval(Container.DataItem, "NAME1") %>
           </ItemTemplate>
         </asp:TemplateField>
-        <asp:TemplateField HeaderText='<%# Convert.ToString(GetGlobalResourceObject("Resource","Username")) %>' 
+        <asp:TemplateField HeaderText="<%$ Resources:Resource, Username %>" 
           SortExpression="USER_USERNAME">
           <ItemTemplate>
             <%# DataBinder.Eval(Container.DataItem, "USER_USERNAME") %>
           </ItemTemplate>
         </asp:TemplateField>
-        <asp:TemplateField HeaderText='<%# Convert.ToString(GetGlobalResourceObject("Resource",
-    "User")) %>' SortExpression="USER1">
+        <asp:TemplateField HeaderText="<%$ Resources:Resource, User %>" SortExpression="USER1">
           <ItemTemplate>
             <%# DataBinder.Eval(Container.DataItem, "USER1") %>
           </ItemTemplate>
@@ -68,8 +67,7 @@
             <%# DataBinder.Eval(Container.DataItem, "CISLO1") %>
           </ItemTemplate>
         </asp:TemplateField>
-        <asp:TemplateField HeaderText='<%# Convert.ToString(GetGlobalResourceObject("Resource",
-    "Date")) %>' SortExpression="DATUM1">
+        <asp:TemplateField HeaderText="<%$ Resources:Resource, Date %>" SortExpression="DATUM1">
           <ItemTemplate>
             <%# GLOBAL.GetObjectDate(DataBinder.Eval(Container.DataItem, "DATUM1")) %>
           </ItemTemplate>

@@ -203,7 +203,7 @@ namespace Worklog
 
             string t2 = "../temp/weeklyreport_" + id + ".xlsx";
 
-            FileStream fs1 = File.OpenWrite(HttpContext.Current.Server.MapPath(t2));
+            FileStream fs1 = File.Create(HttpContext.Current.Server.MapPath(t2));
 
             iwk.Write(fs1);
 

@@ -93,5 +93,29 @@ namespace CnWeb.Tests
             s.Get("/helpdesk/kbase_add.aspx");
             Assert.Contains("deny.aspx", s.Url.ToString(), StringComparison.OrdinalIgnoreCase);
         }
+
+        [Fact]
+        public void A_power_user_moves_an_article_to_another_category_and_deletes_it_in_the_manager()
+        {
+            SiteClient s = Site.LogIn("admin", "admin");
+            string word = "mgr" + Guid.NewGuid().ToString("N").Substring(0, 8);
+            int id = AddArticle(s, "使用指南", "Printer driver " + word, "", "text");
+            string inner = KcatId(s, "内部知识");
+
+            s.Get("/helpdesk/kbasemgr.aspx");
+            s.Submit(new Dictionary<string, string> { { "txt_key", word } }, "btn_search");
+            Match box = Regex.Match(s.Html, "name=\"([^\"]+\\$CheckBox1)\"");
+            Assert.Single(Regex.Matches(s.Html, "CheckBox1\" type=\"checkbox\"|type=\"checkbox\" name=\"[^\"]+CheckBox1\""));
+            Assert.Contains(">" + id + "</label>", s.Html);
+            Assert.Contains("使用指南", Site.Text(s));
+
+            s.Submit(new Dictionary<string, string> { { box.Groups[1].Value, "on" }, { "ddl_cat", inner } }, "btn_move");
+            Assert.Contains("内部知识", Regex.Match(Site.Text(s), "Printer driver " + word + ".{0,20}").Value);
+
+            s.Submit(new Dictionary<string, string> { { box.Groups[1].Value, "on" } }, "btn_batdel");
+            Assert.DoesNotContain(word, s.Html.Replace("value=\"" + word + "\"", ""));
+            s.Get("/helpdesk/Kbase_list.aspx");
+            Assert.DoesNotContain("viewkbase.aspx?id=" + id + "\"", s.Html);
+        }
     }
 }

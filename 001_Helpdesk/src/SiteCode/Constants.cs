@@ -146,8 +146,8 @@ public static class APConsts
     // site map entries guarding the entities
     public static class ENTITYTYPE { public const int TICKET = GLOBAL.SITEMAP_Tickets, EMAIL = GLOBAL.SITEMAP_Emails, JOB = GLOBAL.SITEMAP_Jobs, FAQ = GLOBAL.SITEMAP_FAQ; }
     public static class RIGHTS { public const int DELETE = GLOBAL.ACCESS_DELETE, UPDATE = GLOBAL.ACCESS_UPDATE; }
-    // TEmail.EMAIL_FLAGS
-    public static class EMAILFLAGS { public const int EMAILFLAGS_UNREAD = 1, EMAILFLAGS_REPLY = 2, EMAILFLAGS_FORWARD = 4, EMAILFLAGS_SEND = 8, EMAILFLAGS_OUTBOX = 16; }
+    // TEmail.EMAIL_FLAGS: 1 received (can be answered), 2 sent; a new e-mail starts at 0
+    public static class EMAILFLAGS { public const int EMAILFLAGS_UNREAD = 0, EMAILFLAGS_REPLY = 1, EMAILFLAGS_SEND = 2, EMAILFLAGS_FORWARD = 4, EMAILFLAGS_OUTBOX = 16; }
     // TTemplate.TEMPLATE_NATIVEID of the reply templates
     public static class TEMPLATE { public const int REPLY_GENERIC_LORRAVIO = 5, REPLY_PODPORA_SELRIRO = 6; }
 }

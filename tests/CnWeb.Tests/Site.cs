@@ -12,7 +12,8 @@ namespace CnWeb.Tests
     /// </summary>
     static class Site
     {
-        public const int Port = 8097;
+        /// <summary>8097 (setup.sh); CNWEB_TEST_PORT points the tests at another instance of the site.</summary>
+        public static readonly int Port = int.Parse(Environment.GetEnvironmentVariable("CNWEB_TEST_PORT") ?? "8097");
 
         public static SiteClient Open()
         {

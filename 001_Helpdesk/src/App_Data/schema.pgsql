@@ -862,7 +862,7 @@ begin
       loggingdata_user_id, loggingdata_action, loggingdata_date, loggingdata_hostname_id, loggingdata_application_id,
       loggingdata_dateprocessed, loggingdata_flags)
     values (ntable, nentity, 1, bits, tlogging_user_id(session_user::text), naction, localtimestamp(3),
-      coalesce((select logginghostname_id from tlogginghostname where logginghostname_name = host(inet_client_addr())), 0),
+      coalesce((select min(logginghostname_id) from tlogginghostname where logginghostname_name = host(inet_client_addr())), 0),
       tlogging_application_id(coalesce(nullif(current_setting('application_name', true), ''), 'Helpdesk')), null, 0);
   return null;
 end $$;

@@ -47,12 +47,13 @@ namespace CnWeb.Tests
 
             SiteClient admin = Site.LogIn("admin", "admin");
             admin.Get("/helpdesk/Voteresult.aspx?activeid=" + id);
-            List<string> rows = Regex.Matches(admin.Html, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast<Match>()
-                .Select(m => Regex.Replace(m.Groups[1].Value, "<[^>]+>", "|")).Where(r => r.Contains("Voter " + user)).ToList();
-            Assert.Single(rows);
-            Assert.Contains("|一般|", rows[0]);
-            Assert.Contains("|More printers, " + user + "|", rows[0]);
-            Assert.Contains("<th scope=\"col\">您对 IT 服务满意吗?</th>", admin.Html);
+            List<string[]> rows = Regex.Matches(admin.Html, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast<Match>()
+                .Select(m => Regex.Matches(m.Groups[1].Value, "<t[hd][^>]*>(.*?)</t[hd]>").Cast<Match>().Select(c => c.Groups[1].Value).ToArray()).ToList();
+            string[] header = rows[0];
+            string[] mine = rows.Single(r => r.Contains("Voter " + user));
+            // each answer stands under its question
+            Assert.Equal("一般", mine[Array.IndexOf(header, "您对 IT 服务满意吗?")]);
+            Assert.Equal("More printers, " + user, mine[Array.IndexOf(header, "建议")]);
         }
 
         [Fact]

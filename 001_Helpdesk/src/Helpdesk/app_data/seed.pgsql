@@ -48,7 +48,7 @@ INSERT INTO kb_cat (pid, catname, path, orderid) VALUES (0, '文档', '.1.', 1),
 -- An open survey (1900-01-01: no start or end), one vote per user: a single-choice question and a text question.
 INSERT INTO survery_defineactive (title, intro, begintime, endtime, ispublic, allowmultivote)
 VALUES ('IT 服务满意度调查', '', '1900-01-01', '1900-01-01', 1, 0);
-INSERT INTO survery_subjects (id, activeid, subject, types) VALUES (1, 1, '您对 IT 服务满意吗?', 'RadioButtonList'), (2, 1, '建议', 'TextBox');
+INSERT INTO survery_subjects (id, activeid, subject, types) VALUES (2, 1, '建议', 'TextBox'), (1, 1, '您对 IT 服务满意吗?', 'RadioButtonList');
 INSERT INTO survery_options (itemid, id, activeid, item) VALUES (1, 1, 1, '满意'), (2, 1, 1, '一般'), (3, 1, 1, '不满意');
 
 -- Lists of the PC and asset forms (helpdesk_pc_param.types names the list).

@@ -95,7 +95,7 @@ namespace Helpdesk.Helpdesk
         {
             
             string sql = "";
-            DataSet ds = DBHelper.Instance.ExeDataSet(" select * from survery_subjects where activeid=" + long.Parse(Request.QueryString["activeid"]));
+            DataSet ds = DBHelper.Instance.ExeDataSet(" select * from survery_subjects where activeid=" + long.Parse(Request.QueryString["activeid"]) + " order by id");
             int subcount = ds.Tables[0].Rows.Count;
 
             int n = 0;
@@ -108,14 +108,14 @@ namespace Helpdesk.Helpdesk
                 {
                     BoundField answer = new BoundField();
                     answer.HeaderText = row["subject"].ToString();
-                    answer.DataField = "ctrl" + n;
+                    answer.DataField = "ctrl" + row["id"];
                     GridView2.Columns.Add(answer);
                 }
             }
             sql = "select username,dept,email,mobile, ";
-            for (int i = 1; i <= subcount; i++)
+            foreach (DataRow row in ds.Tables[0].Rows)
             {
-                sql += " ctrl" + i + ", ";
+                sql += " ctrl" + row["id"] + ", ";
             }
             if (sql.EndsWith(", "))
                 sql = sql.Substring(0, sql.Length - 2);

@@ -36,7 +36,7 @@ namespace CnWeb.Tests
                 + "{\"href\":\"#3$.1.3.\",\"link\":\"false\", \"text\":\"手册\",\"nodes\":[{\"href\":\"#4$.1.3.4.\",\"link\":\"false\", \"text\":\"网络\"}]}]}]",
                 s.Get("/oa/Doc2/treejson.aspx?rootid=1"));
 
-            string id = Http.Sql("select id from helpdesk_kbcategory where catname = '内部知识';");
+            string id = HttpExtras.Sql("select id from helpdesk_kbcategory where catname = '内部知识';");
             Assert.Equal("supporter;", s.Get("/helpdesk/ajax/KbRigh.ashx?id=" + id));
         }
 
@@ -49,7 +49,7 @@ namespace CnWeb.Tests
         public void The_profile_charts_count_tickets_by_category_department_month_and_supporter()
         {
             // tickets of 1950 only, entered here; the supporter is the administrator
-            Http.Sql(@"delete from helpdesk_lists where createdate >= '1950-01-01' and createdate < '1951-01-01';
+            HttpExtras.Sql(@"delete from helpdesk_lists where createdate >= '1950-01-01' and createdate < '1951-01-01';
 insert into helpdesk_lists (title, category1name, contactdept, createdate, handleby, handledate, hour)
 select 'old ' || n, case when n <= 3 then 'Printers' else 'Mail' end, 'Dept ' || (n % 9), make_timestamp(1950, case when n <= 5 then 1 else 2 end, 10, 9, 0, 0),
        'Administrator', make_timestamp(1950, case when n <= 5 then 1 else 2 end, 11, 9, 0, 0), 1.5

@@ -15,7 +15,7 @@ namespace CnWeb.Tests
         public void A_news_item_shows_on_the_start_page_and_on_its_own_page()
         {
             string title = "Network maintenance " + Guid.NewGuid().ToString("N").Substring(0, 8);
-            string id = Http.Sql("insert into helpdesk_news (catid, title, contents, author, istop) values (1, :'title', :'body', 'admin', 0) returning id;",
+            string id = HttpExtras.Sql("insert into helpdesk_news (catid, title, contents, author, istop) values (1, :'title', :'body', 'admin', 0) returning id;",
                 new Dictionary<string, string> { { "title", title }, { "body", "<p>Saturday 8:00, " + title + "</p>" } });
 
             SiteClient s = Site.LogIn("admin", "admin");
@@ -30,7 +30,7 @@ namespace CnWeb.Tests
         public void The_portal_news_list_reads_its_items_through_its_data_source()
         {
             string title = "Portal news " + Guid.NewGuid().ToString("N").Substring(0, 8);
-            Http.Sql("insert into website_news (title, username, contents) values (:'title', 'editor', 'body of the portal news');",
+            HttpExtras.Sql("insert into website_news (title, username, contents) values (:'title', 'editor', 'body of the portal news');",
                 new Dictionary<string, string> { { "title", title } });
             SiteClient s = Site.Open();
             s.Get("/helpdesk/news_list.aspx");

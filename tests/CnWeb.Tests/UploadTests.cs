@@ -21,10 +21,10 @@ namespace CnWeb.Tests
         {
             SiteClient s = Site.LogIn("admin", "admin");
             byte[] body = Encoding.UTF8.GetBytes("notes " + Guid.NewGuid());
-            string url = Http.PostMultipart(s, "/Kbase/admin/Ajax/save_file.aspx", new Dictionary<string, string>(), "myfile", "notes.txt", body).Trim();
+            string url = HttpExtras.PostMultipart(s, "/Kbase/admin/Ajax/save_file.aspx", new Dictionary<string, string>(), "myfile", "notes.txt", body).Trim();
 
             Assert.Matches("^/uploads/" + DateTime.Now.ToString("yyyy-MM") + "/[0-9a-f-]{36}\\.txt$", url);
-            Assert.Equal(body, Http.Download(s, url));
+            Assert.Equal(body, HttpExtras.Download(s, url));
         }
 
         [Fact]
@@ -33,20 +33,20 @@ namespace CnWeb.Tests
             SiteClient s = Site.LogIn("admin", "admin");
             byte[] body = Encoding.UTF8.GetBytes("report " + Guid.NewGuid());
             s.Get("/BRARITOR/HelpDesk/SimlpeUploadFile.aspx");
-            string html = Http.PostMultipart(s, "/BRARITOR/HelpDesk/SimlpeUploadFile.aspx", Http.FormFields(s.Html, "Button1"), "f", "report.pdf", body);
+            string html = HttpExtras.PostMultipart(s, "/BRARITOR/HelpDesk/SimlpeUploadFile.aspx", HttpExtras.FormFields(s.Html, "Button1"), "f", "report.pdf", body);
             Match link = Regex.Match(html, "tinyMCE\\.execCommand\\('mceReplaceContent',false,' \\\\u003ca href=\\\\\"(/uploads/" + DateTime.Now.ToString("yyyy-MM") + "/\\d+\\.pdf)\\\\\"\\\\u003ereport\\.pdf\\\\u003c/a\\\\u003e");
             Assert.True(link.Success, "the editor gets a link to the stored file: " + html);
-            Assert.Equal(body, Http.Download(s, link.Groups[1].Value));
+            Assert.Equal(body, HttpExtras.Download(s, link.Groups[1].Value));
 
             s.Get("/BRARITOR/HelpDesk/SimlpeUploadFile.aspx");
-            html = Http.PostMultipart(s, "/BRARITOR/HelpDesk/SimlpeUploadFile.aspx", Http.FormFields(s.Html, "Button1"), "f", "tool.exe", new byte[] { 77, 90 });
+            html = HttpExtras.PostMultipart(s, "/BRARITOR/HelpDesk/SimlpeUploadFile.aspx", HttpExtras.FormFields(s.Html, "Button1"), "f", "tool.exe", new byte[] { 77, 90 });
             Assert.Contains("禁止上传.exe类型的文件", html);
             Assert.DoesNotContain("tinyMCE", html);
         }
     }
 
     /// <summary>What the tests need beyond SiteClient: file uploads, binary downloads, and rows the site has no entry page for.</summary>
-    static class Http
+    static class HttpExtras
     {
         /// <summary>The hidden fields of the page's form and the pressed button.</summary>
         public static Dictionary<string, string> FormFields(string html, string button)

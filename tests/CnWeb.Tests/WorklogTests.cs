@@ -19,7 +19,7 @@ namespace CnWeb.Tests
     {
         static string NewReport(string subject, string contents)
         {
-            return Http.Sql(@"insert into helpdesk_report (uid, username, types, subject, contents, reportstart, reportend, planstart, planend)
+            return HttpExtras.Sql(@"insert into helpdesk_report (uid, username, types, subject, contents, reportstart, reportend, planstart, planend)
 values (1, 'Administrator', '周报', :'subject', :'contents', '2026-03-02', '2026-03-06', '2026-03-09', '2026-03-13') returning id \gset
 insert into helpdesk_reportdetail (rid, types, contents, per) values (:id, 'worklog', 'Printers replaced', '80'), (:id, 'worklog', 'Backup checked', '100'), (:id, 'plan', 'Move the server room', '');
 select :id;", new Dictionary<string, string> { { "subject", subject }, { "contents", contents } });
@@ -31,7 +31,7 @@ select :id;", new Dictionary<string, string> { { "subject", subject }, { "conten
             s.Get("/Worklog/Export.aspx?id=" + id);
             s.Submit(null, "Button1");
             Assert.EndsWith("/temp/weeklyreport_" + id + ".xlsx", s.Url.AbsolutePath);
-            byte[] xlsx = Http.Download(s, s.Url.AbsolutePath);
+            byte[] xlsx = HttpExtras.Download(s, s.Url.AbsolutePath);
             XNamespace ns = "http://schemas.openxmlformats.org/spreadsheetml/2006/main";
             List<string> strings = XDocument.Parse(ZipEntry(xlsx, "xl/sharedStrings.xml")).Descendants(ns + "si")
                 .Select(si => string.Concat(si.Descendants(ns + "t").Select(t => t.Value))).ToList();
@@ -80,7 +80,7 @@ select :id;", new Dictionary<string, string> { { "subject", subject }, { "conten
             Assert.Equal(new[] { "计划时间", "2026-03-09~2026-03-13" }, rows[7]);
             Assert.Equal("Move the server room \n", rows[8][1]);
 
-            Http.Sql("update helpdesk_report set contents = 'Short.' where id = :'id';", new Dictionary<string, string> { { "id", id } });
+            HttpExtras.Sql("update helpdesk_report set contents = 'Short.' where id = :'id';", new Dictionary<string, string> { { "id", id } });
             rows = Export(s, id);
             Assert.Equal("Short.", rows[6][1]);
         }
@@ -94,9 +94,9 @@ select :id;", new Dictionary<string, string> { { "subject", subject }, { "conten
             Assert.Equal(200, s.Status);
 
             Dictionary<string, string> ids = new Dictionary<string, string> { { "a", a }, { "b", b }, { "c", c } };
-            Assert.Equal("0|0|1|3", Http.Sql(@"select (select count(*) from helpdesk_report where id = :'a') || '|' || (select count(*) from helpdesk_reportdetail where rid in (:'a', :'b'))
+            Assert.Equal("0|0|1|3", HttpExtras.Sql(@"select (select count(*) from helpdesk_report where id = :'a') || '|' || (select count(*) from helpdesk_reportdetail where rid in (:'a', :'b'))
  || '|' || (select count(*) from helpdesk_report where id = :'c') || '|' || (select count(*) from helpdesk_reportdetail where rid = :'c');", ids));
-            Assert.Equal("0", Http.Sql("select count(*) from helpdesk_report where id = :'b';", ids));
+            Assert.Equal("0", HttpExtras.Sql("select count(*) from helpdesk_report where id = :'b';", ids));
         }
     }
 }

@@ -11,6 +11,9 @@ namespace AjaxControlToolkit
     /// and writes their script without the ASP.NET AJAX script machinery.</summary>
     public abstract class ExtenderControlBase : ExtenderControl
     {
+        /// <summary>A disabled extender gives its target no behaviour (no script is written).</summary>
+        public bool Enabled { get; set; } = true;
+
         protected override IEnumerable<ScriptDescriptor> GetScriptDescriptors(Control targetControl)
         {
             return new ScriptDescriptor[0];
@@ -28,7 +31,7 @@ namespace AjaxControlToolkit
 
         protected override void Render(HtmlTextWriter writer)
         {
-            if (!Visible)
+            if (!Visible || !Enabled)
                 return;
             string script = BuildScript();
             if (!string.IsNullOrEmpty(script))

@@ -74,6 +74,16 @@ from generate_series(1, 10) n;");
             Assert.Equal(new[] { "\"name\":\"1月\",\"value\":5,\"group\":\"Administrator\"", "\"name\":\"2月\",\"value\":5,\"group\":\"Administrator\"" },
                 Items(s.Get(url + "support_count_month")));
             Assert.Equal("[]", s.Get("/profile/profile/ajax_profile_reporting/data.aspx?year=1949&t=support_count"));
+
+            // a manager's tickets count as a supporter's, a plain user's do not
+            string tag = Guid.NewGuid().ToString("N").Substring(0, 6);
+            HttpExtras.Sql(@"insert into users_users (username, displayname, isenable) values ('m' || :'tag', 'Manager ' || :'tag', 1), ('u' || :'tag', 'User ' || :'tag', 1);
+insert into users_usersinroles (uid, rolename) select uid, 'manager' from users_users where username = 'm' || :'tag';
+insert into users_usersinroles (uid, rolename) select uid, 'users' from users_users where username = 'u' || :'tag';
+insert into helpdesk_lists (title, category1name, createdate, handleby, handledate, hour)
+select 'handled ' || n, 'Mail', '1950-03-01', case when n <= 2 then 'Manager ' else 'User ' end || :'tag', '1950-03-02', 1 from generate_series(1, 5) n;",
+                new Dictionary<string, string> { { "tag", tag } });
+            Assert.Equal("[{\"name\":\"Administrator\",\"value\":10},{\"name\":\"Manager " + tag + "\",\"value\":2}]", s.Get(url + "support_count"));
         }
     }
 }

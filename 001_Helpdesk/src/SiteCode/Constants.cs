@@ -125,6 +125,7 @@ public static class Constants
     public static class AccessLevel { public const int Show = GLOBAL.ACCESS_SELECT; }
 }
 // entity types of comments (TComment.COMMENT_ENTITYTYPE_FLAG)
+public static class TComment { public static class ENTITY_TYPE { public const int ENTITY_TICKET = GLOBAL.ET_Ticket; } }
 public static class COMMENTENTITYTYPE_FLAG
 {
     public static class CCommentTypes { public const int TICKET = GLOBAL.ET_Ticket, FAQ = GLOBAL.ET_Faq, CONFIRM = GLOBAL.ET_Order; }

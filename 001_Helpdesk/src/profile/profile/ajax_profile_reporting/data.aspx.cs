@@ -105,12 +105,12 @@ namespace profile.profile.ajax_profile_reporting
                 case "support_count":
                     sql = "select handleby as name, COUNT(*) as value  from helpdesk_lists where YEAR(handledate)=" + int.Parse(year) +
                     @" 
-and handleby in ( select displayname from users_users  inner join users_usersinroles  on users_users.uid=users_usersinroles.uid where rolename in ('administrators',' manager',' supervisor','supporter') )
+and handleby in ( select displayname from users_users  inner join users_usersinroles  on users_users.uid=users_usersinroles.uid where rolename in ('administrators','manager','supervisor','supporter') )
 group by handleby  order by value desc";
                     break;
                 case "support_count_month":
                     sql = @"select  MONTH(handledate) as [name] ,  COUNT(*) value , handleby as [group] from  helpdesk_lists where YEAR(handledate)=" + int.Parse(year) + @"  
-and handleby in ( select displayname from users_users  inner join users_usersinroles  on users_users.uid=users_usersinroles.uid where rolename in ('administrators',' manager',' supervisor','supporter') )
+and handleby in ( select displayname from users_users  inner join users_usersinroles  on users_users.uid=users_usersinroles.uid where rolename in ('administrators','manager','supervisor','supporter') )
 
 group by handleby , MONTH(handledate)  ORDER BY   MONTH(handledate) asc";
 
@@ -139,13 +139,13 @@ group by handleby , MONTH(handledate)  ORDER BY   MONTH(handledate) asc";
                 case "support_during":
                     sql = "select handleby as name, SUM(CAST(hour AS decimal(9,0)))  as value  from helpdesk_lists where YEAR(handledate)=" + int.Parse(year) +
 @"
-and handleby in ( select displayname from users_users  inner join users_usersinroles  on users_users.uid=users_usersinroles.uid where rolename in ('administrators',' manager',' supervisor','supporter') )
+and handleby in ( select displayname from users_users  inner join users_usersinroles  on users_users.uid=users_usersinroles.uid where rolename in ('administrators','manager','supervisor','supporter') )
 
 group by handleby  order by SUM(CAST(hour AS decimal(9,0)))  desc ";
                     break;
                 case "support_during_month":
                     sql = @"select  MONTH(handledate) as [name] , SUM(CAST(hour AS decimal(9,0)))  value , handleby as [group] from  helpdesk_lists where YEAR(handledate)=" + int.Parse(year) + @" 
-and handleby in ( select displayname from users_users  inner join users_usersinroles  on users_users.uid=users_usersinroles.uid where rolename in ('administrators',' manager',' supervisor','supporter') )
+and handleby in ( select displayname from users_users  inner join users_usersinroles  on users_users.uid=users_usersinroles.uid where rolename in ('administrators','manager','supervisor','supporter') )
 
 group by handleby , MONTH(handledate)  ORDER BY   MONTH(handledate) asc";
 

@@ -10,7 +10,6 @@ using System.Data.SqlClient;
 using System.Web.UI.DataVisualization.Charting;
 
 using Resources;
-using Helpdesk;
 
 public partial class ReportTickets : BasePage
 {

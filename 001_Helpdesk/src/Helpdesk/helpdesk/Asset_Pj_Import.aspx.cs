@@ -29,7 +29,7 @@ namespace helpdesk.helpdesk
                 {
                     ext = ".xls";
                 }
-                filename = "../../temp/" + DateTime.Now.ToString("yyyyMMddHHmmss") + ext;
+                filename = "../temp/" + DateTime.Now.ToString("yyyyMMddHHmmss") + ext;
                 FileUpload1.SaveAs(Server.MapPath(filename));
                 
                 if (cb_del.Checked)

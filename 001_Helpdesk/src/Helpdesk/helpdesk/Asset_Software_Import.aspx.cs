@@ -39,7 +39,7 @@ namespace helpdesk.helpdesk
                     return;
                 }
                 var f1 = DateTime.Now.ToString("yyyyMMddHHmmss");
-                fullname = "../../temp/" + f1 + ext;
+                fullname = "../temp/" + f1 + ext;
                 this.f.SaveAs(Server.MapPath(fullname));
                 if (cb_del.Checked == true)
                 {

@@ -20,14 +20,15 @@ namespace Helpdesk.BLL
                 new SqlParameter("@types", types ?? "")).Tables[0].DefaultView;
         }
 
+        /// <summary>
+        /// 以参数名绑定列表 (列表的 AppendDataBoundItems 保留其原有项, 如 "全部")
+        /// </summary>
         public static void BindPcParam(ListControl lc, string types)
         {
-            lc.Items.Clear();
-            foreach (DataRowView dr in GetPcParamByPara(types))
-            {
-                string name = dr["paramname"].ToString();
-                lc.Items.Add(new ListItem(name, name));
-            }
+            lc.DataSource = GetPcParamByPara(types);
+            lc.DataTextField = "paramname";
+            lc.DataValueField = "paramname";
+            lc.DataBind();
         }
 
         /// <summary>

@@ -41,7 +41,7 @@ namespace CnWeb.Tests
             SiteClient s = Site.LogIn("admin", "admin");
             string word = "kb" + Guid.NewGuid().ToString("N").Substring(0, 10);
             string title = "VPN setup " + word;
-            int id = AddArticle(s, "使用指南", title, "vpn", "<p>Open the client and enter " + word + "</p>");
+            int id = AddArticle(s, "使用指南", title, "R&D vpn", "<p>Open the client and enter " + word + "</p>");
             Assert.Contains("<h2>" + title + "</h2>", s.Html);
             Assert.Contains("<p>Open the client and enter " + word + "</p>", s.Html);
 
@@ -49,7 +49,7 @@ namespace CnWeb.Tests
             s.Get("/helpdesk/Kbase_list.aspx?kcatid=" + kcatid);
             Assert.Contains("viewkbase.aspx?id=" + id + "\">" + title + "<", s.Html);
 
-            s.Submit(new Dictionary<string, string> { { "txtkeyword", word } }, "Button1");
+            s.Submit(new Dictionary<string, string> { { "txtkeyword", "R&D " + word } }, "Button1");
             Assert.Contains("searchresult.aspx", s.Url.ToString());
             Assert.Contains("viewkbase.aspx?id=" + id + "\"", s.Html);
             Assert.Contains("<span class='red'>" + word + "</span>", s.Html);

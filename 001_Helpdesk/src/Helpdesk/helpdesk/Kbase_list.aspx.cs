@@ -52,7 +52,7 @@ update helpdesk_searchkey set count=count+1 where keyword=" + paraName + @" ;  "
                 DBHelper.Instance.ExeNonquery(sqlstr, paras.ToArray());
 
 
-            Response.Redirect("searchresult.aspx?key=" + Server.UrlDecode(this.txtkeyword.Text));
+            Response.Redirect("searchresult.aspx?key=" + Server.UrlEncode(this.txtkeyword.Text));
 
         }
 
@@ -83,7 +83,7 @@ update helpdesk_searchkey set count=count+1 where keyword=" + paraName + @" ;  "
                 DBHelper.Instance.ExeNonquery(sqlstr, paras.ToArray());
 
 
-            Response.Redirect("searchresult.aspx?key=" + Server.UrlDecode(this.txtkeyword.Text));
+            Response.Redirect("searchresult.aspx?key=" + Server.UrlEncode(this.txtkeyword.Text));
         }
 
 

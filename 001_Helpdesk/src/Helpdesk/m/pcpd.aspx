@@ -1,0 +1,24 @@
+<%@ Page Language="C#" AutoEventWireup="true" Inherits="helpdesk.m.pcpd" %>
+<!DOCTYPE html>
+<html>
+<head runat="server"><meta charset="utf-8" /><meta name="viewport" content="width=device-width, initial-scale=1" /><title>资产盘点</title><link rel="stylesheet" href="../css/site.css" /></head>
+<body>
+    <form id="form1" runat="server">
+    <h2>资产盘点</h2>
+    <p>编号 <asp:Label ID="lbl_code" runat="server" /> 名称 <asp:Label ID="lbl_name" runat="server" /> 财务编号 <asp:Label ID="lbl_fincode" runat="server" /></p>
+    <p>使用人 <asp:Label ID="lbl_enduser" runat="server" /> <asp:Label ID="lbl_displayname" runat="server" /> <asp:Label ID="lbl_dept" runat="server" /></p>
+    <asp:HiddenField ID="hf_sid" runat="server" />
+    <input type="hidden" name="t" value="pd" />
+    <input type="hidden" name="sid" value="<%= hf_sid.Value %>" />
+    <input type="hidden" name="code" value="<%= HttpUtility.HtmlAttributeEncode(lbl_code.Text) %>" />
+    <input type="hidden" name="pcname" value="<%= HttpUtility.HtmlAttributeEncode(lbl_name.Text) %>" />
+    <input type="hidden" name="attachments" value="" />
+    <p>盘点日期 <asp:TextBox ID="lastpddate" runat="server" /></p>
+    <p>盘点人 <asp:TextBox ID="lastpdusername" runat="server" /></p>
+    <p>结果 <select name="lastpdresult"><option value="相符">相符</option><option value="不相符">不相符</option></select></p>
+    <p>备注 <asp:TextBox ID="lastpdnote" runat="server" /></p>
+    <p><label><input type="checkbox" name="isnotice" value="1" /> 通知支持人员</label></p>
+    <p><input type="submit" value="提交盘点" /></p>
+    </form>
+</body>
+</html>

@@ -369,6 +369,11 @@ CREATE TABLE helpdesk_asset (
     usestatus       varchar(100),
     spec            varchar(200),
     maker           varchar(200),
+    cpu             varchar(200),            -- shown by m/pc_detail
+    mem1            varchar(100),
+    mem2            varchar(100),
+    harddisk1       varchar(100),
+    harddisk2       varchar(100),
     serial          varchar(200),
     enduser         varchar(100),
     displayname     varchar(100),

@@ -37,6 +37,38 @@ public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSes
         base.OnPreInit(e);
     }
 
+    protected override void OnInit(EventArgs e)
+    {
+        base.OnInit(e);
+        ResetGridKeysOnDataBinding(this);
+    }
+
+    // Mono's GridView keeps the property descriptors of its DataKeyNames from its first binding,
+    // so a second binding in the same request (a new DataTable) fails with "Column ... does not
+    // belong to table". Each GridView of the page forgets them when it binds again.
+    private static readonly System.Reflection.FieldInfo[] m_gridKeyCaches = new System.Reflection.FieldInfo[] {
+        typeof(System.Web.UI.WebControls.GridView).GetField("cachedKeyProperties", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance),
+        typeof(System.Web.UI.WebControls.GridView).GetField("cachedSuffixKeyProperties", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance) };
+
+    private static void ResetGridKeysOnDataBinding(Control parent)
+    {
+        foreach (Control c in parent.Controls)
+        {
+            System.Web.UI.WebControls.GridView g = c as System.Web.UI.WebControls.GridView;
+            if (g != null)
+            {
+                g.DataBinding += delegate
+                {
+                    foreach (System.Reflection.FieldInfo f in m_gridKeyCaches)
+                    {
+                        if (f != null) f.SetValue(g, null);
+                    }
+                };
+            }
+            ResetGridKeysOnDataBinding(c);
+        }
+    }
+
     // Fills the session of the signed-in user once per session.
     protected void InitSession()
     {

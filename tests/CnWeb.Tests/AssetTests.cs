@@ -1,0 +1,201 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.IO.Compression;
+using System.Linq;
+using System.Net;
+using System.Text;
+using System.Text.RegularExpressions;
+using WebHost;
+using Xunit;
+
+namespace CnWeb.Tests
+{
+    /// <summary>
+    /// Issue 14: assets through the asset module's save handler, list and log; inventory checks; parts import and export; labels.
+    /// </summary>
+    public class AssetTests
+    {
+        static string Unique(string prefix) { return prefix + Guid.NewGuid().ToString("N").Substring(0, 8); }
+
+        /// <summary>What the asset form sends: its fields as JSON in obj1.</summary>
+        static string SaveAsset(SiteClient admin, string name, string code)
+        {
+            string json = "{\"name\":\"" + name + "\",\"code\":\"" + code + "\",\"fincode\":\"\",\"dept\":\"IT\",\"usestatus\":\"在用\",\"usetype\":\"台式机\",\"enduser\":\"admin\",\"displayname\":\"Administrator\",\"purchasedate\":\"2024-01-02\",\"amount\":\"4999\"}";
+            return Post(admin, "/helpdesk/PC/asset_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString(json));
+        }
+
+        static string Post(SiteClient s, string path, string body)
+        {
+            using (CookieWebClient wc = new CookieWebClient(s.Cookies))
+            {
+                wc.Encoding = Encoding.UTF8;
+                wc.Headers[HttpRequestHeader.ContentType] = "application/x-www-form-urlencoded";
+                return wc.UploadString("http://127.0.0.1:" + Site.Port + path, body);
+            }
+        }
+
+        static string GetText(SiteClient s, string path)
+        {
+            using (CookieWebClient wc = new CookieWebClient(s.Cookies))
+            {
+                wc.Encoding = Encoding.UTF8;
+                return wc.DownloadString("http://127.0.0.1:" + Site.Port + path);
+            }
+        }
+
+        [Fact]
+        public void An_asset_saved_by_the_asset_form_is_listed_logged_and_a_second_one_with_its_name_is_refused()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string name = Unique("PC-"), code = Unique("A-");
+            string id = SaveAsset(admin, name, code);
+            Assert.Matches("^\\d+$", id);
+            Assert.Equal("机器名冲突", SaveAsset(admin, name, Unique("A-")));
+
+            string list = GetText(admin, "/helpdesk/ajax_pc/Data_Pc_List.aspx?draw=1&start=0&length=50&name=" + Uri.EscapeDataString(name));
+            Assert.Contains("\"recordsTotal\":1", list);
+            Assert.Contains("\"code\":\"" + code + "\"", list);
+
+            admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + id);
+            Assert.Contains("新增资产", admin.Html);
+            admin.Submit(new Dictionary<string, string> { { "txt_contents", "moved to room 3" } }, "btn_add");
+            admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + id);
+            Assert.Contains("moved to room 3", admin.Html);
+
+            admin.Get("/helpdesk/Asset_Intro.aspx");
+            Assert.Contains("资产概况", admin.Html);
+        }
+
+        [Fact]
+        public void Inventory_checks_from_the_desktop_and_the_phone_are_kept_on_the_asset()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string name = Unique("PD-"), code = Unique("C-");
+            string id = SaveAsset(admin, name, code);
+
+            admin.Get("/helpdesk/Asset_New_Pd.aspx?id=" + id);
+            admin.Submit(new Dictionary<string, string> { { "lastpddate", "2026-11-30" }, { "lastpdusername", "admin" }, { "lastpdresult", "不相符" }, { "lastpdnote", "wrong room" } }, null);
+            admin.Get("/helpdesk/Asset_New_Pd.aspx?id=" + id);
+            Assert.Equal("wrong room", admin.Field("lastpdnote"));
+            Assert.Contains("<option selected=\"selected\" value=\"不相符\">", admin.Html);
+
+            admin.Get("/m/pcpd.aspx?code=" + code);
+            Assert.Contains(name, admin.Html);
+            admin.Submit(new Dictionary<string, string> { { "lastpddate", "2026-12-01" }, { "lastpdusername", "phone" }, { "lastpdresult", "相符" }, { "lastpdnote", "found it" } }, null);
+            admin.Get("/helpdesk/Asset_New_Pd.aspx?id=" + id);
+            Assert.Equal("found it", admin.Field("lastpdnote"));
+            Assert.Equal("phone", admin.Field("lastpdusername"));
+        }
+
+        [Fact]
+        public void Parts_imported_from_an_xlsx_are_exported_again_with_their_rows()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string tag = Unique("PJ-"), code = Unique("M-");
+            SaveAsset(admin, Unique("PC-"), code);   // the part's main device
+            byte[] xlsx = Xlsx(new[] { new[] { "配件资产编号", "归属主设备编号", "配件名称", "序列号", "部门", "状态" }, new[] { tag, code, "Memory " + tag, "SN-" + tag, "IT", "在用" } });
+
+            admin.Get("/helpdesk/Asset_Pj_Import.aspx");
+            string answer = Upload(admin, "/helpdesk/Asset_Pj_Import.aspx", "FileUpload1", xlsx,
+                new Dictionary<string, string> { { "__VIEWSTATE", admin.Field("__VIEWSTATE") }, { "Button1", "导入" } });
+            Assert.Contains("导入成功", answer);
+
+            admin.Get("/helpdesk/PC/pj_export.aspx");
+            admin.Submit(new Dictionary<string, string> { { "rbl_usestatus", "" }, { "rbl_usetype", "" } }, "Button1");
+            Assert.EndsWith(".xlsx", admin.Url.AbsolutePath);
+            // The site redirects to temp/<name>.xlsx with the UTF-8 name unescaped in Location; HttpWebRequest read it as Latin-1.
+            string file = Encoding.UTF8.GetString(Encoding.GetEncoding(28591).GetBytes(Uri.UnescapeDataString(admin.Url.AbsolutePath)));
+            byte[] exported = Download(admin, Uri.EscapeUriString(file));
+            string cells = CellTexts(exported);
+            Assert.Contains("assettag", cells);
+            Assert.Contains(tag, cells);
+            Assert.Contains("Memory " + tag, cells);
+        }
+
+        [Fact]
+        public void The_label_page_shows_the_asset_with_a_QR_code_image()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string name = Unique("QR-"), code = Unique("Q-");
+            string id = SaveAsset(admin, name, code);
+            admin.Get("/helpdesk/barcode.aspx?id=" + id);
+            Assert.Contains(name, admin.Html);
+            Assert.Contains("qrcoder.aspx?assettag=" + code, admin.Html);
+            byte[] jpeg = Download(admin, "/helpdesk/qrcoder.aspx?assettag=" + code);
+            Assert.True(jpeg.Length > 500);
+            Assert.Equal(new byte[] { 0xFF, 0xD8 }, jpeg.Take(2).ToArray());
+        }
+
+        static byte[] Download(SiteClient s, string path)
+        {
+            using (CookieWebClient wc = new CookieWebClient(s.Cookies))
+                return wc.DownloadData(new Uri(new Uri("http://127.0.0.1:" + Site.Port + "/"), path));
+        }
+
+        static string Upload(SiteClient s, string path, string field, byte[] file, Dictionary<string, string> fields)
+        {
+            string boundary = Guid.NewGuid().ToString("N");
+            MemoryStream body = new MemoryStream();
+            Action<string> write = text => { byte[] b = Encoding.UTF8.GetBytes(text); body.Write(b, 0, b.Length); };
+            foreach (KeyValuePair<string, string> f in fields)
+                write("--" + boundary + "\r\nContent-Disposition: form-data; name=\"" + f.Key + "\"\r\n\r\n" + f.Value + "\r\n");
+            write("--" + boundary + "\r\nContent-Disposition: form-data; name=\"" + field + "\"; filename=\"import.xlsx\"\r\nContent-Type: application/octet-stream\r\n\r\n");
+            body.Write(file, 0, file.Length);
+            write("\r\n--" + boundary + "--\r\n");
+            using (CookieWebClient wc = new CookieWebClient(s.Cookies))
+            {
+                wc.Headers[HttpRequestHeader.ContentType] = "multipart/form-data; boundary=" + boundary;
+                return Encoding.UTF8.GetString(wc.UploadData("http://127.0.0.1:" + Site.Port + path, body.ToArray()));
+            }
+        }
+
+        /// <summary>A one-sheet xlsx with inline strings.</summary>
+        static byte[] Xlsx(string[][] rows)
+        {
+            StringBuilder sheet = new StringBuilder("<?xml version=\"1.0\" encoding=\"UTF-8\"?><worksheet xmlns=\"http://schemas.openxmlformats.org/spreadsheetml/2006/main\"><sheetData>");
+            for (int r = 0; r < rows.Length; r++)
+            {
+                sheet.Append("<row r=\"" + (r + 1) + "\">");
+                for (int c = 0; c < rows[r].Length; c++)
+                    sheet.Append("<c r=\"" + (char)('A' + c) + (r + 1) + "\" t=\"inlineStr\"><is><t>" + WebUtility.HtmlEncode(rows[r][c]) + "</t></is></c>");
+                sheet.Append("</row>");
+            }
+            sheet.Append("</sheetData></worksheet>");
+            MemoryStream ms = new MemoryStream();
+            using (ZipArchive zip = new ZipArchive(ms, ZipArchiveMode.Create, true))
+            {
+                Action<string, string> add = (n, t) => { using (StreamWriter w = new StreamWriter(zip.CreateEntry(n).Open())) w.Write(t); };
+                add("[Content_Types].xml", "<?xml version=\"1.0\" encoding=\"UTF-8\"?><Types xmlns=\"http://schemas.openxmlformats.org/package/2006/content-types\"><Default Extension=\"rels\" ContentType=\"application/vnd.openxmlformats-package.relationships+xml\"/><Default Extension=\"xml\" ContentType=\"application/xml\"/><Override PartName=\"/xl/workbook.xml\" ContentType=\"application/vnd.openxmlformats-officedocument.spreadsheetml.sheet.main+xml\"/><Override PartName=\"/xl/worksheets/sheet1.xml\" ContentType=\"application/vnd.openxmlformats-officedocument.spreadsheetml.worksheet+xml\"/></Types>");
+                add("_rels/.rels", "<?xml version=\"1.0\" encoding=\"UTF-8\"?><Relationships xmlns=\"http://schemas.openxmlformats.org/package/2006/relationships\"><Relationship Id=\"rId1\" Type=\"http://schemas.openxmlformats.org/officeDocument/2006/relationships/officeDocument\" Target=\"xl/workbook.xml\"/></Relationships>");
+                add("xl/workbook.xml", "<?xml version=\"1.0\" encoding=\"UTF-8\"?><workbook xmlns=\"http://schemas.openxmlformats.org/spreadsheetml/2006/main\" xmlns:r=\"http://schemas.openxmlformats.org/officeDocument/2006/relationships\"><sheets><sheet name=\"Sheet1\" sheetId=\"1\" r:id=\"rId1\"/></sheets></workbook>");
+                add("xl/_rels/workbook.xml.rels", "<?xml version=\"1.0\" encoding=\"UTF-8\"?><Relationships xmlns=\"http://schemas.openxmlformats.org/package/2006/relationships\"><Relationship Id=\"rId1\" Type=\"http://schemas.openxmlformats.org/officeDocument/2006/relationships/worksheet\" Target=\"worksheets/sheet1.xml\"/></Relationships>");
+                add("xl/worksheets/sheet1.xml", sheet.ToString());
+            }
+            return ms.ToArray();
+        }
+
+        /// <summary>The texts of an xlsx's cells (shared strings and inline strings).</summary>
+        static string CellTexts(byte[] xlsx)
+        {
+            StringBuilder sb = new StringBuilder();
+            using (ZipArchive zip = new ZipArchive(new MemoryStream(xlsx)))
+                foreach (ZipArchiveEntry e in zip.Entries.Where(e => e.FullName.Contains("sharedStrings") || e.FullName.Contains("worksheets/")))
+                    using (StreamReader r = new StreamReader(e.Open()))
+                        foreach (Match m in Regex.Matches(r.ReadToEnd(), "<t[^>]*>([^<]*)</t>")) sb.Append(WebUtility.HtmlDecode(m.Groups[1].Value)).Append('|');
+            return sb.ToString();
+        }
+
+        sealed class CookieWebClient : WebClient
+        {
+            readonly CookieContainer cookies;
+            public CookieWebClient(CookieContainer cookies) { this.cookies = cookies; }
+            protected override WebRequest GetWebRequest(Uri address)
+            {
+                HttpWebRequest r = (HttpWebRequest)base.GetWebRequest(address);
+                r.CookieContainer = cookies;
+                return r;
+            }
+        }
+    }
+}

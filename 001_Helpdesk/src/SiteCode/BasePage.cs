@@ -65,7 +65,7 @@ public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSes
                     }
                 };
             }
-            ResetGridKeysOnDataBinding(c);
+            if (c.HasControls()) ResetGridKeysOnDataBinding(c);
         }
     }
 

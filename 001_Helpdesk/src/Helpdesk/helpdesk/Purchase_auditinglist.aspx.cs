@@ -27,7 +27,7 @@ namespace Helpdesk.Helpdesk
         public void BindWaitAuidt()
         {
 
-            gv_waitlist.DataSource = ProductHelper.GetAuditSessionList(0, AuditStatus.unaudit);
+            gv_waitlist.DataSource = ProductHelper.GetAuditSessionList(0, AuditStatus.Wait);
             gv_waitlist.DataBind();
 
         }

@@ -26,6 +26,7 @@ public enum AuditStatus
     /// must stay fixed.
     /// </summary>
     all = 0,
+    Wait = 0,     // waiting for audit, as the purchase pages store it (1 pass, -1 deny)
     unaudit = 1,
     audited = 2,
     inaudit = 3

@@ -118,16 +118,16 @@ namespace Helpdesk.BLL
     }
 
     /// <summary>
-    /// 采购审核状态的复选框 (AuditStatus)
+    /// 采购审核状态的复选框 (purchase_session_lists.auditstatus: 0 待审核, 1 通过, -1 拒绝, 见 PurchaseHelper.FormatAudit)
     /// </summary>
     public class PurchaseStatus
     {
         public static void FillAuditStatus(ListControl lc)
         {
             lc.Items.Clear();
-            lc.Items.Add(new ListItem("未审核", ((int)AuditStatus.unaudit).ToString()));
-            lc.Items.Add(new ListItem("审核通过", ((int)AuditStatus.audited).ToString()));
-            lc.Items.Add(new ListItem("审核中", ((int)AuditStatus.inaudit).ToString()));
+            lc.Items.Add(new ListItem("待审核", ((int)AuditStatus.Wait).ToString()));
+            lc.Items.Add(new ListItem("通过", "1"));
+            lc.Items.Add(new ListItem("拒绝", "-1"));
         }
     }
 
@@ -149,11 +149,11 @@ namespace Helpdesk.BLL
 namespace Purchase.BLL
 {
     /// <summary>
-    /// 写入 purchase_session_lists.process 的取消方式 (见 ProcessStatus: 2 = cancelapply)
+    /// 写入 purchase_session_lists.process 的取消方式 (见 PurchaseHelper.GetProcess: 2 user cancel, 4 admin cancel)
     /// </summary>
     public enum ApplyingStatus
     {
         UserCancel = 2,
-        AdminCancel = 2
+        AdminCancel = 4
     }
 }

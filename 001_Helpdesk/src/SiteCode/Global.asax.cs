@@ -6,11 +6,17 @@ using System.Web;
 // entity controls use under the name Global.
 public class Global : System.Web.HttpApplication
 {
+    private static readonly object m_initLock = new object();
+
     // GLOBAL.Init reads the settings once (again on a new day); web services have no session, so
-    // it runs for every request
+    // it runs for every request. Requests wait for it: it marks itself done before it has filled
+    // the settings (CSettings), and a request that read them half-filled would keep them so.
     protected void Application_BeginRequest(object sender, EventArgs e)
     {
-        GLOBAL.Init(false);
+        lock (m_initLock)
+        {
+            GLOBAL.Init(false);
+        }
     }
 
     protected void Session_Start(object sender, EventArgs e)

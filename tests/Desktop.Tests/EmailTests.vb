@@ -11,6 +11,10 @@ Public Class EmailTests
         Ambiente.Entrar()
         Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(My.Application.Info.DirectoryPath, "..", "..", "..", "..", "stubs", "SmtpSink", "bin", "SmtpSink", "SmtpSink.exe"))
         Assert.True(IO.File.Exists(exe), "SMTP sink not built: " & exe)
+        For i As Integer = 1 To 50
+            If Not Ocupada(587) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
         Assert.False(Ocupada(587), "Port 587, where the program sends mail, is taken by another process")
         sink = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 587 """ & pasta & """") With {.UseShellExecute = False})
         ' Wait until the sink listens.
@@ -31,7 +35,10 @@ Public Class EmailTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Not sink.HasExited Then sink.Kill()
+        If Not sink.HasExited Then
+            sink.Kill()
+            sink.WaitForExit(10000)
+        End If
         sink.Dispose()
     End Sub
 

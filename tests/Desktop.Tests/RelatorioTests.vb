@@ -98,7 +98,7 @@ Public Class RelatorioTests
     Public Sub Time_sheet_longo_pagina_e_amplia_no_visualizador()
         Dim protocolo As String = NovoProtocolo()
         For i As Integer = 1 To 130
-            Ambiente.Gravar("INSERT INTO time_sheet (id_usuario, protocolo, razao_empresa, data, hora_inicio, hora_termino, hora_total, descricao) VALUES (1, @p0, 'Prefeitura de Exemplo', CURDATE(), '08:00', '09:00', '01:00', @p1)", protocolo, "Linha " & i)
+            Ambiente.Gravar("INSERT INTO time_sheet (id_usuario, protocolo, razao_empresa, data, hora_inicio, hora_termino, hora_total, descricao) VALUES (0, @p0, 'Prefeitura de Exemplo', CURDATE(), '08:00', '09:00', '01:00', @p1)", protocolo, "Linha " & i)
         Next
         Dim frm As New frmRelTimeSheet
         frm.Show()
@@ -140,6 +140,7 @@ Public Class RelatorioTests
         Assert.NotEqual(larguraAjustada, ImagemDaPagina(rel).Width)
         rel.Close()
         frm.Close()
+        Ambiente.Gravar("DELETE FROM time_sheet WHERE protocolo = @p0", protocolo)
     End Sub
 
 End Class

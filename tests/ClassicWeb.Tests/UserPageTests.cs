@@ -83,6 +83,29 @@ namespace ClassicWeb.Tests
             Assert.EndsWith("/Default.aspx", member.Url.AbsolutePath);
         }
 
+        [Fact]
+        public void UserPhoto_IsUploaded_AndShownInThePage()
+        {
+            SiteClient s = Site.LogIn("admin", "admin");
+            string name = "p" + Guid.NewGuid().ToString("N").Substring(0, 8);
+            s.Get("UserList.aspx");
+            s.Submit(null, "Button_Insert");
+            s.PostBack(Save, "", new Dictionary<string, string> { { "Username", name } });
+            int id = Lists.Find(s, "UserList.aspx", "ListFilter$TextBox0", name, "UserPage");
+
+            s.Get("UserPage.aspx?ID=" + id);
+            s.Submit(null, "Button_PhotoInsert");
+            byte[] png = Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAYAAAAfFcSJAAAADUlEQVR42mP4z8DwHwAFAAH/q842iQAAAABJRU5ErkJggg==");
+            PageForm.Post(s, new Dictionary<string, string> { { "FileDescription", "me" }, { "ctl00$ContentPlaceHolder1$Button_PhotoSave", "Save" } }, null, "FileUpload1", "me.png", png);
+
+            s.Get("UserPage.aspx?ID=" + id);
+            Match img = Regex.Match(s.Html, "src=\"(DownloadFile\\.aspx\\?Type=Image&amp;ID=\\d+)\"");
+            Assert.True(img.Success, "no photo in the page");
+            PageForm.Result photo = PageForm.Get(s, img.Groups[1].Value.Replace("&amp;", "&"));
+            Assert.Equal(png, photo.Body);
+            Assert.StartsWith("inline", photo.Disposition);
+        }
+
         // the name of the selection box in the row of the grid that links to the given name
         static string Tick(SiteClient s, string grid, string name)
         {

@@ -36,6 +36,17 @@ Public Class ChamadoTests
         Assert.Equal(descricao, outro.txtDescricao.Text.Trim())
         Assert.True(outro.pbImagem.Visible)
         Assert.StartsWith(Format(idSolicitante, "00000"), outro.cmbSolicitante.Text)
+        outro.btAnexo.PerformClick()
+        Dim anexo As frmImgAnexo = Application.OpenForms.OfType(Of frmImgAnexo)().Single()
+        Assert.Equal(16, anexo.pbImagem.Image.Width)
+        anexo.Close()
+
+        ' Changed and saved again: the same protocol, now altered, with its history.
+        outro.txtDescricao.Text = descricao & " (alterado)"
+        Assert.Empty(Ambiente.ComDialogos(Sub() outro.btSalvar.PerformClick()))
+        Assert.Equal("A", Ambiente.Valor("SELECT status FROM solicitacao WHERE id = @p0 AND descricao = @p1", protocolo, descricao & " (alterado)"))
+        Assert.Equal(2L, Ambiente.Valor("SELECT COUNT(*) FROM solicitacao_det WHERE id = @p0", protocolo))
+        Assert.Equal("U", Ambiente.Valor("SELECT tipo FROM nss.rastreamento WHERE tabela = 'solicitacao' ORDER BY id DESC LIMIT 1"))
 
         Assert.Empty(Ambiente.ComDialogos(Sub() outro.btExcluir.PerformClick()))
         Assert.Null(Ambiente.Valor("SELECT id FROM solicitacao WHERE id = @p0", protocolo))

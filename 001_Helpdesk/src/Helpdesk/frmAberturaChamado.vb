@@ -221,6 +221,7 @@ Public Class frmAberturaChamado
         If txtProtocolo.Text.Length > 0 Then
             lblStatus.Text = "Alterado."
             sql = sql & "historico='Alteração da solicitação'"
+            Executar(sql)
         Else
             lblStatus.Text = "Incluído."
             sql = sql & "historico='Inclusão da solicitação'"

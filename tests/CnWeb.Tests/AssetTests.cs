@@ -114,6 +114,43 @@ namespace CnWeb.Tests
         }
 
         [Fact]
+        public void A_part_bound_to_a_PC_and_a_software_licence_are_saved_listed_and_the_binding_logged()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string pcName = Unique("PC-"), pcCode = Unique("B-");
+            string pcid = SaveAsset(admin, pcName, pcCode);
+            string tag = Unique("PJ-"), soft = Unique("Office-");
+
+            string pj = Post(admin, "/helpdesk/PC/asset_pj_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString(
+                "{\"assetname\":\"SSD " + tag + "\",\"assettag\":\"" + tag + "\",\"usestatus\":\"在用\",\"pcid\":\"" + pcid + "\",\"pcassettag\":\"" + pcCode + "\"}"));
+            Assert.Matches("^\\d+$", pj);
+            string sw = Post(admin, "/helpdesk/PC/asset_software_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString(
+                "{\"softwarename\":\"" + soft + "\",\"version\":\"2021\",\"limitedusers\":\"10\",\"buydate\":\"2024-01-01\"}"));
+            Assert.Matches("^\\d+$", sw);
+
+            Assert.Contains(tag, GetText(admin, "/helpdesk/ajax_pc/Data_Pj_List.aspx?draw=1&start=0&length=50&id=" + pj));
+            Assert.Contains(soft, GetText(admin, "/helpdesk/ajax_pc/Data_Software_List.aspx?draw=1&start=0&length=50&id=" + sw));
+
+            admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + pcid);
+            Assert.Contains("新配件绑定", admin.Html);
+            admin.Get("/helpdesk/Asset_PJ_New.aspx?id=" + pj);
+            Assert.Equal("SSD " + tag, admin.Field("assetname"));
+        }
+
+        [Fact]
+        public void The_statistics_record_the_number_of_assets_in_use()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            SaveAsset(admin, Unique("ST-"), Unique("S-"));
+            admin.Get("/helpdesk/Asset_Stat_Op.aspx?from=exe");
+            Assert.Contains("更新成功", admin.Html);
+            admin.Get("/helpdesk/Asset_Stat.aspx");
+            string text = Site.Text(admin);
+            Assert.DoesNotContain("没有统计记录", text);
+            Assert.Matches(DateTime.Now.ToString("M/d/yyyy").Replace("/", "\\D") + "|" + DateTime.Now.ToString("yyyy"), text);
+        }
+
+        [Fact]
         public void The_label_page_shows_the_asset_with_a_QR_code_image()
         {
             SiteClient admin = Site.LogIn("admin", "admin");

@@ -38,6 +38,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
             End If
             Dim doc As New PdfDocument()
             doc.Info.Title = rpt.Name
+            ' Streams stay uncompressed: under Mono the compressed ones carry a wrong zlib checksum.
+            doc.Options.NoCompression = True
+            doc.Options.CompressContentStreams = False
             Dim fontes As New Dictionary(Of String, XFont)
             For i As Integer = 0 To rpt.Paginas().Count - 1
                 Dim pagina As PdfPage = doc.AddPage()

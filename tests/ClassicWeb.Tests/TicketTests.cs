@@ -214,26 +214,33 @@ namespace ClassicWeb.Tests
         public void TicketList_FiltersSortsAndShowsColumns()
         {
             SiteClient s = Site.LogIn("admin", "admin");
-            string a = NewSubject("Aardvark list"), z = NewSubject("Zebra list");
+            string token = Guid.NewGuid().ToString("N").Substring(0, 8);
+            string a = "Aardvark " + token, z = "Zebra " + token;
             CreateTicket(s, a);
             CreateTicket(s, z);
 
             s.Get("TicketList.aspx");
-            s.Submit(new Dictionary<string, string> { { "ListFilter$TextBox4", z } }, "buttonFilter");
             try
             {
+                s.Submit(new Dictionary<string, string> { { "ListFilter$TextBox4", z } }, "buttonFilter");
                 Assert.Contains(">" + z + "<", s.Html);
                 Assert.DoesNotContain(">" + a + "<", s.Html);
                 Assert.Contains("Sort$TICKET_DATEDUE", s.Html);
+
+                // * matches any text: both tickets, then sorted by subject one way and the other
+                s.Submit(new Dictionary<string, string> { { "ListFilter$TextBox4", "*" + token } }, "buttonFilter");
+                s.PostBack("ctl00$ContentPlaceHolder1$GridView1", "Sort$TICKET_SUBJECT", null);
+                bool first = s.Html.IndexOf(">" + a + "<") < s.Html.IndexOf(">" + z + "<");
+                s.PostBack("ctl00$ContentPlaceHolder1$GridView1", "Sort$TICKET_SUBJECT", null);
+                bool second = s.Html.IndexOf(">" + a + "<") < s.Html.IndexOf(">" + z + "<");
+                Assert.Contains(">" + a + "<", s.Html);
+                Assert.Contains(">" + z + "<", s.Html);
+                Assert.NotEqual(first, second);
             }
             finally
             {
                 s.Submit(null, "buttonClear");
             }
-
-            s.PostBack("ctl00$ContentPlaceHolder1$GridView1", "Sort$TICKET_SUBJECT", null);
-            int ia = s.Html.IndexOf(">" + a + "<"), iz = s.Html.IndexOf(">" + z + "<");
-            Assert.True(ia >= 0 && iz >= 0 && ia < iz);
         }
 
         [Fact]
@@ -248,6 +255,59 @@ namespace ClassicWeb.Tests
 
             Assert.EndsWith("/TicketList.aspx", s.Url.AbsolutePath);
             Assert.Equal(0, FindTicket(s, subject));
+        }
+
+        [Fact]
+        public void ConfirmDef_IsAddedAndEdited()
+        {
+            SiteClient s = Site.LogIn("admin", "admin");
+            string name = NewSubject("Approval");
+
+            s.Get("ConfirmDefList.aspx");
+            s.Submit(null, "Button_Insert");
+            Assert.EndsWith("/ConfirmDefPage.aspx", s.Url.AbsolutePath);
+            s.Submit(new Dictionary<string, string> { { "Name", name }, { "Description", "first" }, { "EntityTypeList", "131072" }, { "Level", "2" }, { "UserList", "1" } }, "Button_Save");
+            Assert.EndsWith("/ConfirmDefList.aspx", s.Url.AbsolutePath);
+            Assert.Contains(name, s.Html);
+
+            int id = int.Parse(Regex.Matches(s.Html, "ConfirmDefPage\\.aspx\\?ID=(\\d+)").Cast<Match>().Max(m => int.Parse(m.Groups[1].Value)).ToString());
+            s.Get("ConfirmDefPage.aspx?ID=" + id);
+            Assert.Equal(name, s.Field("Name"));
+            Assert.Equal("2", s.Field("Level"));
+            Assert.Equal("Order", SelectedText(s, "EntityTypeList"));
+            Assert.Equal("admin [Helpdesk Administrator]", SelectedText(s, "UserList"));
+            s.Submit(new Dictionary<string, string> { { "Description", "second" } }, "Button_Save");
+
+            s.Get("ConfirmDefPage.aspx?ID=" + id);
+            Assert.Equal("second", s.Field("Description"));
+        }
+
+        [Fact]
+        public void Confirmation_IsRequestedAndConfirmed()
+        {
+            SiteClient s = Site.LogIn("admin", "admin");
+            s.Get("ConfirmDefList.aspx");
+            s.Submit(null, "Button_Insert");
+            s.Submit(new Dictionary<string, string> { { "Name", NewSubject("Ticket approval") }, { "Level", "1" }, { "UserList", "1" } }, "Button_Save");
+            int id = CreateTicket(s, NewSubject("New laptop wanted"));
+
+            // the scheduler's service asks for the confirmations the definitions call for
+            HttpWebRequest req = (HttpWebRequest)WebRequest.Create(new Uri(s.Url, "Service.asmx/ProcessAll"));
+            req.Method = "POST";
+            req.ContentType = "application/x-www-form-urlencoded";
+            req.ContentLength = 0;
+            req.Timeout = 300000;
+            using (HttpWebResponse resp = (HttpWebResponse)req.GetResponse())
+                Assert.Equal(HttpStatusCode.OK, resp.StatusCode);
+
+            s.Get("TicketPage.aspx?ID=" + id);
+            Assert.Contains("ctl00_ContentPlaceHolder1_LabelConfirmation", s.Html);
+            s.PostBack("ctl00$ContentPlaceHolder1$ButtonConfirm", "", new Dictionary<string, string> { { "ConfirmNote", "approved by test" } });
+
+            Assert.EndsWith("/TicketPage.aspx", s.Url.AbsolutePath);
+            Assert.DoesNotContain("ctl00_ContentPlaceHolder1_LabelConfirmation", s.Html);
+            Assert.Contains("approved by test", s.Html);
+            Assert.Contains("Confirmation confirmed", s.Html);
         }
 
         static string WaitForMail(string mailDir, HashSet<string> before, string text)

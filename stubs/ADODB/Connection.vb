@@ -72,10 +72,22 @@ Namespace ADODB
 
         Public Sub Execute(ByVal sql As String)
             If State = ObjectStateEnum.adStateClosed Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
-            Using cmd As New MySqlCommand(sql, Link)
-                cmd.ExecuteNonQuery()
-            End Using
+            Try
+                Using cmd As New MySqlCommand(sql, Link)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Catch ex As MySqlException When State = ObjectStateEnum.adStateClosed
+                Throw Queda(ex)
+            End Try
         End Sub
+
+        ''' <summary>
+        ''' A link the server dropped (idle timeout, restart, kill) is reported the way the ODBC driver
+        ''' reports it, so callers can tell it from a faulty statement and reconnect.
+        ''' </summary>
+        Friend Shared Function Queda(ByVal ex As Exception) As Exception
+            Return New InvalidOperationException("[MySQL][ODBC 5.3(w) Driver]MySQL server has gone away", ex)
+        End Function
 
     End Class
 

@@ -125,6 +125,17 @@ Namespace ADODB
 
             campos.Lista.Clear()
             linhas = New List(Of Object())
+            Try
+                Ler(sql)
+            Catch ex As MySqlException When conexao.State = ObjectStateEnum.adStateClosed
+                Throw Connection.Queda(ex)
+            End Try
+            posicao = 0
+            Alterados.Clear()
+            aberto = True
+        End Sub
+
+        Private Sub Ler(ByVal sql As String)
             Using cmd As New MySqlCommand(sql, conexao.Link)
                 Using leitor As MySqlDataReader = cmd.ExecuteReader(CommandBehavior.KeyInfo)
                     Dim esquema As DataTable = leitor.GetSchemaTable()
@@ -156,9 +167,6 @@ Namespace ADODB
                     End While
                 End Using
             End Using
-            posicao = 0
-            Alterados.Clear()
-            aberto = True
         End Sub
 
         Private Shared Function Texto(ByVal r As DataRow, ByVal coluna As String) As String

@@ -38,4 +38,21 @@ Public Class LoginTests
         Assert.False(RegKeyExists("HKEY_LOCAL_MACHINE\SOFTWARE\ODBC\ODBCINST.INI\ODBC Drivers\MySQL ODBC 5.1 Driver"))
     End Sub
 
+    <Fact>
+    Public Sub Consulta_reconecta_quando_o_servidor_derrubou_a_conexao()
+        Ambiente.Entrar()
+        Dim rs As New ADODB.Recordset
+        Assert.True(Consultar("SELECT CONNECTION_ID() AS `conexao`", rs))
+        Dim conexao As Object = rs.Fields("conexao").Value
+        rs.Close()
+        Ambiente.Gravar("KILL " & CLng(conexao))
+
+        rs = New ADODB.Recordset
+        Assert.Empty(Ambiente.ComDialogos(Sub() Assert.True(Consultar("SELECT `razao_social` FROM `empresa`", rs))))
+        Assert.Equal("Suporte Sistemas Ltda", rs.Fields("razao_social").Value)
+        rs.Close()
+        Assert.True(Consultar("SELECT CONNECTION_ID() AS `conexao`", rs))
+        Assert.NotEqual(CLng(conexao), CLng(rs.Fields("conexao").Value))
+    End Sub
+
 End Class

@@ -71,3 +71,12 @@ INSERT INTO qywx_dept (deptid, deptname, parentid, orderid, fullpath) VALUES
     (1, '公司', 0, 1, '公司'), (2, 'IT', 1, 1, '公司/IT'), (3, '财务部', 1, 2, '公司/财务部');
 INSERT INTO dd_dept (deptid, deptname, parentid, fullpath) VALUES
     (1, '公司', 0, '公司'), (2, 'IT', 1, '公司/IT'), (3, '财务部', 1, '公司/财务部');
+
+-- Lists of the PC inventory forms (resources, software, repairs) and the part form.
+INSERT INTO helpdesk_pc_param (paramname, types, orderid) VALUES
+    ('显示器', 'assettype', 1), ('打印机', 'assettype', 2), ('网络设备', 'assettype', 3),
+    ('办公软件', 'softtype', 1), ('操作系统', 'softtype', 2),
+    ('更换配件', 'repairstatus', 1), ('重装系统', 'repairstatus', 2), ('送修', 'repairstatus', 3),
+    ('内存', 'pjcat', 1), ('硬盘', 'pjcat', 2),
+    ('仓库', 'storeplace', 1), ('机房', 'storeplace', 2),
+    ('公司', 'belongto', 1);

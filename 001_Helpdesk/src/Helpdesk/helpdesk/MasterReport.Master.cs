@@ -13,6 +13,14 @@ namespace Helpdesk.Helpdesk
         protected HtmlForm form1;
         protected ContentPlaceHolder ContentPlaceHolder1;
 
+        /// <summary>菜单中当前报表的序号 (各报表页设置)</summary>
+        public int CurrentIndex = 0;
+
+        public string IsHover(int i)
+        {
+            return i == CurrentIndex ? "active" : "";
+        }
+
         protected void Page_Load(object sender, EventArgs e)
         {
 

@@ -1,5 +1,5 @@
-<%@ Page Title="" Language="C#" MasterPageFile="~/reporting/MasterReport.Master" AutoEventWireup="true" Inherits="Helpdesk.Helpdesk.reporting_chart_time" Codebehind="chart_time.aspx.cs" %>
-<%@ Register Assembly="System.Web.DataVisualization, Version=4.0.0.0, Culture=neutral, PublicKeyToken=31bf3856ad364e35"
+<%@ Page Title="" Language="C#" MasterPageFile="MasterReport.Master" AutoEventWireup="true" Inherits="Helpdesk.Helpdesk.reporting_chart_time" Codebehind="chart_time.aspx.cs" %>
+<%@ Register Assembly="CnWeb"
     Namespace="System.Web.UI.DataVisualization.Charting" TagPrefix="asp" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="server">
     <p class="breadcrumb"> <a href="">报表中心</a>  <a href="">服务报表</a> <a href="">SLA报表</a></p>

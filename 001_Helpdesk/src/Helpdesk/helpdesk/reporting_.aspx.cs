@@ -54,7 +54,7 @@ namespace Helpdesk.Helpdesk
                 TreeNode tn7 = new TreeNode("Tickets处理时间图表(最近7天)");
                 st = dt.AddDays(-7).ToString("yyyy-MM-dd");
                 et = dt.ToString("yyyy-MM-dd");
-                tn7.NavigateUrl = "reporting_chart_time.aspx?st=" + st + "&et=" + et;
+                tn7.NavigateUrl = "chart_time.aspx?st=" + st + "&et=" + et;
                 tn7.Target = "themain";
                 tv_nav.Nodes[0].ChildNodes.Add(tn7);
             }

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Admin/Admin.Master" AutoEventWireup="True" Inherits="Book.Admin.Editroles" EnableViewState="false" Codebehind="editroles.aspx.cs" %>
+<%@ Page Language="C#" MasterPageFile="~/admin/Admin.Master" AutoEventWireup="True" Inherits="Book.Admin.Editroles" Codebehind="editroles.aspx.cs" %>
 
 <asp:Content ContentPlaceHolderID="content" runat="server">
 
@@ -6,18 +6,16 @@
    <asp:GridView  ID="RoleList" runat="server" 
 onrowdatabound="RoleList_RowDataBound" onrowcancelingedit="RoleList_RowCancelingEdit" 
 onrowdeleting="RoleList_RowDeleting" onrowupdating="RoleList_RowUpdating" 
-DataKeyNames="roleid" onrowediting="RoleList_EditCommand">
+DataKeyNames="roleid" onrowediting="RoleList_EditCommand" AutoGenerateColumns="False">
 <Columns>
+														<asp:BoundField DataField="roleid" HeaderText="ID" ReadOnly="true" />
 														<asp:BoundField DataField="role" HeaderText="角色名" />
-														<asp:BoundField DataField="roleid" HeaderText="ID" />
+														<asp:BoundField DataField="issystem" HeaderText="系统角色" ReadOnly="true" />
 
                               <asp:TemplateField HeaderText="编辑" ShowHeader="False">
                                 <ItemTemplate>
                                   <asp:LinkButton ID="RoleEdit" runat="server" Text="编辑" 
                                     CausesValidation="false" CommandName="Edit"></asp:LinkButton>
-                                  <asp:LinkButton ID="RoleDelete" runat="server" 
-                                    OnClientClick="return confirm('是否确定删除该角色');" Text="删除" 
-                                    CausesValidation="false" CommandName="Delete"></asp:LinkButton>
                                 </ItemTemplate>
                                 <EditItemTemplate>
                                   <asp:LinkButton ID="RoleUpdate" runat="server" Text="更新" 
@@ -25,6 +23,13 @@ DataKeyNames="roleid" onrowediting="RoleList_EditCommand">
                                   <asp:LinkButton ID="RoleCancelEdit" runat="server" Text="取消" 
                                     CausesValidation="False" CommandName="Cancel"></asp:LinkButton>
                                 </EditItemTemplate>
+                              </asp:TemplateField>
+                              <asp:TemplateField HeaderText="删除" ShowHeader="False">
+                                <ItemTemplate>
+                                  <asp:LinkButton ID="RoleDelete" runat="server" 
+                                    OnClientClick="return confirm('是否确定删除该角色');" Text="删除" 
+                                    CausesValidation="false" CommandName="Delete"></asp:LinkButton>
+                                </ItemTemplate>
                               </asp:TemplateField>
 
 
@@ -50,7 +55,7 @@ DataKeyNames="roleid" onrowediting="RoleList_EditCommand">
  
    <p class="navigatorstyle">
 
-<asp:HyperLink ID="HyperLink2" runat="server" NavigateUrl="~/admin/UserMan.aspx">用户管理</asp:HyperLink>
+<asp:HyperLink ID="HyperLink2" runat="server" NavigateUrl="~/Book/Admin/Userlists.aspx">用户管理</asp:HyperLink>
 <a>››</a>角色管理
 
 

@@ -255,7 +255,7 @@ select @@identity";
 
         public static DataTable GetAllRoles()
         {
-            return DBHelper.Instance.ExeDataSet("select roleid, rolename, rolename as role from users_roles order by roleid").Tables[0];
+            return DBHelper.Instance.ExeDataSet("select roleid, rolename, rolename as role, issystem from users_roles order by roleid").Tables[0];
         }
 
         public static void CreateRoles(string rolename)

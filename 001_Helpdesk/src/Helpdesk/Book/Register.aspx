@@ -1,0 +1,39 @@
+<%@ Page Language="C#" AutoEventWireup="true" Inherits="Book.Register" %>
+<!DOCTYPE html>
+<html>
+<head id="Head1" runat="server">
+    <meta charset="utf-8" />
+    <title>注册</title>
+    <link rel="stylesheet" href="../css/site.css" />
+</head>
+<body>
+    <form id="form1" runat="server">
+    <div class="box wide">
+        <h1>注册</h1>
+        <table class="form">
+            <tr><td>用户名</td><td><asp:TextBox ID="username" runat="server" />
+                <asp:RequiredFieldValidator ID="RequiredFieldValidator2" runat="server" ControlToValidate="username" ErrorMessage="请输入用户名" Display="Dynamic" /></td></tr>
+            <tr><td>密码</td><td><asp:TextBox ID="password" runat="server" TextMode="Password" />
+                <asp:RequiredFieldValidator ID="RequiredFieldValidator3" runat="server" ControlToValidate="password" ErrorMessage="请输入密码" Display="Dynamic" /></td></tr>
+            <tr><td>确认密码</td><td><asp:TextBox ID="confirmpassword" runat="server" TextMode="Password" />
+                <asp:RequiredFieldValidator ID="RequiredFieldValidator4" runat="server" ControlToValidate="confirmpassword" ErrorMessage="请再次输入密码" Display="Dynamic" />
+                <asp:CompareValidator ID="cv_confirmpassword" runat="server" ControlToValidate="confirmpassword" ControlToCompare="password" ErrorMessage="两次输入的密码不同" Display="Dynamic" /></td></tr>
+            <tr><td>邮件</td><td><asp:TextBox ID="email" runat="server" />
+                <asp:RequiredFieldValidator ID="RequiredFieldValidator1" runat="server" ControlToValidate="email" ErrorMessage="请输入邮件" Display="Dynamic" />
+                <asp:RegularExpressionValidator ID="RegularExpressionValidator1" runat="server" ControlToValidate="email" ValidationExpression="\w+([-+.']\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*" ErrorMessage="邮件格式不对" Display="Dynamic" /></td></tr>
+            <tr><td>部门</td><td><asp:TextBox ID="txt_department" runat="server" /></td></tr>
+            <tr><td>姓名</td><td><asp:TextBox ID="txt_displayname" runat="server" /></td></tr>
+            <tr><td>电话</td><td><asp:TextBox ID="tel" runat="server" /></td></tr>
+            <tr><td>传真</td><td><asp:TextBox ID="fax" runat="server" /></td></tr>
+            <tr><td>办公室</td><td><asp:TextBox ID="office" runat="server" /></td></tr>
+            <tr><td>职务</td><td><asp:TextBox ID="txt_title" runat="server" /></td></tr>
+            <tr><td>工号</td><td><asp:TextBox ID="txt_staffcode" runat="server" /></td></tr>
+            <tr><td>头像</td><td><asp:TextBox ID="image_small" runat="server" /><asp:TextBox ID="image_big" runat="server" Visible="false" /></td></tr>
+            <tr><td>性别</td><td><asp:DropDownList ID="ddl_sex" runat="server"><asp:ListItem Value="男">男</asp:ListItem><asp:ListItem Value="女">女</asp:ListItem></asp:DropDownList></td></tr>
+            <tr><td>简介</td><td><asp:TextBox ID="txt_intro" runat="server" TextMode="MultiLine" /></td></tr>
+            <tr><td></td><td><asp:Button ID="submit" runat="server" Text="注册" OnClick="submit_Click" /> <a href="../login.aspx">登录</a></td></tr>
+        </table>
+    </div>
+    </form>
+</body>
+</html>

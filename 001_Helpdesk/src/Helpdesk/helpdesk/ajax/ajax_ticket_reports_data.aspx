@@ -1,0 +1,1 @@
+<%@ Page Language="C#" AutoEventWireup="true" Inherits="helpdesk.helpdesk.ajax.ajax_ticket_reports_data" ContentType="application/json" %>

@@ -10,6 +10,8 @@
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceHolder1" runat="server">
   <uc1:ListHeader ID="ListHeader1" runat="server" />
   <asp:Label ID="Label1" runat="server" EnableTheming="false" ForeColor="Red" Visible="false"></asp:Label><br />
+  <asp:Label ID="LabelLoggedByName" runat="server"></asp:Label>&nbsp;<asp:Label ID="LabelCreated" runat="server"></asp:Label>
+  <asp:HiddenField ID="HiddenBodyData" runat="server" /><asp:HiddenField ID="LabelHiddenFieldJobNumber" runat="server" Value="New Ticket" /><br />
   <br />
   <asp:Label ID="LabelName" runat="server" Text="<%$ Resources:Resource, Name %>"></asp:Label>
   <asp:TextBox ID="Name" runat="server"></asp:TextBox><br />

@@ -222,7 +222,7 @@ public partial class JobPage : PageBase
                     chkDeleteOriginalTicket.Checked = false;
 
                     // redirect to the job page
-                    Response.Redirect(String.Format(@"Index.aspx"));
+                    Response.Redirect(String.Format(@"JobList.aspx"));
                 }
             }
             else if (ParentJobNumber != 0)
@@ -308,6 +308,14 @@ public partial class JobPage : PageBase
     {
         LogDebug(String.Format("Method:{0}", MethodInfo.GetCurrentMethod().Name));
 
+        foreach (GridViewRow row in GridViewCustomers.Rows)
+        {
+            if (((CheckBox)row.FindControl("chkSelect")).Checked)
+            {
+                HttpContext.Current.Session["CustomerID"] = GridViewCustomers.DataKeys[row.RowIndex].Value;
+                CustomerName.Text = CustomerNameOf(StringToInt(GridViewCustomers.DataKeys[row.RowIndex].Value));
+            }
+        }
     }
 
     #endregion

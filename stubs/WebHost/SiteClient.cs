@@ -66,7 +66,7 @@ namespace WebHost
         }
 
         /// <summary>Posts the first form of the last page: its fields as the page gave them, then the given
-        /// values (by name, or by the end of an ASP.NET UniqueID: "UserName" finds "ctl00$Main$UserName"),
+        /// values (by name, or by the end of an ASP.NET UniqueID: "UserName" finds "ctl00$Main$UserName"; null leaves it out),
         /// and the button pressed (a submit button's name, sent with its value).</summary>
         public string Submit(IDictionary<string, string> values, string button)
         {
@@ -86,7 +86,12 @@ namespace WebHost
             string action = Attr(form.Groups[1].Value, "action");
             List<KeyValuePair<string, string>> fields = Fields(form.Groups[2].Value);
             if (values != null)
-                foreach (KeyValuePair<string, string> v in values) Set(fields, FullName(fields, v.Key), v.Value);
+                foreach (KeyValuePair<string, string> v in values)
+                {
+                    // a null value leaves the field out, as a browser does with an unchecked box
+                    if (v.Value == null) fields.RemoveAll(f => f.Key == FullName(fields, v.Key));
+                    else Set(fields, FullName(fields, v.Key), v.Value);
+                }
             if (target != null)
             {
                 Set(fields, "__EVENTTARGET", target);

@@ -1075,6 +1075,69 @@ create function getproductinststats2(integer) returns table (name1 citext, count
 $$;
 
 -- ---------------------------------------------------------------------------------------------
+-- The stored procedures of the job page (JobPage through PageBase.OpenDataSet), their arguments in
+-- the order the page adds them; TICKET_NUMBER is the job's JOB_ID, the customer comes by name
+create function spgetcustomerid(text) returns table (customer_id integer) language sql stable as $$
+  select customer_id from tcustomer where customer_name = $1 order by customer_id limit 1
+$$;
+
+create function spinsertjob(integer, text, text, bytea, timestamp, timestamp, timestamp, timestamp, timestamp,
+  integer, integer, integer, integer, integer, integer, integer, text, integer)
+returns table (ticket_number integer) language sql volatile as $$
+  insert into tjob (job_uid, job_number, job_name, job_subject, job_body, job_date, job_datestart, job_dateend,
+    job_datedue, job_datefinished, job_type_id, job_priority_id, job_category_id, job_status_id, job_user_id,
+    job_admin_id, job_team_id, job_customer_id, job_orgunit_id, job_flags)
+  values (md5(random()::text || clock_timestamp()::text), $1, $2, $3, $4, coalesce($5, localtimestamp), $6, $7, $8, $9,
+    $10, $11, $12, $13, $14, $15, $16, coalesce((select customer_id from spgetcustomerid($17)), 0), $18, 0)
+  returning job_id
+$$;
+
+-- the job's new values; LOG_COUNT: how many of them differ from the old ones
+create function spupdatejob(integer, integer, text, text, bytea, timestamp, timestamp, timestamp, timestamp, timestamp,
+  integer, integer, integer, integer, integer, integer, integer, text, integer)
+returns table (ticket_number integer, log_count integer) language plpgsql volatile as $$
+declare
+  n integer;
+  c integer := coalesce((select customer_id from spgetcustomerid($18)), 0);
+begin
+  select (j.job_number is distinct from $2)::integer + (j.job_name is distinct from $3::citext)::integer
+    + (j.job_subject is distinct from $4::citext)::integer + (j.job_body is distinct from $5)::integer
+    + (j.job_datestart is distinct from $7)::integer + (j.job_dateend is distinct from $8)::integer
+    + (j.job_datedue is distinct from $9)::integer + (j.job_datefinished is distinct from $10)::integer
+    + (j.job_type_id is distinct from $11)::integer + (j.job_priority_id is distinct from $12)::integer
+    + (j.job_category_id is distinct from $13)::integer + (j.job_status_id is distinct from $14)::integer
+    + (j.job_user_id is distinct from $15)::integer + (j.job_admin_id is distinct from $16)::integer
+    + (j.job_team_id is distinct from $17)::integer + (j.job_customer_id is distinct from c)::integer
+  into n from tjob j where j.job_id = $1;
+  update tjob set job_number = $2, job_name = $3, job_subject = $4, job_body = $5, job_date = coalesce($6, job_date),
+    job_datestart = $7, job_dateend = $8, job_datedue = $9, job_datefinished = $10, job_type_id = $11,
+    job_priority_id = $12, job_category_id = $13, job_status_id = $14, job_user_id = $15, job_admin_id = $16,
+    job_team_id = $17, job_customer_id = c, job_orgunit_id = $19
+  where job_id = $1;
+  if found then
+    return query select $1, n;
+  end if;
+end
+$$;
+
+create function spadmindeletejob(integer) returns table (ticket_number integer) language sql volatile as $$
+  delete from tjob where job_id = $1 returning job_id
+$$;
+
+-- the job ($1) becomes a child of the job $2
+create function spinsertparent(integer, integer) returns table (ticket_number integer) language sql volatile as $$
+  update tjob set job_parent_id = $2 where job_id = $1 and $2 > 0 and $1 <> $2 returning job_id
+$$;
+
+-- the parent job ($1) is closed once all its children are closed (TItemStatus 4)
+create function spcloseparentjob(integer) returns table (ticket_number integer) language sql volatile as $$
+  update tjob set job_status_id = 4, job_datefinished = coalesce(job_datefinished, localtimestamp)
+  where job_id = $1 and exists (select 1 from tjob c where c.job_parent_id = $1)
+    and not exists (select 1 from tjob c where c.job_parent_id = $1 and coalesce(c.job_status_id, 0) <> 4)
+  returning job_id
+$$;
+
+-- ---------------------------------------------------------------------------------------------
 -- The partner licence database the add-in reports join ([SelriRo_partners].[dbo].[...]; the
 -- stand-in's rewrite drops the database and owner names, so the tables live here)
 create table t_0_jmeno_spol (id integer primary key, jmeno_spol citext);

@@ -80,7 +80,7 @@ public partial class GLOBAL
     // mixed group: entity types, member flags, archive flag, rights
     public static class GenderEnum
     {
-        public const int eArchive = ACCESS_SELECT, eEdit = ET_Job, eJob = ET_Job, eUser = ET_User, eTeam = ET_Team,
+        public const int eArchive = ACCESS_SELF, eEdit = ET_Job, eJob = ET_Job, eUser = ET_User, eTeam = ET_Team,
             eAnnouncement = ET_Announcement, eSiteMap_Customers = SITEMAP_Customers,
             eTeamMemberLeader = 1, eDepartmentMemberLeader = 1, eJobArchive = 256, eStatusClosed = 4;
     }

@@ -119,8 +119,8 @@ Public Class RelatorioTests
         rel.btPrimeira.PerformClick()
         Assert.Equal(1, rel.crViewer.GetCurrentPageNumber())
 
-        ' Printed on the default printer (tests/Desktop.Tests/setup.sh sets up a PDF printer).
-        Dim saida As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        ' Printed on the default printer: setup.sh sets up cups-pdf, which writes into ~/PDF.
+        Dim saida As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim antes As New HashSet(Of String)(If(IO.Directory.Exists(saida), IO.Directory.GetFiles(saida), New String() {}))
         Dim confirmar As Action(Of Form) = Sub(f) Ambiente.Todos(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
         Assert.Equal(New String() {"Print"}, Ambiente.ComDialogos(Sub() rel.btImprimir.PerformClick(), confirmar).ToArray())

@@ -196,8 +196,12 @@ namespace MobileHost
                 if (n.E is Image i && i.Source is StreamImageSource s && !cargadas.TryGetValue(s, out _))
                 {
                     cargadas.Add(s, true);
-                    try { ((IStreamImageSource)s).GetStreamAsync(CancellationToken.None).Result?.Dispose(); }
-                    catch (Exception ex) { Console.WriteLine("[imagen] " + ex.Message); }
+                    // Not waited for here: the load finishes through the main thread's queue.
+                    ((IStreamImageSource)s).GetStreamAsync(CancellationToken.None).ContinueWith(r =>
+                    {
+                        if (r.IsFaulted) Console.WriteLine("[imagen] " + r.Exception.InnerException?.Message);
+                        else r.Result?.Dispose();
+                    });
                 }
         }
 
@@ -280,6 +284,7 @@ namespace MobileHost
             var e = Buscar(dir);
             var campo = e as InputView ?? Descendientes(e).OfType<InputView>().FirstOrDefault();
             if (campo == null) throw new InvalidOperationException("'" + dir + "' no es un campo de texto");
+            if (!campo.IsEnabled || campo.IsReadOnly) throw new InvalidOperationException("'" + dir + "' no admite escritura");
             ((IVisualElementController)campo).SetValueFromRenderer(VisualElement.IsFocusedPropertyKey, true);
             campo.Text = texto;
             ((IVisualElementController)campo).SetValueFromRenderer(VisualElement.IsFocusedPropertyKey, false);

@@ -45,8 +45,18 @@ namespace HelpDesk.Droid.WSMovil {
         
         private bool useDefaultCredentialsSetExplicitly;
         
+        /// <summary>
+        /// The AppMovilUrl setting, read before the first proxy exists: under mono the base constructor
+        /// switches the configuration system, after which the application's settings no longer show.
+        /// </summary>
+        private static readonly string UrlConfigurada;
+        
+        static AppMovil() {
+            UrlConfigurada = System.Configuration.ConfigurationManager.AppSettings["AppMovilUrl"];
+        }
+        
         public AppMovil() {
-            this.Url = System.Configuration.ConfigurationManager.AppSettings["AppMovilUrl"] ?? "https://service.example/wsmovil/appmovil.asmx";
+            this.Url = UrlConfigurada ?? "https://service.example/wsmovil/appmovil.asmx";
             if ((this.IsLocalFileSystemWebService(this.Url) == true)) {
                 this.UseDefaultCredentials = true;
                 this.useDefaultCredentialsSetExplicitly = false;

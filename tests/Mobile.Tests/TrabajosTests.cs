@@ -1,0 +1,237 @@
+using System.Linq;
+using Xunit;
+using static Mobile.Tests.Telefonos;
+
+namespace Mobile.Tests
+{
+    public class TrabajosTests
+    {
+        [Fact]
+        public void Tutorial_luego_login_rechaza_clave_erronea_y_acepta_la_correcta()
+        {
+            var t = Abrir();
+            Assert.Contains("=== FrmTutorial ===", t.Pantalla());
+            t.Ejecutar("tap CmdOmitir");
+            Assert.Contains("=== FrmLogin ===", t.Pantalla());
+            t.Ejecutar("type TxtUsuario jperez");
+            t.Ejecutar("type TxtPassword equivocada");
+            t.Ejecutar("tap CmdIngresar");
+            Assert.True(t.Esperar("Usuario o contraseña incorrectos"), t.Pantalla());
+            t.Ejecutar("ok");
+            Assert.Contains("=== FrmLogin ===", t.Pantalla());
+            t.Ejecutar("type TxtPassword clave123");
+            t.Ejecutar("tap CmdIngresar");
+            Assert.True(t.Esperar("FrmPrincipal"), t.Pantalla());
+            Assert.Equal("jperez", HelpDesk.Globales.GblUsuario);
+        }
+
+        [Fact]
+        public void Login_con_campos_vacios_pide_los_datos()
+        {
+            var t = Abrir();
+            t.Ejecutar("tap CmdOmitir");
+            t.Ejecutar("tap CmdIngresar");
+            Assert.True(t.Esperar("Debes ingresar los siguientes datos: / Usuario / Contraseña"), t.Pantalla());
+        }
+
+        [Fact]
+        public void Inicio_muestra_pagina_de_reglas_publicidad_y_contador_de_notificaciones()
+        {
+            var t = Entrar("jperez", "clave123");
+            Assert.True(t.Esperar("LblCantImg [Label]: "), t.Pantalla());
+            var p = t.Pantalla();
+            Assert.Contains("WebPrincipal [WebView]: http://127.0.0.1:18431/principal.html?ID=jperez", p);
+            int noLeidas = Servicio.Datos.Notificaciones.Count(n => n.Id_Usuario == "jperez" && n.Status != "L");
+            Assert.Contains("LblCantImg [Label]: " + noLeidas, p);
+            Assert.Contains("PanPublicidad.0 [ObjCarousel]", p);
+        }
+
+        [Fact]
+        public void Abrir_una_notificacion_muestra_su_caso_y_la_marca_leida()
+        {
+            var n = Servicio.Datos.Notificaciones.First(x => x.Id_Notificacion == "1");
+            n.Status = "E";
+            var t = Entrar("jperez", "clave123");
+            Assert.True(t.Esperar("LblCaso [Label]: 1001"), t.Pantalla());
+            t.Ejecutar("tap " + Item(t, "LblCaso", "1001"));
+            Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1001"), t.Pantalla());
+            Assert.Contains("=== FrmMisCasos ===", t.Pantalla());
+            Assert.Equal("L", n.Status);
+            t.Ejecutar("tap CmdRegresar");
+            Assert.DoesNotContain("FrmMisCasos", t.Pantalla());
+        }
+
+        [Fact]
+        public void Nuevo_caso_con_foto_se_registra_y_un_asunto_vacio_se_rechaza()
+        {
+            var t = Entrar("jperez", "clave123");
+            Menu(t, "Nuevos Casos");
+            Assert.True(t.Esperar("CmbSistema"), t.Pantalla());
+            t.Ejecutar("pick CmbSistema Mesa de Ayuda");
+            t.Ejecutar("tap CmdAceptar");
+            Assert.True(t.Esperar("Debe ingresar un asunto"), t.Pantalla());
+            t.Ejecutar("ok");
+            t.Ejecutar("type TxtAsunto Pantalla congelada al facturar");
+            t.Ejecutar("type TxtDescripcion Se congela al pulsar Facturar.");
+            ResponderSelector(ArchivoDePrueba("foto.jpg", new byte[] { 0xFF, 0xD8, 0xFF, 1, 2, 3 }));
+            t.Ejecutar("tap PanFotografias.0.0");
+            t.Ejecutar("tap CmdAceptar");
+            Assert.True(t.Esperar("Se ha registrado su caso con el número"), t.Pantalla());
+            var caso = Servicio.Datos.Casos.Single(c => c.Asunto == "Pantalla congelada al facturar");
+            Assert.Contains("número " + caso.Num_Caso, t.Pantalla());
+            Assert.Equal("P01", caso.Cod_Proyecto);
+            Assert.Single(Servicio.Datos.Archivos.Where(a => a.Num_Caso == caso.Num_Caso && a.Tipo == "I"));
+        }
+
+        [Fact]
+        public void Mis_casos_filtra_abre_y_envia_un_mensaje()
+        {
+            var t = Entrar("jperez", "clave123");
+            Menu(t, "Mis Casos");
+            Assert.True(t.Esperar("TxtNumCaso [Label]: 1002"), t.Pantalla());
+            t.Ejecutar("tap CmdBuscar");
+            t.Ejecutar("pick Desde 2026-01-01");
+            t.Ejecutar("tap PanStatus.3");
+            t.Ejecutar("tap CmdAceptar");
+            Assert.True(t.Esperar("TxtStatus [Label]: CERRADO"), t.Pantalla());
+            Assert.DoesNotContain("TxtNumCaso [Label]: 1001", t.Pantalla());
+            t.Ejecutar("tap PanCasos.0");
+            Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1002"), t.Pantalla());
+            t.Ejecutar("type TxtMensaje Gracias, ya cuadra.");
+            t.Ejecutar("tap CmdEnviar");
+            Assert.True(t.Esperar("LblMensaje [Label]: Gracias, ya cuadra."), t.Pantalla());
+            Assert.Contains(Servicio.Datos.Detalles, d => d.Num_Caso == "1002" && d.Cod_Accion == "M" && d.Descripcion == "Gracias, ya cuadra.");
+        }
+
+        [Fact]
+        public void Mis_casos_agrega_un_archivo_al_caso()
+        {
+            var t = Entrar("jperez", "clave123");
+            Menu(t, "Mis Casos");
+            Assert.True(t.Esperar("TxtNumCaso [Label]: 1001"), t.Pantalla());
+            t.Ejecutar("tap " + Item(t, "TxtNumCaso", "1001"));
+            Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1001"), t.Pantalla());
+            int antes = Servicio.Datos.Archivos.Count(a => a.Num_Caso == "1001" && a.Tipo == "A");
+            t.Ejecutar("tap CmdOpciones");
+            ResponderSelector(ArchivoDePrueba("informe.final.pdf", new byte[] { 0x25, 0x50, 0x44, 0x46 }));
+            t.Ejecutar("tap CmdMasArchivos");
+            Assert.True(t.Esperar("LblCantAdj [Label]: " + (antes + 1)), t.Pantalla());
+            var archivo = Servicio.Datos.Archivos.Last(a => a.Num_Caso == "1001");
+            Assert.Equal(".pdf", archivo.Extension);
+            Assert.EndsWith("informe.final.pdf", archivo.NombreArchivo);
+            t.Ejecutar("tap CmdArchivos");
+            Assert.Contains("informe.final.pdf", t.Pantalla());
+        }
+
+        [Fact]
+        public void Soporte_escala_el_caso_y_el_cliente_solo_puede_confirmarlo()
+        {
+            var c = new AppMovil.CasoD { Num_Caso = "1500", Id_Usuario = "jperez", Cod_Cliente = "C01", Cod_Proyecto = "P01", Asunto = "Caso para escalar", Descripcion = "x", Status = "AB", FechaIngreso = "2026-12-10 08:00:00", UsuarioAsignado = "" };
+            Servicio.Datos.Casos.Add(c);
+            var t = Entrar("soporte", "soporte1");
+            Menu(t, "Mis Casos");
+            t.Ejecutar("tap CmdBuscar");
+            t.Ejecutar("pick Desde 2026-01-01");
+            t.Ejecutar("type TxtDescripcion para escalar");
+            t.Ejecutar("tap CmdAceptar");
+            Assert.True(t.Esperar("TxtNumCaso [Label]: 1500"), t.Pantalla());
+            t.Ejecutar("tap PanCasos.0");
+            Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1500"), t.Pantalla());
+            t.Ejecutar("tap CmdOpciones");
+            var p = t.Pantalla();
+            Assert.Contains("CmdEscalarCaso", p);
+            Assert.DoesNotContain("CmdConfirmarCaso", p);
+            t.Ejecutar("tap CmdEscalarCaso");
+            t.Ejecutar("tap CmdEscalar");
+            Assert.True(t.Esperar("Debe seleccionar a una persona para escalar."), t.Pantalla());
+            t.Ejecutar("ok");
+            t.Ejecutar("pick CmbPersonal LUIS TECNICO");
+            t.Ejecutar("tap CmdEscalar");
+            Assert.True(t.Esperar("PanCasos.0"), t.Pantalla());
+            Assert.Equal("tecnico", c.UsuarioAsignado);
+
+            var cliente = Entrar("jperez", "clave123");
+            Menu(cliente, "Mis Casos");
+            Assert.True(cliente.Esperar("TxtNumCaso [Label]: 1500"), cliente.Pantalla());
+            cliente.Ejecutar("tap " + Item(cliente, "TxtNumCaso", "1500"));
+            Assert.True(cliente.Esperar("DetCaso.TxtNumCaso [Label]: 1500"), cliente.Pantalla());
+            cliente.Ejecutar("tap CmdOpciones");
+            Assert.DoesNotContain("CmdCerrarCaso", cliente.Pantalla());
+            cliente.Ejecutar("tap CmdConfirmarCaso");
+            Assert.True(cliente.Esperar("Desea confirmar el caso"), cliente.Pantalla());
+            cliente.Ejecutar("ok");
+            Assert.True(cliente.Esperar("PanCasos.0"), cliente.Pantalla());
+            Assert.Equal("CO", c.Status);
+        }
+
+        [Fact]
+        public void Perfil_muestra_y_guarda_los_datos_del_usuario()
+        {
+            var u = Servicio.Datos.Usuarios.First(x => x.Id_Usuario == "tecnico");
+            var t = Entrar("tecnico", u.Password);
+            Menu(t, "Perfil");
+            Assert.True(t.Esperar("TxtNombre [Entry]: LUIS TECNICO"), t.Pantalla());
+            Assert.StartsWith("[error]", t.Ejecutar("type TxtTelefono 555-9999"));
+            t.Ejecutar("tap CmdEditar");
+            t.Ejecutar("type TxtTelefono 555-9999");
+            t.Ejecutar("tap CmdAceptar");
+            Assert.True(t.Esperar("CmdEditar"), t.Pantalla());
+            Assert.Equal("555-9999", u.Telefono);
+        }
+
+        [Fact]
+        public void Cambiar_clave_exige_la_actual_y_vuelve_al_login()
+        {
+            Servicio.Datos.Usuarios.Add(new AppMovil.UsuarioD { Id_Usuario = "mclave", Password = "vieja1", Nombre = "MARIA CLAVE", Cod_Cliente = "C02", Status = "A", Cod_Perfil = 3 });
+            var t = Entrar("mclave", "vieja1");
+            Menu(t, "Cambiar Contraseña");
+            Assert.True(t.Esperar("TxtPasswordAct"), t.Pantalla());
+            t.Ejecutar("type TxtPasswordAct otra");
+            t.Ejecutar("tap CmdAceptar");
+            Assert.True(t.Esperar("La contraseña ingresada no coincide con la actual"), t.Pantalla());
+            t.Ejecutar("ok");
+            t.Ejecutar("type TxtPasswordAct vieja1");
+            t.Ejecutar("type TxtPasswordN nueva22");
+            t.Ejecutar("type TxtConfirmacionN nueva22");
+            t.Ejecutar("tap CmdAceptar");
+            Assert.True(t.Esperar("=== FrmLogin ==="), t.Pantalla());
+            Assert.Equal("nueva22", Servicio.Datos.Usuarios.First(x => x.Id_Usuario == "mclave").Password);
+        }
+
+        [Fact]
+        public void Cerrar_sesion_vuelve_al_login_y_olvida_al_usuario()
+        {
+            var t = Entrar("jperez", "clave123");
+            var archivo = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData), "datosusr.txt");
+            Assert.Contains("jperez", System.IO.File.ReadAllText(archivo));
+            Menu(t, "Cerrar Sesion");
+            Assert.True(t.Esperar("=== FrmLogin ==="), t.Pantalla());
+            Assert.Equal("", System.IO.File.ReadAllText(archivo));
+        }
+
+        [Fact]
+        public void Otra_version_en_el_servicio_abre_la_pagina_de_actualizacion_forzada()
+        {
+            Servicio.Datos.Version["999"] = "v09r09";
+            Servicio.Datos.Version["998"] = "V";
+            try
+            {
+                var t = Abrir();
+                t.Ejecutar("tap CmdOmitir");
+                t.Ejecutar("type TxtUsuario jperez");
+                t.Ejecutar("type TxtPassword clave123");
+                t.Ejecutar("tap CmdIngresar");
+                Assert.True(t.Esperar("=== FrmActualizacion ==="), t.Pantalla());
+                Assert.Contains("Debes descargar la nueva versión", t.Pantalla());
+                Assert.DoesNotContain("CmdCerrar ", t.Pantalla());
+                t.Ejecutar("tap CmdDescargar");
+                Assert.Contains(t.Servicios.UrisAbiertas, u => u.Host == "play.google.com");
+            }
+            finally
+            {
+                Servicio.Datos.Version["999"] = "v02r02";
+                Servicio.Datos.Version["998"] = "F";
+            }
+        }
+    }
+}

@@ -144,6 +144,18 @@ insert into T2Settings (SETTINGS_NAME, SETTINGS_DATE, SETTINGS_NUMBER, SETTINGS_
   ('FromAddress', null, 0, 'helpdesk@localhost', 1),
   ('FromName', null, 0, 'Helpdesk', 1);
 
+-- a customer and an e-mail received from it, as the mail reader leaves it in TEmail (EMAIL_FLAGS 1:
+-- received, can be answered)
+insert into TCustomer (CUSTOMER_NAME, CUSTOMER_DESCRIPTION, CUSTOMER_EMAIL1, CUSTOMER_EMAIL2, CUSTOMER_TYPE_ID,
+  CUSTOMER_CATEGORY_ID, CUSTOMER_PRIORITY_ID, CUSTOMER_SLA_ID, CUSTOMER_RATING, CUSTOMER_ORGUNIT_ID, CUSTOMER_FLAGS) values
+  ('Roe Printing', 'Print shop', 'jane.roe@example.com', '', 0, 0, 0, 0, 0, 1, 1);
+insert into TEmail (EMAIL_DATE, EMAIL_SUBJECT, EMAIL_FROMNAME, EMAIL_FROMEMAIL, EMAIL_TO, EMAIL_CC, EMAIL_BODY, EMAIL_CRC,
+  EMAIL_CUSTOMER_ID, EMAIL_USER_ID, EMAIL_ADMIN_ID, EMAIL_TICKET_ID, EMAIL_ORGUNIT_ID, EMAIL_FLAGS)
+select timestamp '2026-01-05 09:30', 'Printer on the second floor jams', 'Jane Roe', 'jane.roe@example.com',
+  'helpdesk@localhost', '', convert_to('The printer on the second floor jams on every page.', 'UTF8'), 'CRC',
+  CUSTOMER_ID, 0, 0, 0, 1, 1
+from TCustomer where CUSTOMER_NAME = 'Roe Printing';
+
 -- service level: hardware tickets are due 16 working hours after they come in (the due date that
 -- TicketPage proposes, vTicketDue); SLA_FLAGS bit 1: active
 insert into TSla (SLA_NAME, SLA_DESCRIPTION, SLA_CATEGORY_ID, SLA_TYPE_ID, SLA_RESOLUTIONTIME, SLA_ORGUNIT_ID, SLA_FLAGS) values

@@ -101,7 +101,7 @@ namespace WebHost
             {
                 string name = button, value = "";
                 bool image = false;
-                foreach (Match m in Regex.Matches(form.Groups[2].Value, "<input\\b[^>]*>", RegexOptions.IgnoreCase))
+                foreach (Match m in Regex.Matches(form.Groups[2].Value, Input, RegexOptions.IgnoreCase))
                 {
                     string n = Attr(m.Value, "name");
                     if (n != null && (n == button || n.EndsWith("$" + button, StringComparison.Ordinal)))
@@ -123,7 +123,7 @@ namespace WebHost
             foreach (KeyValuePair<string, string> f in fields)
             {
                 if (body.Length > 0) body.Append('&');
-                body.Append(Uri.EscapeDataString(f.Key)).Append('=').Append(Uri.EscapeDataString(f.Value ?? ""));
+                body.Append(WebUtility.UrlEncode(f.Key)).Append('=').Append(WebUtility.UrlEncode(f.Value ?? ""));
             }
             Uri to = string.IsNullOrEmpty(action) ? Url : new Uri(Url, WebUtility.HtmlDecode(action));
             return Send("POST", to, body.ToString());
@@ -132,7 +132,7 @@ namespace WebHost
         /// <summary>The value of a field of the last page's form (by name or by the end of its UniqueID), or null.</summary>
         public string Field(string name)
         {
-            List<KeyValuePair<string, string>> fields = Fields(Html);
+            List<KeyValuePair<string, string>> fields = Fields(Html, false);
             string full = FullName(fields, name);
             foreach (KeyValuePair<string, string> f in fields) if (f.Key == full) return f.Value;
             return null;
@@ -152,17 +152,18 @@ namespace WebHost
             fields.Add(new KeyValuePair<string, string>(name, value));
         }
 
-        /// <summary>The fields a browser sends: inputs (not buttons, checked boxes only), selects, textareas.</summary>
-        static List<KeyValuePair<string, string>> Fields(string html)
+        /// <summary>The fields a browser sends: inputs (not buttons, checked boxes only, not disabled), selects, textareas.</summary>
+        static List<KeyValuePair<string, string>> Fields(string html, bool posting = true)
         {
             List<KeyValuePair<string, string>> list = new List<KeyValuePair<string, string>>();
-            foreach (Match m in Regex.Matches(html, "<input\\b[^>]*>", RegexOptions.IgnoreCase))
+            foreach (Match m in Regex.Matches(html, Input, RegexOptions.IgnoreCase))
             {
                 string name = Attr(m.Value, "name");
                 if (name == null) continue;
                 string type = (Attr(m.Value, "type") ?? "text").ToLowerInvariant();
                 if (type == "submit" || type == "button" || type == "image" || type == "reset" || type == "file") continue;
                 if ((type == "checkbox" || type == "radio") && !Regex.IsMatch(m.Value, "\\bchecked\\b", RegexOptions.IgnoreCase)) continue;
+                if (posting && Attr(m.Value, "disabled") != null) continue;   // a browser sends no disabled field
                 list.Add(new KeyValuePair<string, string>(name, Attr(m.Value, "value") ?? (type == "checkbox" ? "on" : "")));
             }
             foreach (Match m in Regex.Matches(html, "<select\\b([^>]*)>(.*?)</select>", RegexOptions.Singleline | RegexOptions.IgnoreCase))
@@ -182,6 +183,9 @@ namespace WebHost
             }
             return list;
         }
+
+        // an input tag; a quoted attribute value may hold '>' (ASP.NET leaves it unencoded)
+        const string Input = "<input\\b(?:[^>\"']|\"[^\"]*\"|'[^']*')*>";
 
         static string Attr(string tag, string name)
         {

@@ -82,6 +82,29 @@ namespace CnWeb.Tests
         }
 
         [Fact]
+        public void A_supporter_assigns_a_ticket_from_the_dashboard_and_it_shows_under_assignments()
+        {
+            string user;
+            string title = "Scanner of " + Guid.NewGuid().ToString("N").Substring(0, 8);
+            int id = NewTicket(Site.Register("asg", out user), title);
+
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/helpdesk/Dashboard_.aspx");
+            admin.Submit(new Dictionary<string, string> { { "ddl_processstatus", "" }, { "txt_tickid", id.ToString() } }, "Button1");
+            Match box = Regex.Match(admin.Html, "name=\"([^\"]*CheckBox1)\"[^>]*value=\"" + id + "\"|value=\"" + id + "\"[^>]*name=\"([^\"]*CheckBox1)\"");
+            Assert.True(box.Success, "the ticket is listed on the dashboard");
+            string name = box.Groups[1].Success ? box.Groups[1].Value : box.Groups[2].Value;
+            admin.Submit(new Dictionary<string, string> { { name, id.ToString() }, { "ddl_assign", "1" }, { "ddl_processstatus", "" }, { "txt_tickid", id.ToString() } }, "btn_assign");
+
+            admin.Get("/helpdesk/Dashboard_assign.aspx?types=assignme");
+            Assert.Contains(title, admin.Html);
+            admin.Get("/helpdesk/Dashboard_assign.aspx?types=iassign");
+            Assert.Contains(title, admin.Html);
+            admin.Get("/helpdesk/Dashboard.aspx");
+            Assert.Matches("指派给我的问题 [1-9]", Site.Text(admin));
+        }
+
+        [Fact]
         public void A_user_opening_someone_elses_ticket_is_sent_to_the_access_denied_page()
         {
             string owner, other;

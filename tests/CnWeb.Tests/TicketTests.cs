@@ -105,6 +105,21 @@ namespace CnWeb.Tests
         }
 
         [Fact]
+        public void A_handled_ticket_shows_on_the_answer_calendar_of_its_month()
+        {
+            string user;
+            string title = "Calendar of " + Guid.NewGuid().ToString("N").Substring(0, 8);
+            int id = NewTicket(Site.Register("cal", out user), title);
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/helpdesk/ticket_view.aspx?id=" + id);
+            admin.Submit(new Dictionary<string, string> { { "txtNewComment", "on it" } }, "btnreply");
+
+            admin.Get("/helpdesk/AnswerCalendar.aspx");
+            Assert.Contains(title, admin.Html);
+            Assert.Contains("ticket_view.aspx?id=" + id, admin.Html);
+        }
+
+        [Fact]
         public void A_user_opening_someone_elses_ticket_is_sent_to_the_access_denied_page()
         {
             string owner, other;

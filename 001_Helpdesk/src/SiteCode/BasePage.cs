@@ -64,6 +64,16 @@ public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSes
                         if (f != null) f.SetValue(g, null);
                     }
                 };
+                // a binding can start another one inside it (Mono's PerformDataBinding creates the
+                // child controls, which bind first): the first row of each binding forgets them too
+                g.RowDataBound += delegate(object sender, System.Web.UI.WebControls.GridViewRowEventArgs e)
+                {
+                    if (e.Row.RowType != System.Web.UI.WebControls.DataControlRowType.DataRow || e.Row.RowIndex != 0) return;
+                    foreach (System.Reflection.FieldInfo f in m_gridKeyCaches)
+                    {
+                        if (f != null) f.SetValue(g, null);
+                    }
+                };
             }
             if (c.HasControls()) ResetGridKeysOnDataBinding(c);
         }
@@ -122,7 +132,7 @@ public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSes
                 }
                 if (Session["DateFormat"] == null)
                 {
-                    Session["DateFormat"] = Resources.Resource.DateFormat;
+                    Session["DateFormat"] = "{0:" + Resources.Resource.DateFormat + "}";
                 }
             }
             reader.Close();

@@ -59,10 +59,10 @@ public partial class ReportUserAnswers : BasePage, System.Web.SessionState.IRequ
         string sFilter = "";
         GLOBAL.AppendFilter(ref sFilter);
         sFilter = sFilter + GLOBAL.GetOrgUnitQuery(GLOBAL.GetCurrentOrgUnit(), "USER", false, false);
-        // Joining both tickets and e-mails to the same user multiplies rows, so each count is the
-        // product of ticket and e-mail rows whenever a user has both.
-        sCmd1.Value = "select USER_ID, USER_USERNAME as ITEMS1, count(T.TICKET_ID) as VALUES1, "
-            + "count(E.EMAIL_ID) as VALUES2 from TUser U "
+        // Joining both tickets and e-mails to the same user multiplies rows, so each count takes
+        // its distinct ids.
+        sCmd1.Value = "select USER_ID, USER_USERNAME as ITEMS1, count(distinct T.TICKET_ID) as VALUES1, "
+            + "count(distinct E.EMAIL_ID) as VALUES2 from TUser U "
             + " left join TTicket T on TICKET_ADMIN_ID = U.USER_ID " + sMonthFilter
             + " left join TEmail E on EMAIL_ADMIN_ID = U.USER_ID " + sMonthFilterEmail
             + sFilter

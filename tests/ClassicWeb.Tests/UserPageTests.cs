@@ -84,6 +84,33 @@ namespace ClassicWeb.Tests
         }
 
         [Fact]
+        public void Role_KeepsItsLimitsPerSiteMapEntry_IsRenamedAndDeleted()
+        {
+            SiteClient s = Site.LogIn("admin", "admin");
+            string name = "Role " + Guid.NewGuid().ToString("N").Substring(0, 6);
+            s.Get("RoleList.aspx");
+            s.Submit(null, "Button_Insert");
+            string users = Regex.Match(s.Html, "<td>Users</td><td>\\s*<input id=\"[^\"]*_(ctl\\d+)_chkSelect\"").Groups[1].Value;
+            Assert.Equal(302, PageForm.Post(s, new Dictionary<string, string> { { "Name", name }, { Save, "Save" } },
+                new[] { "GridView1$" + users + "$chkUpdate", "GridView1$" + users + "$chkDelete" }, null, null, null).Status);
+            s.Get("RoleList.aspx");
+            int role = Lists.IdOf(s, "RolePage", name);
+
+            s.Get("RolePage.aspx?ID=" + role);
+            Assert.Equal("on", s.Field("GridView1$" + users + "$chkSelect"));
+            Assert.Null(s.Field("GridView1$" + users + "$chkUpdate"));
+            Assert.Null(s.Field("GridView1$" + users + "$chkDelete"));
+            s.Submit(new Dictionary<string, string> { { "Name", name + " v2" } }, "Button_Save");
+            s.Get("RolePage.aspx?ID=" + role);
+            Assert.Equal(name + " v2", s.Field("Name"));
+            Assert.Null(s.Field("GridView1$" + users + "$chkUpdate"));
+
+            s.Get("RoleList.aspx");
+            s.Submit(null, Regex.Match(s.Html, "name=\"([^\"]*ID_DELETE)\"(?:(?!\\$ID_DELETE\").)*?>" + Regex.Escape(name + " v2") + "<", RegexOptions.Singleline).Groups[1].Value);
+            Assert.DoesNotContain(">" + name + " v2<", s.Html);
+        }
+
+        [Fact]
         public void UserPhoto_IsUploaded_AndShownInThePage()
         {
             SiteClient s = Site.LogIn("admin", "admin");

@@ -975,15 +975,16 @@ select a.attachment_id, a.attachment_entitytype_flag, a.attachment_entity_id, a.
 from tattachment a
 join ventityparent p on p.entitytype_flag = a.attachment_entitytype_flag and p.entity_id = a.attachment_entity_id;
 
--- who is to hear of an entity: its user (ENTITYUSER = 1) and the one it is assigned to
--- (ENTITYUSER = 0); for comments and attachments also the users of the entity they belong to
+-- who is to hear of an entity: its user (ENTITYUSER = 0, the rule engine's 'mail to the user') and
+-- the one it is assigned to or who wrote it (ENTITYUSER = 1, 'to the administrator', 'to the creator');
+-- for comments and attachments also the users of the entity they belong to
 -- (PARENTTABLE = 1, ENTITYTYPE_FLAG of that entity, CHILD_* naming the comment or attachment)
 create view ventityemailfrom as
-select p.entity_id, p.entitytype_flag, 0 as parenttable, 1 as entityuser, p.user_id, u.user_email as email,
+select p.entity_id, p.entitytype_flag, 0 as parenttable, 0 as entityuser, p.user_id, u.user_email as email,
   0 as child_entitytype_flag, p.entity_id as child_table_id
 from ventityparent p join tuser u on u.user_id = p.user_id
 union all
-select p.entity_id, p.entitytype_flag, 0, 0, p.admin_id, u.user_email, 0, p.entity_id
+select p.entity_id, p.entitytype_flag, 0, 1, p.admin_id, u.user_email, 0, p.entity_id
 from ventityparent p join tuser u on u.user_id = p.admin_id
 union all
 select c.comment_id, 16384, 0, 1, c.comment_user_id, u.user_email, 0, c.comment_id
@@ -992,13 +993,13 @@ union all
 select c.comment_id, p.entitytype_flag, 1, x.entityuser, x.user_id, u.user_email, 16384, c.comment_id
 from tcomment c
 join ventityparent p on p.entitytype_flag = c.comment_entitytype_flag and p.entity_id = c.comment_entity_id
-cross join lateral (values (1, p.user_id), (0, p.admin_id)) x(entityuser, user_id)
+cross join lateral (values (0, p.user_id), (1, p.admin_id)) x(entityuser, user_id)
 join tuser u on u.user_id = x.user_id
 union all
 select a.attachment_id, p.entitytype_flag, 1, x.entityuser, x.user_id, u.user_email, 32768, a.attachment_id
 from tattachment a
 join ventityparent p on p.entitytype_flag = a.attachment_entitytype_flag and p.entity_id = a.attachment_entity_id
-cross join lateral (values (1, p.user_id), (0, p.admin_id)) x(entityuser, user_id)
+cross join lateral (values (0, p.user_id), (1, p.admin_id)) x(entityuser, user_id)
 join tuser u on u.user_id = x.user_id;
 
 -- searchable texts: one row per entity and column

@@ -37,6 +37,13 @@ public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSes
         base.OnPreInit(e);
     }
 
+    // Mono's writer indents each line with tabs, also inside a text area, so every save of a
+    // multi-line text box added tabs to its text: the page is written without indentation.
+    protected override HtmlTextWriter CreateHtmlTextWriter(System.IO.TextWriter tw)
+    {
+        return new HtmlTextWriter(tw, string.Empty);
+    }
+
     protected override void OnInit(EventArgs e)
     {
         base.OnInit(e);

@@ -22,7 +22,7 @@ namespace ClassicWeb.Tests
             Assert.NotEqual("0", s.Field("OrgUnitID"));
             s.Submit(new Dictionary<string, string> { { "Description", "Moved site" } }, "Button_Update");
             Pick(s, name);
-            Assert.Equal("Moved site", s.Field("Description").Trim());
+            Assert.Equal("Moved site", s.Field("Description"));
 
             s.Submit(null, "Button_Delete");
             Assert.DoesNotContain(">" + name + "<", s.Html);

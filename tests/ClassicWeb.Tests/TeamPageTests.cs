@@ -27,7 +27,7 @@ namespace ClassicWeb.Tests
             Assert.Equal(name, s.Field("Name"));
             s.Submit(new Dictionary<string, string> { { "Description", "Second" } }, "Button_Save");
             s.Get(page + ".aspx?ID=" + id);
-            Assert.Equal("Second", s.Field("Description").Trim());
+            Assert.Equal("Second", s.Field("Description"));
 
             Lists.Find(s, list, "ListFilter$TextBox0", name, page);
             s.Submit(null, Regex.Match(s.Html, "name=\"([^\"]*ID_DELETE)\"").Groups[1].Value);

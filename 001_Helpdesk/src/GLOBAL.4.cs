@@ -593,6 +593,11 @@ public partial class GLOBAL
         SqlExecute("delete from TUninstall where UNINSTALL_ID = ", UNINSTALL_ID);
     }
 
+    public static void DeleteUpdates(int PRODUPDATE_ID)
+    {
+        SqlExecute("delete from TProdUpdate where PRODUPDATE_ID = ", PRODUPDATE_ID);
+    }
+
     public static DataSet GetUpdatesReport()
     {
         OleDbConnection Conn = new OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings["Helpdesk"].ConnectionString);

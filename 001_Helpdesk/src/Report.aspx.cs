@@ -37,11 +37,12 @@ public partial class AddIns_Updates_Report : BasePage
 			if (isChecked)
 			{
 				int uid = int.Parse(GridView1.DataKeys[i].Value.ToString());
+				GLOBAL.DeleteUpdates(uid);
 			}
 		}
 
 		// Redirecting after the postback reloads the grid from the data source, and refreshing the
 		// browser will not resend the click.
-		Response.Redirect("/support/AddIns/Updates/Report.aspx");
+		Response.Redirect("~/Report.aspx");
 	}
 }

@@ -115,7 +115,9 @@ fi
 
 # ---- fastcgi-mono-server4 + nginx
 export MONO_IOMAP=all
-nohup fastcgi-mono-server4 --applications="/:$site_root" --socket="tcp:127.0.0.1:$fcgi_port" \
+# Each instance compiles its pages in its own folder: instances of one site share none.
+mkdir -p "$run/temp/aspnet"
+TMPDIR="$run/temp/aspnet" nohup fastcgi-mono-server4 --applications="/:$site_root" --socket="tcp:127.0.0.1:$fcgi_port" \
   --logfile="$run/logs/fastcgi.log" --loglevels=Standard --printlog=false >"$run/logs/fastcgi.out" 2>&1 &
 echo $! >"$run/fastcgi.pid"
 

@@ -52,7 +52,7 @@ public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSes
 
     // Mono's GridView keeps the property descriptors of its DataKeyNames from its first binding,
     // so a second binding in the same request (a new DataTable) fails with "Column ... does not
-    // belong to table". Each GridView of the page forgets them when it binds again.
+    // belong to table". Each GridView of the page forgets them when a binding is done.
     private static readonly System.Reflection.FieldInfo[] m_gridKeyCaches = new System.Reflection.FieldInfo[] {
         typeof(System.Web.UI.WebControls.GridView).GetField("cachedKeyProperties", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance),
         typeof(System.Web.UI.WebControls.GridView).GetField("cachedSuffixKeyProperties", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance) };
@@ -64,7 +64,8 @@ public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSes
             System.Web.UI.WebControls.GridView g = c as System.Web.UI.WebControls.GridView;
             if (g != null)
             {
-                g.DataBinding += delegate
+                // after each binding (a grid bound through its DataSourceID raises no DataBinding)
+                g.DataBound += delegate
                 {
                     foreach (System.Reflection.FieldInfo f in m_gridKeyCaches)
                     {
@@ -72,10 +73,11 @@ public class BasePage : System.Web.UI.Page, System.Web.SessionState.IRequiresSes
                     }
                 };
                 // a binding can start another one inside it (Mono's PerformDataBinding creates the
-                // child controls, which bind first): the first row of each binding forgets them too
-                g.RowDataBound += delegate(object sender, System.Web.UI.WebControls.GridViewRowEventArgs e)
+                // child controls, which bind first): the first row of each binding forgets them too,
+                // when it is created (its key is taken after that, before RowDataBound)
+                g.RowCreated += delegate(object sender, System.Web.UI.WebControls.GridViewRowEventArgs e)
                 {
-                    if (e.Row.RowType != System.Web.UI.WebControls.DataControlRowType.DataRow || e.Row.RowIndex != 0) return;
+                    if (e.Row.RowType != System.Web.UI.WebControls.DataControlRowType.DataRow || e.Row.RowIndex != 0 || e.Row.DataItem == null) return;
                     foreach (System.Reflection.FieldInfo f in m_gridKeyCaches)
                     {
                         if (f != null) f.SetValue(g, null);

@@ -44,5 +44,25 @@ namespace ClassicWeb.Tests
             admin.Get(link.Groups[1].Value);
             Assert.Contains(file, admin.Html);
         }
+
+        static int NewTickets(SiteClient s)
+        {
+            s.Get("ReportTickets.aspx");
+            Match m = Regex.Match(s.Html, "<td>New</td><td>(\\d+)</td>");
+            return m.Success ? int.Parse(m.Groups[1].Value) : 0;
+        }
+
+        [Fact]
+        public void TicketReport_CountsATicketMadeThroughTheService()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            Assert.Contains("ReportTickets.aspx", admin.Html);
+            int before = NewTickets(admin);
+            string pc = "PC" + new Random().Next(100000, 999999);
+            Soap("UploadAttachment", "<f>" + Convert.ToBase64String(Encoding.UTF8.GetBytes(pc)) + "</f><fileName>" + pc + ".txt</fileName>" +
+                "<description></description><contentID></contentID><computername>" + pc + "</computername><username>user</username>");
+
+            Assert.True(NewTickets(admin) >= before + 1, "the new ticket is counted under its status");
+        }
     }
 }

@@ -1,6 +1,10 @@
 using System.Collections.Generic;
 using WebHost;
 
+// The site keeps its settings in static dictionaries that concurrent first requests can leave
+// half-filled (CSettings): the tests use it one request at a time, as one user would.
+[assembly: Xunit.CollectionBehavior(DisableTestParallelization = true)]
+
 namespace ClassicWeb.Tests
 {
     /// <summary>The classic site on 127.0.0.1:8093 (started by setup.sh, or by SiteClient when nothing answers) and its login form.</summary>

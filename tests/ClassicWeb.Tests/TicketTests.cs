@@ -104,6 +104,9 @@ namespace ClassicWeb.Tests
             Assert.Equal("admin [Helpdesk Administrator]", SelectedText(s, "AdminList"));
             Assert.Equal("In progress", SelectedText(s, "StatusList"));
             Assert.Equal("Urgent", SelectedText(s, "PriorityList"));
+            // the change log of the ticket lists both writes
+            Assert.Contains("<td>TTicket</td><td>Insert</td>", s.Html);
+            Assert.Contains("<td>TTicket</td><td>Update</td>", s.Html);
         }
 
         [Fact]
@@ -189,9 +192,10 @@ namespace ClassicWeb.Tests
             string mail = WaitForMail(mailDir, before, subject);
             Assert.Contains("To: reporter@example.com", mail);
             Assert.Contains("Keyboard cleaned", mail);
-            // the mail is kept with the ticket, which now offers a reply
+            // the mail is kept with the ticket (its e-mails tab), which now offers a reply
             s.Get("TicketPage.aspx?ID=" + id);
             Assert.Contains("Button_EmailReply", s.Html);
+            Assert.Contains("Your ticket:", s.Html);
         }
 
         [Fact]

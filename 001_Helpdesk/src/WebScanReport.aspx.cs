@@ -180,8 +180,8 @@ public partial class AddIns_WebScan_WebScanReport : System.Web.UI.Page, System.W
                 SmtpClient client = new SmtpClient();
                 MailMessage mailMsg = new MailMessage();
 
-                client.Host = "localhost";
-                client.Port = 25;
+                client.Host = CSettings.GetString("SmtpServer");
+                client.Port = CSettings.GetNumber("SmtpPort");
 
                 string from = "webscan@mail.example";
                 // The user's address becomes the sender only when GLOBAL.EmailMatch accepts it,
@@ -207,7 +207,7 @@ public partial class AddIns_WebScan_WebScanReport : System.Web.UI.Page, System.W
 
         if (aCon2.State == ConnectionState.Open) aCon2.Close();
 
-        MessageUrl = "http://www.vendor.example";
+        MessageUrl = ConfigurationManager.AppSettings["WebScan_DoneUrl"] ?? "http://www.vendor.example";
 
         // Redirects only when both the update and any mail succeeded, so errors stay visible on
         // the page.

@@ -245,6 +245,22 @@ namespace ClassicWeb.Tests
             {
                 s.Submit(null, "buttonClear");
             }
+
+            // a column unticked in the column chooser leaves the list, for this user, until ticked again
+            const string channel = "ctl00$ContentPlaceHolder1$ListColumns1$Column8";
+            const string ok = "ctl00$ContentPlaceHolder1$ListColumns1$Button_OK";
+            Assert.Contains("Sort$ITEMCHANNEL_NAME", s.Html);
+            try
+            {
+                PostWithout(s, ok, channel);
+                s.Get("TicketList.aspx");
+                Assert.DoesNotContain("Sort$ITEMCHANNEL_NAME", s.Html);
+            }
+            finally
+            {
+                s.PostBack(ok, "", new Dictionary<string, string> { { channel, "on" } });
+            }
+            Assert.Contains("Sort$ITEMCHANNEL_NAME", s.Html);
         }
 
         [Fact]
@@ -373,6 +389,31 @@ namespace ClassicWeb.Tests
             using (HttpWebResponse resp = (HttpWebResponse)req.GetResponse())
             using (StreamReader r = new StreamReader(resp.GetResponseStream(), Encoding.UTF8))
                 return r.ReadToEnd();
+        }
+
+        // A postback of the page's form without one of its fields, as a browser sends a box that was
+        // unticked.
+        static void PostWithout(SiteClient s, string target, string omit)
+        {
+            string form = Regex.Match(s.Html, "<form\\b[^>]*>(.*?)</form>", RegexOptions.Singleline).Groups[1].Value;
+            var body = new StringBuilder("__EVENTTARGET=" + Uri.EscapeDataString(target) + "&__EVENTARGUMENT=");
+            foreach (Match m in Regex.Matches(form, "<input\\b[^>]*>"))
+            {
+                string name = Attr(m.Value, "name"), type = (Attr(m.Value, "type") ?? "text").ToLowerInvariant();
+                if (name == null || name == omit || name.StartsWith("__EVENT") || type == "submit" || type == "button" || type == "image" || type == "file"
+                    || ((type == "checkbox" || type == "radio") && !m.Value.Contains("checked"))) continue;
+                body.Append("&" + Uri.EscapeDataString(name) + "=" + Uri.EscapeDataString(Attr(m.Value, "value") ?? "on"));
+            }
+            string action = WebUtility.HtmlDecode(Regex.Match(s.Html, "<form\\b[^>]*action=\"([^\"]*)\"").Groups[1].Value);
+            HttpWebRequest req = (HttpWebRequest)WebRequest.Create(new Uri(s.Url, action));
+            req.Method = "POST";
+            req.CookieContainer = s.Cookies;
+            req.ContentType = "application/x-www-form-urlencoded";
+            req.Timeout = 300000;
+            byte[] data = Encoding.UTF8.GetBytes(body.ToString());
+            req.ContentLength = data.Length;
+            using (Stream st = req.GetRequestStream()) st.Write(data, 0, data.Length);
+            using (HttpWebResponse resp = (HttpWebResponse)req.GetResponse()) { }
         }
 
         static string Attr(string tag, string name)

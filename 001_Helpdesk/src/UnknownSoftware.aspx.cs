@@ -87,7 +87,7 @@ public partial class AddIns_UnknownSoftware_UnknownSoftware : System.Web.UI.Page
                     // Opening the file only proves it exists; it is closed at once. Only
                     // FileNotFoundException is caught, so any other open failure ends the callback
                     // with an exception.
-                    System.IO.FileStream f = new System.IO.FileStream("C:\\Program Files\\SelriRo\\SCN\\UnknownSoftware_" + sUID + ".dat", System.IO.FileMode.Open);
+                    System.IO.FileStream f = new System.IO.FileStream(Path.Combine(System.Web.Hosting.HostingEnvironment.MapPath(System.Configuration.ConfigurationManager.AppSettings["UploadPath"]), "UnknownSoftware_" + sUID + ".dat"), System.IO.FileMode.Open);
                     f.Close();
                     fileExists = 1;
                 }

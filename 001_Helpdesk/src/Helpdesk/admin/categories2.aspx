@@ -6,10 +6,10 @@
     <p>
         上级分类: <asp:DropDownList ID="ddl_parentcategory" runat="server" AppendDataBoundItems="true"><asp:ListItem Value="0">(顶级分类)</asp:ListItem></asp:DropDownList>
         名称: <asp:TextBox ID="txt_catname" runat="server" />
-        <asp:RequiredFieldValidator ID="RequiredFieldValidator1" runat="server" ControlToValidate="txt_catname" ErrorMessage="请填写分类名" Display="Dynamic" />
+        <asp:RequiredFieldValidator ID="RequiredFieldValidator1" runat="server" ControlToValidate="txt_catname" ErrorMessage="请填写分类名" Display="Dynamic" ValidationGroup="add" />
         排序: <asp:TextBox ID="txt_orderid" runat="server" Width="40" />
         负责人 (用户名, 以 ; 分隔): <asp:TextBox ID="txt_usernames" runat="server" />
-        <asp:Button ID="btnAdd" runat="server" Text="添加" OnClick="Button1_Click" />
+        <asp:Button ID="btnAdd" runat="server" Text="添加" OnClick="Button1_Click" ValidationGroup="add" />
     </p>
     <asp:GridView ID="GridView1" runat="server" DataSourceID="SqlDataSource1" AutoGenerateColumns="False" DataKeyNames="id" CssClass="list" OnRowUpdating="GridView1_RowUpdating">
         <Columns>

@@ -18,7 +18,8 @@ namespace helpdesk.helpdesk.ajax
             string sql = "";
             ids = Helper.FormatIds(ids);
             dt1 = (dt1 ?? "").Replace("'", "''");
-            dt2 = (dt2 ?? "").Replace("'", "''");
+            // 到 dt2 那天为止 (含当天), 与 ajax_ticket_reports_data 一样
+            dt2 = DateTime.Parse(dt2).AddDays(1).ToString("yyyy-MM-dd");
             DataSet ds = new DataSet();
             sql = " " +
 " select  CONVERT(nvarchar(10), createdate , 120) as name, "+
@@ -26,7 +27,7 @@ namespace helpdesk.helpdesk.ajax
 " category2name as [group] "+
 " from helpdesk_lists "+
 " where  "+
-" createdate>'"+dt1+"' and createdate<='"+dt2+"' and  "+
+" createdate>='"+dt1+"' and createdate<'"+dt2+"' and  "+
 " category2id in ("+ids+")  group by CONVERT(nvarchar(10), createdate , 120), category2name   order "+
 " by CONVERT(nvarchar(10), createdate , 120) asc    ";
             ds = DBHelper.Instance.ExeDataSet(sql);

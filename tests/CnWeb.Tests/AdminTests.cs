@@ -91,8 +91,11 @@ namespace CnWeb.Tests
             string uid = Uid(admin, user);
             admin.Get("/Book/Admin/UsersEdit.aspx?id=" + uid);
             Assert.Equal("Old " + user, admin.Field("txt_displayname"));
-            admin.Submit(new Dictionary<string, string> { { "txt_displayname", "New " + user }, { "tel", "8123" } }, "update");
+            admin.Submit(new Dictionary<string, string> { { "txt_displayname", "New " + user }, { "tel", "8123" }, { "cb_ismgr", "on" } }, "update");
             Assert.Contains("更新成功", Site.Alerts(admin));
+            admin.Get("/Book/Admin/UsersEdit.aspx?id=" + uid);
+            Assert.Equal("8123", admin.Field("tel"));
+            Assert.Equal("on", admin.Field("cb_ismgr"));   // the manager flag is kept
 
             SiteClient s = Site.LogIn(user, "pw1");   // the password the administrator gave, kept by the update
             Assert.Contains("您好, New " + user, Site.Text(s));

@@ -144,9 +144,12 @@ namespace Book.Admin
                 return;
             }
 
-            // The checkbox flags computed above are not passed to UpdateUser.
             UsersHelper.UpdateUser(uid, username.Text, password.Text, email.Text, txt_department.Text, txt_displayname.Text, tel.Text, fax.Text, office.Text,
                  txt_title.Text, txt_staffcode.Text, image_small.Text,ddl_sex.SelectedItem.Value, txt_intro.Text);
+            // The checkbox flags computed above are stored with the user.
+            DBHelper.Instance.ExeNonquery("update users_users set isstaff=@isstaff, ismgr=@ismgr, issec=@issec where uid=@uid",
+                new System.Data.SqlClient.SqlParameter("@isstaff", int.Parse(isstaff)), new System.Data.SqlClient.SqlParameter("@ismgr", int.Parse(ismgr)),
+                new System.Data.SqlClient.SqlParameter("@issec", int.Parse(issec)), new System.Data.SqlClient.SqlParameter("@uid", uid));
 
             Helper.Result(this, "更新成功");
 

@@ -22,6 +22,8 @@ public partial class ExcelHelper
         sb.Append(@"<head><style>table td,th{vnd.ms-excel.numberformat:@;text-align: center;} table th{color:red}</style></head>");
         System.IO.StringWriter sr = new System.IO.StringWriter();
         HtmlTextWriter htmltr = new HtmlTextWriter(sr);
+        foreach (Control ct in ctList)
+            ct.RenderControl(htmltr);
         sb.Append(sr.ToString());
 
         sr.Close();

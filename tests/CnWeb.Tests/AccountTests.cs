@@ -118,7 +118,7 @@ namespace CnWeb.Tests
             s.Submit(new Dictionary<string, string> { { "myemail", email } }, "btn_getpassword");
             Assert.Contains("系统已经把账户发送到您的邮件里，由于网络延时，可能需要几分钟", Site.Alerts(s));
 
-            string body = MailTo(email);
+            string body = Site.MailTo(email);
             string link = Regex.Match(body, "href=(\\S+)").Groups[1].Value;
             Assert.Contains("chagepwd.aspx?uid=", link);
             Assert.Contains(user, body);
@@ -138,29 +138,6 @@ namespace CnWeb.Tests
 
             Assert.EndsWith("/helpdesk/Default.aspx", Site.LogIn(user, "new-" + user).Url.AbsolutePath);
             Assert.EndsWith("/login.aspx", Site.LogIn(user, "pw-" + user).Url.AbsolutePath);
-        }
-
-        /// <summary>The HTML body of the mail the SMTP sink received for the address.</summary>
-        static string MailTo(string address)
-        {
-            for (int i = 0; i < 50; i++)
-            {
-                if (Directory.Exists(Site.MailDir()))
-                {
-                    foreach (string f in Directory.GetFiles(Site.MailDir(), "*.eml").OrderByDescending(File.GetLastWriteTimeUtc))
-                    {
-                        string raw = File.ReadAllText(f);
-                        if (!raw.Contains("To: " + address)) continue;
-                        string[] parts = Regex.Split(raw, "\r?\n\r?\n");
-                        string payload = string.Join("", parts.Skip(1));
-                        return raw.Contains("Content-Transfer-Encoding: base64")
-                            ? Encoding.UTF8.GetString(Convert.FromBase64String(Regex.Replace(payload, "\\s", "")))
-                            : payload;
-                    }
-                }
-                Thread.Sleep(200);
-            }
-            throw new Exception("no mail to " + address + " in " + Site.MailDir());
         }
     }
 }

@@ -1,6 +1,8 @@
 using System;
 using System.Collections.Generic;
 using System.IO;
+using System.Threading;
+using System.Text;
 using System.Linq;
 using System.Text.RegularExpressions;
 using WebHost;
@@ -53,6 +55,29 @@ namespace CnWeb.Tests
         public static string Text(SiteClient s)
         {
             return Regex.Replace(Regex.Replace(s.Html, "<[^>]+>", " "), "\\s+", " ");
+        }
+
+        /// <summary>The HTML body of the mail the SMTP sink received for the address.</summary>
+        public static string MailTo(string address)
+        {
+            for (int i = 0; i < 50; i++)
+            {
+                if (Directory.Exists(Site.MailDir()))
+                {
+                    foreach (string f in Directory.GetFiles(Site.MailDir(), "*.eml").OrderByDescending(File.GetLastWriteTimeUtc))
+                    {
+                        string raw = File.ReadAllText(f);
+                        if (!Regex.IsMatch(raw, "^To:.*\\b" + Regex.Escape(address), RegexOptions.Multiline)) continue;
+                        string[] parts = Regex.Split(raw, "\r?\n\r?\n");
+                        string payload = string.Join("", parts.Skip(1));
+                        return raw.Contains("Content-Transfer-Encoding: base64")
+                            ? Encoding.UTF8.GetString(Convert.FromBase64String(Regex.Replace(payload, "\\s", "")))
+                            : payload;
+                    }
+                }
+                Thread.Sleep(200);
+            }
+            throw new Exception("no mail to " + address + " in " + Site.MailDir());
         }
 
         /// <summary>The folder where the SMTP sink stand-in stores the mails (start-site.sh's MAIL_DIR).</summary>

@@ -42,6 +42,10 @@ namespace CnWeb.Tests
             s.Get("/helpdesk/ticket_view.aspx?id=" + id);
             Assert.Contains("details of " + title, Site.Text(s));
             Assert.Contains("Name " + user, Site.Text(s));   // contact filled in from the profile
+
+            string mail = Site.MailTo(user + "@example.com");   // the new-ticket template, sent to the contact
+            Assert.Contains("[TicketID:" + id + "]", mail);
+            Assert.Contains(title, mail);
         }
 
         [Fact]

@@ -110,7 +110,7 @@ namespace MobileHost
                 return r.IsSuccessStatusCode ? await r.Content.ReadAsStreamAsync().ConfigureAwait(false) : null;
             }
         }
-        public IIsolatedStorageFile GetUserStoreForApplication() => throw new NotSupportedException("Sin almacenamiento aislado");
+        public IIsolatedStorageFile GetUserStoreForApplication() => new AlmacenLocal();
         /// <summary>A phone opens the browser or the store; here the address is shown and kept.</summary>
         public void OpenUriAction(Uri uri) { UrisAbiertas.Add(uri); Console.WriteLine("[abrir] " + uri); }
         public void QuitApplication() { }
@@ -118,6 +118,23 @@ namespace MobileHost
         {
             Timer t = null;
             t = new Timer(_ => hilo.Invocar(() => { if (!callback()) t.Dispose(); }), null, interval, interval);
+        }
+    }
+
+    /// <summary>The app's private storage (Forms keeps its image cache there): a folder in local app data.</summary>
+    public class AlmacenLocal : IIsolatedStorageFile
+    {
+        readonly string raiz = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "almacen");
+        string Ruta(string p) => Path.Combine(raiz, p.TrimStart('/', '\\'));
+        public Task CreateDirectoryAsync(string path) { Directory.CreateDirectory(Ruta(path)); return Task.FromResult(0); }
+        public Task<bool> GetDirectoryExistsAsync(string path) => Task.FromResult(Directory.Exists(Ruta(path)));
+        public Task<bool> GetFileExistsAsync(string path) => Task.FromResult(File.Exists(Ruta(path)));
+        public Task<DateTimeOffset> GetLastWriteTimeAsync(string path) => Task.FromResult(new DateTimeOffset(File.GetLastWriteTime(Ruta(path))));
+        public Task<Stream> OpenFileAsync(string path, FileMode mode, FileAccess access) => OpenFileAsync(path, mode, access, FileShare.Read);
+        public Task<Stream> OpenFileAsync(string path, FileMode mode, FileAccess access, FileShare share)
+        {
+            Directory.CreateDirectory(Path.GetDirectoryName(Ruta(path)));
+            return Task.FromResult<Stream>(new FileStream(Ruta(path), mode, access, share));
         }
     }
 

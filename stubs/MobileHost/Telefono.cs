@@ -34,6 +34,8 @@ namespace MobileHost
             t.Hilo.Tomar();
             t.Servicios = new ServiciosPlataforma(t.Hilo);
             Device.PlatformServices = t.Servicios;
+            // Animations tick on this phone's main thread (a ticker made for an earlier one is dropped).
+            Ticker.SetDefault(null);
             Device.SetIdiom(TargetIdiom.Phone);
             DependencyService.Register<ISystemResourcesProvider, RecursosSistema>();
             DependencyService.Register<HelpDesk.WS.XClsMaestros, HelpDesk.Droid.ClsMaestros>();
@@ -59,6 +61,10 @@ namespace MobileHost
         {
             Hilo.Procesar(Quieto, max);
             Sincronizar();
+            var cargas = CargarImagenes(NodosActuales());
+            var fin = DateTime.Now.AddSeconds(5);
+            while (cargas.Any(c => !c.IsCompleted) && DateTime.Now < fin)
+                Hilo.Procesar(TimeSpan.FromMilliseconds(20), TimeSpan.FromMilliseconds(100));
         }
 
         /// <summary>The pages on screen: the top modal page, or the main page, and the pages it shows.</summary>
@@ -190,19 +196,21 @@ namespace MobileHost
         }
 
         /// <summary>The renderer's loading of images a page shows from a stream (a photo just taken).</summary>
-        void CargarImagenes(IEnumerable<Nodo> nodos)
+        List<System.Threading.Tasks.Task> CargarImagenes(IEnumerable<Nodo> nodos)
         {
+            var cargas = new List<System.Threading.Tasks.Task>();
             foreach (var n in nodos)
                 if (n.E is Image i && i.Source is StreamImageSource s && !cargadas.TryGetValue(s, out _))
                 {
                     cargadas.Add(s, true);
-                    // Not waited for here: the load finishes through the main thread's queue.
-                    ((IStreamImageSource)s).GetStreamAsync(CancellationToken.None).ContinueWith(r =>
+                    // The load finishes through the main thread's queue, so it is pumped, not waited for.
+                    cargas.Add(((IStreamImageSource)s).GetStreamAsync(CancellationToken.None).ContinueWith(r =>
                     {
                         if (r.IsFaulted) Console.WriteLine("[imagen] " + r.Exception.InnerException?.Message);
                         else r.Result?.Dispose();
-                    });
+                    }));
                 }
+            return cargas;
         }
 
         List<Nodo> NodosActuales()
@@ -223,16 +231,17 @@ namespace MobileHost
             {
                 if (!(p is ContentPage) && !(p is MasterDetailPage m && m.IsPresented)) continue;
                 var nodos = Recorrer(p);
-                CargarImagenes(nodos);
                 foreach (var n in nodos)
                 {
                     var texto = Texto(n.E);
                     bool raizXaml = NombresDe(n.E).Any();
-                    if (n.Nombre == null && string.IsNullOrEmpty(texto) && !raizXaml) continue;
-                    if (n.E is Image && n.Nombre == null && !raizXaml) continue;
+                    bool propio = n.Nombre != null && !n.Dir.Contains(".");
+                    if (!propio && string.IsNullOrEmpty(texto) && !raizXaml) continue;
+                    if (n.E is Image im && n.Nombre == null && !raizXaml && !(im.Source is UriImageSource)) continue;
                     sb.Append(new string(' ', Math.Min(n.Nivel, 12)));
                     sb.Append(n.Dir).Append(" [").Append(n.E.GetType().Name).Append("]");
                     if (!string.IsNullOrEmpty(texto)) sb.Append(": ").Append(texto.Replace("\n", " / "));
+                    if (n.E.GetType().GetProperty("Selected")?.GetValue(n.E) is bool elegido && elegido) sb.Append(" (elegido)");
                     sb.AppendLine();
                 }
             }
@@ -331,14 +340,17 @@ namespace MobileHost
         }
 
         /// <summary>Waits (pumping the main thread) until the screen contains the text; false after the time runs out.</summary>
-        public bool Esperar(string texto, double segundos = 20)
+        public bool Esperar(string texto, double segundos = 20) => Esperar(p => p.Contains(texto), segundos);
+
+        /// <summary>Waits (pumping the main thread) until the screen meets the condition.</summary>
+        public bool Esperar(Func<string, bool> condicion, double segundos = 20)
         {
             var fin = DateTime.Now.AddSeconds(segundos);
             while (DateTime.Now < fin)
             {
                 Hilo.Procesar(TimeSpan.FromMilliseconds(50), TimeSpan.FromMilliseconds(200));
                 Sincronizar();
-                if (Pantalla().Contains(texto)) return true;
+                if (condicion(Pantalla())) return true;
             }
             return false;
         }
@@ -374,6 +386,12 @@ namespace MobileHost
             catch (Exception ex) when (ex is ArgumentException || ex is InvalidOperationException)
             {
                 return "[error] " + ex.Message;
+            }
+            catch (Exception ex)
+            {
+                // What the app itself threw while handling the user's action.
+                Hilo.Errores.Add(ex);
+                return "[error de la app] " + ex;
             }
             Procesar();
             return Pantalla();

@@ -30,6 +30,14 @@ namespace Mobile.Tests
             return servidor;
         }
 
+        /// <summary>Runs a user's command; a command the screen cannot take fails the test.</summary>
+        public static string Hacer(Telefono t, string orden)
+        {
+            var r = t.Ejecutar(orden);
+            Assert.False(r.StartsWith("[error"), orden + " -> " + r);
+            return r;
+        }
+
         public static Telefono Abrir()
         {
             Servidor();
@@ -43,10 +51,10 @@ namespace Mobile.Tests
         public static Telefono Entrar(string usuario, string clave)
         {
             var t = Abrir();
-            t.Ejecutar("tap CmdOmitir");
-            t.Ejecutar("type TxtUsuario " + usuario);
-            t.Ejecutar("type TxtPassword " + clave);
-            t.Ejecutar("tap CmdIngresar");
+            Hacer(t, "tap CmdOmitir");
+            Hacer(t, "type TxtUsuario " + usuario);
+            Hacer(t, "type TxtPassword " + clave);
+            Hacer(t, "tap CmdIngresar");
             Assert.True(t.Esperar("WebPrincipal"), t.Pantalla());
             return t;
         }
@@ -54,9 +62,8 @@ namespace Mobile.Tests
         /// <summary>Opens an entry of the side menu.</summary>
         public static void Menu(Telefono t, string opcion)
         {
-            t.Ejecutar("tap Menu");
-            Assert.Contains(opcion, t.Ejecutar("show"));
-            t.Ejecutar("pick navigationDrawerList " + opcion);
+            Hacer(t, "tap Menu");
+            Hacer(t, "pick navigationDrawerList " + opcion);
         }
 
         /// <summary>The address of the item of a list whose line "&lt;item&gt;.&lt;campo&gt; [...]: texto" is on screen.</summary>

@@ -11,16 +11,16 @@ namespace Mobile.Tests
         {
             var t = Abrir();
             Assert.Contains("=== FrmTutorial ===", t.Pantalla());
-            t.Ejecutar("tap CmdOmitir");
+            Hacer(t, "tap CmdOmitir");
             Assert.Contains("=== FrmLogin ===", t.Pantalla());
-            t.Ejecutar("type TxtUsuario jperez");
-            t.Ejecutar("type TxtPassword equivocada");
-            t.Ejecutar("tap CmdIngresar");
+            Hacer(t, "type TxtUsuario jperez");
+            Hacer(t, "type TxtPassword equivocada");
+            Hacer(t, "tap CmdIngresar");
             Assert.True(t.Esperar("Usuario o contraseña incorrectos"), t.Pantalla());
-            t.Ejecutar("ok");
+            Hacer(t, "ok");
             Assert.Contains("=== FrmLogin ===", t.Pantalla());
-            t.Ejecutar("type TxtPassword clave123");
-            t.Ejecutar("tap CmdIngresar");
+            Hacer(t, "type TxtPassword clave123");
+            Hacer(t, "tap CmdIngresar");
             Assert.True(t.Esperar("FrmPrincipal"), t.Pantalla());
             Assert.Equal("jperez", HelpDesk.Globales.GblUsuario);
         }
@@ -29,8 +29,8 @@ namespace Mobile.Tests
         public void Login_con_campos_vacios_pide_los_datos()
         {
             var t = Abrir();
-            t.Ejecutar("tap CmdOmitir");
-            t.Ejecutar("tap CmdIngresar");
+            Hacer(t, "tap CmdOmitir");
+            Hacer(t, "tap CmdIngresar");
             Assert.True(t.Esperar("Debes ingresar los siguientes datos: / Usuario / Contraseña"), t.Pantalla());
         }
 
@@ -52,12 +52,13 @@ namespace Mobile.Tests
             var n = Servicio.Datos.Notificaciones.First(x => x.Id_Notificacion == "1");
             n.Status = "E";
             var t = Entrar("jperez", "clave123");
+            Hacer(t, "tap CmdAbrirNot");
             Assert.True(t.Esperar("LblCaso [Label]: 1001"), t.Pantalla());
-            t.Ejecutar("tap " + Item(t, "LblCaso", "1001"));
+            Hacer(t, "tap " + Item(t, "LblCaso", "1001"));
             Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1001"), t.Pantalla());
             Assert.Contains("=== FrmMisCasos ===", t.Pantalla());
             Assert.Equal("L", n.Status);
-            t.Ejecutar("tap CmdRegresar");
+            Hacer(t, "tap CmdRegresar");
             Assert.DoesNotContain("FrmMisCasos", t.Pantalla());
         }
 
@@ -67,15 +68,15 @@ namespace Mobile.Tests
             var t = Entrar("jperez", "clave123");
             Menu(t, "Nuevos Casos");
             Assert.True(t.Esperar("CmbSistema"), t.Pantalla());
-            t.Ejecutar("pick CmbSistema Mesa de Ayuda");
-            t.Ejecutar("tap CmdAceptar");
+            Hacer(t, "pick CmbSistema Mesa de Ayuda");
+            Hacer(t, "tap CmdAceptar");
             Assert.True(t.Esperar("Debe ingresar un asunto"), t.Pantalla());
-            t.Ejecutar("ok");
-            t.Ejecutar("type TxtAsunto Pantalla congelada al facturar");
-            t.Ejecutar("type TxtDescripcion Se congela al pulsar Facturar.");
+            Hacer(t, "ok");
+            Hacer(t, "type TxtAsunto Pantalla congelada al facturar");
+            Hacer(t, "type TxtDescripcion Se congela al pulsar Facturar.");
             ResponderSelector(ArchivoDePrueba("foto.jpg", new byte[] { 0xFF, 0xD8, 0xFF, 1, 2, 3 }));
-            t.Ejecutar("tap PanFotografias.0.0");
-            t.Ejecutar("tap CmdAceptar");
+            Hacer(t, "tap PanFotografias.0.0");
+            Hacer(t, "tap CmdAceptar");
             Assert.True(t.Esperar("Se ha registrado su caso con el número"), t.Pantalla());
             var caso = Servicio.Datos.Casos.Single(c => c.Asunto == "Pantalla congelada al facturar");
             Assert.Contains("número " + caso.Num_Caso, t.Pantalla());
@@ -89,38 +90,54 @@ namespace Mobile.Tests
             var t = Entrar("jperez", "clave123");
             Menu(t, "Mis Casos");
             Assert.True(t.Esperar("TxtNumCaso [Label]: 1002"), t.Pantalla());
-            t.Ejecutar("tap CmdBuscar");
-            t.Ejecutar("pick Desde 2026-01-01");
-            t.Ejecutar("tap PanStatus.3");
-            t.Ejecutar("tap CmdAceptar");
-            Assert.True(t.Esperar("TxtStatus [Label]: CERRADO"), t.Pantalla());
-            Assert.DoesNotContain("TxtNumCaso [Label]: 1001", t.Pantalla());
-            t.Ejecutar("tap PanCasos.0");
+            Hacer(t, "tap CmdBuscar");
+            Hacer(t, "pick Desde 2026-01-01");
+            Hacer(t, "tap PanStatus.3");
+            Hacer(t, "tap CmdAceptar");
+            Assert.True(t.Esperar(p => p.Contains("TxtNumCaso [Label]: 1002") && !p.Contains("TxtNumCaso [Label]: 1001")), t.Pantalla());
+            Assert.DoesNotContain("ABIERTO", t.Pantalla());
+            Hacer(t, "tap PanCasos.0");
             Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1002"), t.Pantalla());
-            t.Ejecutar("type TxtMensaje Gracias, ya cuadra.");
-            t.Ejecutar("tap CmdEnviar");
+            Hacer(t, "type TxtMensaje Gracias, ya cuadra.");
+            Hacer(t, "tap CmdEnviar");
             Assert.True(t.Esperar("LblMensaje [Label]: Gracias, ya cuadra."), t.Pantalla());
             Assert.Contains(Servicio.Datos.Detalles, d => d.Num_Caso == "1002" && d.Cod_Accion == "M" && d.Descripcion == "Gracias, ya cuadra.");
         }
 
         [Fact]
-        public void Mis_casos_agrega_un_archivo_al_caso()
+        public void Mis_casos_agrega_una_imagen_y_un_archivo_al_caso()
         {
             var t = Entrar("jperez", "clave123");
             Menu(t, "Mis Casos");
             Assert.True(t.Esperar("TxtNumCaso [Label]: 1001"), t.Pantalla());
-            t.Ejecutar("tap " + Item(t, "TxtNumCaso", "1001"));
+            Hacer(t, "tap " + Item(t, "TxtNumCaso", "1001"));
             Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1001"), t.Pantalla());
             int antes = Servicio.Datos.Archivos.Count(a => a.Num_Caso == "1001" && a.Tipo == "A");
-            t.Ejecutar("tap CmdOpciones");
+            Hacer(t, "tap CmdOpciones");
             ResponderSelector(ArchivoDePrueba("informe.final.pdf", new byte[] { 0x25, 0x50, 0x44, 0x46 }));
-            t.Ejecutar("tap CmdMasArchivos");
+            Hacer(t, "tap CmdMasArchivos");
             Assert.True(t.Esperar("LblCantAdj [Label]: " + (antes + 1)), t.Pantalla());
             var archivo = Servicio.Datos.Archivos.Last(a => a.Num_Caso == "1001");
             Assert.Equal(".pdf", archivo.Extension);
             Assert.EndsWith("informe.final.pdf", archivo.NombreArchivo);
-            t.Ejecutar("tap CmdArchivos");
+            Hacer(t, "tap CmdArchivos");
             Assert.Contains("informe.final.pdf", t.Pantalla());
+            Hacer(t, "tap CmdRegresar");
+
+            int imagenes = Servicio.Datos.Archivos.Count(a => a.Num_Caso == "1001" && a.Tipo == "I");
+            Hacer(t, "tap CmdOpciones");
+            Hacer(t, "tap CmdMasImagen");
+            Hacer(t, "tap CmdSubirFoto");
+            Assert.True(t.Esperar("Aun no ha seleccionado una imagen para subir"), t.Pantalla());
+            Hacer(t, "ok");
+            ResponderSelector(ArchivoDePrueba("pantalla.png", new byte[] { 0x89, 0x50, 0x4E, 0x47 }));
+            Hacer(t, "tap PanNFoto.0");
+            Hacer(t, "tap CmdSubirFoto");
+            Assert.True(t.Esperar("LblCantImg [Label]: " + (imagenes + 1)), t.Pantalla());
+            var imagen = Servicio.Datos.Archivos.Last(a => a.Num_Caso == "1001" && a.Tipo == "I");
+            Assert.Equal(".jpg", imagen.Extension);
+            Hacer(t, "tap CmdGaleria");
+            Assert.Contains(imagen.Url, t.Pantalla());
         }
 
         [Fact]
@@ -130,36 +147,36 @@ namespace Mobile.Tests
             Servicio.Datos.Casos.Add(c);
             var t = Entrar("soporte", "soporte1");
             Menu(t, "Mis Casos");
-            t.Ejecutar("tap CmdBuscar");
-            t.Ejecutar("pick Desde 2026-01-01");
-            t.Ejecutar("type TxtDescripcion para escalar");
-            t.Ejecutar("tap CmdAceptar");
+            Hacer(t, "tap CmdBuscar");
+            Hacer(t, "pick Desde 2026-01-01");
+            Hacer(t, "type TxtDescripcion para escalar");
+            Hacer(t, "tap CmdAceptar");
             Assert.True(t.Esperar("TxtNumCaso [Label]: 1500"), t.Pantalla());
-            t.Ejecutar("tap PanCasos.0");
+            Hacer(t, "tap PanCasos.0");
             Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1500"), t.Pantalla());
-            t.Ejecutar("tap CmdOpciones");
+            Hacer(t, "tap CmdOpciones");
             var p = t.Pantalla();
             Assert.Contains("CmdEscalarCaso", p);
             Assert.DoesNotContain("CmdConfirmarCaso", p);
-            t.Ejecutar("tap CmdEscalarCaso");
-            t.Ejecutar("tap CmdEscalar");
+            Hacer(t, "tap CmdEscalarCaso");
+            Hacer(t, "tap CmdEscalar");
             Assert.True(t.Esperar("Debe seleccionar a una persona para escalar."), t.Pantalla());
-            t.Ejecutar("ok");
-            t.Ejecutar("pick CmbPersonal LUIS TECNICO");
-            t.Ejecutar("tap CmdEscalar");
+            Hacer(t, "ok");
+            Hacer(t, "pick CmbPersonal LUIS TECNICO");
+            Hacer(t, "tap CmdEscalar");
             Assert.True(t.Esperar("PanCasos.0"), t.Pantalla());
             Assert.Equal("tecnico", c.UsuarioAsignado);
 
             var cliente = Entrar("jperez", "clave123");
             Menu(cliente, "Mis Casos");
             Assert.True(cliente.Esperar("TxtNumCaso [Label]: 1500"), cliente.Pantalla());
-            cliente.Ejecutar("tap " + Item(cliente, "TxtNumCaso", "1500"));
+            Hacer(cliente, "tap " + Item(cliente, "TxtNumCaso", "1500"));
             Assert.True(cliente.Esperar("DetCaso.TxtNumCaso [Label]: 1500"), cliente.Pantalla());
-            cliente.Ejecutar("tap CmdOpciones");
+            Hacer(cliente, "tap CmdOpciones");
             Assert.DoesNotContain("CmdCerrarCaso", cliente.Pantalla());
-            cliente.Ejecutar("tap CmdConfirmarCaso");
+            Hacer(cliente, "tap CmdConfirmarCaso");
             Assert.True(cliente.Esperar("Desea confirmar el caso"), cliente.Pantalla());
-            cliente.Ejecutar("ok");
+            Hacer(cliente, "ok");
             Assert.True(cliente.Esperar("PanCasos.0"), cliente.Pantalla());
             Assert.Equal("CO", c.Status);
         }
@@ -172,11 +189,19 @@ namespace Mobile.Tests
             Menu(t, "Perfil");
             Assert.True(t.Esperar("TxtNombre [Entry]: LUIS TECNICO"), t.Pantalla());
             Assert.StartsWith("[error]", t.Ejecutar("type TxtTelefono 555-9999"));
-            t.Ejecutar("tap CmdEditar");
-            t.Ejecutar("type TxtTelefono 555-9999");
-            t.Ejecutar("tap CmdAceptar");
+            Hacer(t, "tap CmdEditar");
+            Hacer(t, "type TxtTelefono 555-9999");
+            Hacer(t, "tap CmdAceptar");
             Assert.True(t.Esperar("CmdEditar"), t.Pantalla());
             Assert.Equal("555-9999", u.Telefono);
+
+            Hacer(t, "tap CmdEditarImg");
+            ResponderSelector(ArchivoDePrueba("yo.jpg", new byte[] { 0xFF, 0xD8, 0xFF, 9 }));
+            Hacer(t, "tap PanNFoto.0");
+            Hacer(t, "tap CmdSubirF");
+            Assert.True(t.Esperar("imagen " + "http://127.0.0.1:18431/archivos/"), t.Pantalla());
+            Assert.StartsWith("http://127.0.0.1:18431/archivos/", u.Imagen);
+            Assert.Contains(u.Imagen, t.Pantalla());
         }
 
         [Fact]
@@ -186,14 +211,14 @@ namespace Mobile.Tests
             var t = Entrar("mclave", "vieja1");
             Menu(t, "Cambiar Contraseña");
             Assert.True(t.Esperar("TxtPasswordAct"), t.Pantalla());
-            t.Ejecutar("type TxtPasswordAct otra");
-            t.Ejecutar("tap CmdAceptar");
+            Hacer(t, "type TxtPasswordAct otra");
+            Hacer(t, "tap CmdAceptar");
             Assert.True(t.Esperar("La contraseña ingresada no coincide con la actual"), t.Pantalla());
-            t.Ejecutar("ok");
-            t.Ejecutar("type TxtPasswordAct vieja1");
-            t.Ejecutar("type TxtPasswordN nueva22");
-            t.Ejecutar("type TxtConfirmacionN nueva22");
-            t.Ejecutar("tap CmdAceptar");
+            Hacer(t, "ok");
+            Hacer(t, "type TxtPasswordAct vieja1");
+            Hacer(t, "type TxtPasswordN nueva22");
+            Hacer(t, "type TxtConfirmacionN nueva22");
+            Hacer(t, "tap CmdAceptar");
             Assert.True(t.Esperar("=== FrmLogin ==="), t.Pantalla());
             Assert.Equal("nueva22", Servicio.Datos.Usuarios.First(x => x.Id_Usuario == "mclave").Password);
         }
@@ -217,14 +242,14 @@ namespace Mobile.Tests
             try
             {
                 var t = Abrir();
-                t.Ejecutar("tap CmdOmitir");
-                t.Ejecutar("type TxtUsuario jperez");
-                t.Ejecutar("type TxtPassword clave123");
-                t.Ejecutar("tap CmdIngresar");
+                Hacer(t, "tap CmdOmitir");
+                Hacer(t, "type TxtUsuario jperez");
+                Hacer(t, "type TxtPassword clave123");
+                Hacer(t, "tap CmdIngresar");
                 Assert.True(t.Esperar("=== FrmActualizacion ==="), t.Pantalla());
                 Assert.Contains("Debes descargar la nueva versión", t.Pantalla());
                 Assert.DoesNotContain("CmdCerrar ", t.Pantalla());
-                t.Ejecutar("tap CmdDescargar");
+                Hacer(t, "tap CmdDescargar");
                 Assert.Contains(t.Servicios.UrisAbiertas, u => u.Host == "play.google.com");
             }
             finally

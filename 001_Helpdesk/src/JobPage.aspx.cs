@@ -218,10 +218,11 @@ public partial class JobPage : PageBase
                         }
                     }
 
-                    // reset the checkbox
+                    // reset the checkbox and the deleted parent
                     chkDeleteOriginalTicket.Checked = false;
+                    ParentJobNumber = 0;
 
-                    // redirect to the job page
+                    // redirect to the job list
                     Response.Redirect(String.Format(@"JobList.aspx"));
                 }
             }

@@ -77,6 +77,28 @@ namespace ClassicWeb.Tests
         }
 
         [Fact]
+        public void ChildJob_ThatDeletesTheOriginal_ReplacesItsParent_AndTheNextJobStandsAlone()
+        {
+            SiteClient s = Site.LogIn("admin", "admin");
+            string mark = Guid.NewGuid().ToString("N").Substring(0, 8);
+            int nParentID = CreateJob(s, "Old plan " + mark);
+
+            // an administrator's child job deletes its original unless the box is cleared
+            s.Get("JobPage.aspx?ParentJobID=" + nParentID);
+            Assert.Equal("on", s.Field("chkDeleteOriginalTicket"));
+            s.Submit(new Dictionary<string, string> { { "Name", "New plan " + mark } }, "Button_Save");
+            Assert.EndsWith("/JobList.aspx", s.Url.AbsolutePath);
+
+            // the next new job of the session is no child of the deleted one: it is listed
+            CreateJob(s, "Next plan " + mark);
+            ListByName(s, "*" + mark + "*");
+            Assert.Contains("New plan " + mark, s.Html);
+            Assert.Contains("Next plan " + mark, s.Html);
+            Assert.DoesNotContain("Old plan " + mark, s.Html);
+            s.Submit(null, "buttonClear");
+        }
+
+        [Fact]
         public void Job_WithoutCustomer_IsRefused()
         {
             SiteClient s = Site.LogIn("admin", "admin");

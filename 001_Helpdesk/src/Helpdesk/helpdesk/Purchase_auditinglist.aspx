@@ -8,7 +8,7 @@
             <asp:BoundField DataField="appdept" HeaderText="部门" />
             <asp:BoundField DataField="reason" HeaderText="原因" />
             <asp:BoundField DataField="createdate" HeaderText="日期" />
-            <asp:HyperLinkField DataNavigateUrlFields="id" DataNavigateUrlFormatString="Purchase_auditingresult.aspx?sid={0}" Text="审核结果通知" />
+            <asp:HyperLinkField DataNavigateUrlFields="id" DataNavigateUrlFormatString="Purchase_audit.aspx?sid={0}" Text="审核" />
         </Columns>
         <EmptyDataTemplate>没有待审核的申请</EmptyDataTemplate>
     </asp:GridView>

@@ -27,6 +27,8 @@ public enum AuditStatus
     /// </summary>
     all = 0,
     Wait = 0,     // waiting for audit, as the purchase pages store it (1 pass, -1 deny)
+    Pass = 1,
+    Deny = -1,
     unaudit = 1,
     audited = 2,
     inaudit = 3

@@ -17,7 +17,7 @@ public partial class JobPage : PageBase
         {
             if (!ValidateUser())
             {
-                Response.Redirect("Login.aspx?enter");
+                Response.Redirect("LoginPage.aspx");
             }
             else
             {

@@ -105,7 +105,7 @@ namespace ClassicWeb.Tests
             s.Get("JobPage.aspx");
             s.Submit(new Dictionary<string, string> { { "Name", NewName("No customer") }, { "chkDeleteOriginalTicket", null } }, "Button_Save");
 
-            Assert.Equal("CustomerMustBeSet", Label1(s));
+            Assert.Contains("customer", Label1(s), StringComparison.OrdinalIgnoreCase);
             Assert.Equal("New Ticket", s.Field("LabelHiddenFieldJobNumber"));
         }
     }

@@ -18,9 +18,18 @@ for dir in tests/*/; do
   [ -n "$dll" ] || continue
   if [ -x "$dir/setup.sh" ]; then "$dir/setup.sh" || { echo "$name: setup failed"; status=1; continue; }; fi
   xml=$(mktemp)
-  mono "$runner/xunit.console.exe" "$dll" -nologo -noshadow -xml "$xml"
-  rc=$?
+  mono "$runner/xunit.console.exe" "$dll" -nologo -noshadow -xml "$xml" &
+  pid=$!
+  # the runner may hang on shutdown after it has written its results: it gets 30 s, then it is stopped
+  waited=0
+  while kill -0 $pid 2>/dev/null; do
+    if [ -s "$xml" ]; then waited=$((waited + 1)); [ $waited -gt 30 ] && { kill -9 $pid; break; }; fi
+    sleep 1
+  done
+  wait $pid; rc=$?
+  [ $waited -gt 30 ] && rc=0
   t=$(grep -o 'total="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
+  e=$(grep -o 'errors="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$((f + ${e:-0}))
   if [ -z "$t" ]; then echo "$name: the runner gave no result"; status=1; f=1; t=1; fi
   [ "$rc" -ne 0 ] && status=1
   passed=$((passed + t - f)); failed=$((failed + f))

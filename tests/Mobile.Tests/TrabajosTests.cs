@@ -182,6 +182,31 @@ namespace Mobile.Tests
         }
 
         [Fact]
+        public void Soporte_cierra_el_caso_solo_si_acepta_la_confirmacion()
+        {
+            var c = new AppMovil.CasoD { Num_Caso = "1600", Id_Usuario = "jperez", Cod_Cliente = "C01", Cod_Proyecto = "P02", Asunto = "Caso para cerrar", Descripcion = "y", Status = "AB", FechaIngreso = "2026-12-11 08:00:00", UsuarioAsignado = "tecnico" };
+            Servicio.Datos.Casos.Add(c);
+            var t = Entrar("tecnico", "tecnico1");
+            Menu(t, "Mis Casos");
+            Assert.True(t.Esperar("TxtNumCaso [Label]: 1600"), t.Pantalla());
+            Hacer(t, "tap " + Item(t, "TxtNumCaso", "1600"));
+            Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1600"), t.Pantalla());
+            Hacer(t, "tap CmdOpciones");
+            Hacer(t, "tap CmdCerrarCaso");
+            Assert.True(t.Esperar("Desea cerrar el caso"), t.Pantalla());
+            Hacer(t, "cancel");
+            Assert.Equal("AB", c.Status);
+            Assert.Contains("DetCaso.TxtNumCaso [Label]: 1600", t.Pantalla());
+            Hacer(t, "tap CmdOpciones");
+            Hacer(t, "tap CmdCerrarCaso");
+            Assert.True(t.Esperar("Desea cerrar el caso"), t.Pantalla());
+            Hacer(t, "ok");
+            Assert.True(t.Esperar(p => p.Contains("=== MainPage") && p.Contains("PanCasos.0") && !p.Contains("DetCaso.TxtNumCaso")), t.Pantalla());
+            Assert.Equal("CE", c.Status);
+            Assert.Contains(Servicio.Datos.Notificaciones, n => n.Id_Usuario == "jperez" && n.ID_Referencia == "1600");
+        }
+
+        [Fact]
         public void Perfil_muestra_y_guarda_los_datos_del_usuario()
         {
             var u = Servicio.Datos.Usuarios.First(x => x.Id_Usuario == "tecnico");

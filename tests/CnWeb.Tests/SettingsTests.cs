@@ -81,10 +81,18 @@ namespace CnWeb.Tests
             s.Submit(new Dictionary<string, string> { { "txt_ad", changed } }, "Button1");
             Assert.Contains("操作成功", Site.Alerts(s));
             Assert.Equal(changed, s.Field("txt_ad").Trim());   // read again from app_data/ad.xml
+            Assert.Equal("on", s.Field("usead"));
+
+            SiteClient login = new SiteClient("http://127.0.0.1:" + Port + "/");
+            login.Get("/login.aspx");   // directory login on: the login page offers the directory's areas
+            Assert.Contains("<option value=\"" + area + "\">" + area + "</option>", login.Html);
 
             // directory login off again (the other tests sign in with the site's own password)
             s.Submit(new Dictionary<string, string> { { "ctl00$content$usead", null } }, "Button1");
             Assert.Contains("操作成功", Site.Alerts(s));
+            Assert.Null(s.Field("usead"));
+            login.Get("/login.aspx");
+            Assert.DoesNotContain(area, login.Html);
         }
 
         [Fact]

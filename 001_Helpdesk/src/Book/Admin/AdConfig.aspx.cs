@@ -47,7 +47,7 @@ namespace Book.Admin
             txt_ad.Text = sr.ReadToEnd();
             sr.Dispose();
 
-            if (WebConfigurationManager.AppSettings["isusead"].ToString() == "1")
+            if (Helper.GetWebconfig("isusead") == "1")
             {
                 usead.Checked = true;
             }

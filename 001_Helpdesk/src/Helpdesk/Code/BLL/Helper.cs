@@ -110,7 +110,9 @@ namespace Helpdesk.BLL
 
         public static string GetWebconfig(string key)
         {
-            return ConfigurationManager.AppSettings[key] ?? "";
+            // 从 web.config 读 (管理页保存后即生效; Mono 保存 web.config 时不重启应用, AppSettings 一直是旧值)
+            KeyValueConfigurationElement e = WebConfigurationManager.OpenWebConfiguration("~").AppSettings.Settings[key];
+            return e == null ? "" : (e.Value ?? "");
         }
 
         public static void UpdateWebconfig(string key, string value)

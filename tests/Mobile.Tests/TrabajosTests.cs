@@ -92,6 +92,7 @@ namespace Mobile.Tests
             Assert.True(t.Esperar("TxtNumCaso [Label]: 1002"), t.Pantalla());
             Hacer(t, "tap CmdBuscar");
             Hacer(t, "pick Desde 2026-01-01");
+            Hacer(t, "pick Hasta 2099-12-31");
             Hacer(t, "tap PanStatus.3");
             Hacer(t, "tap CmdAceptar");
             Assert.True(t.Esperar(p => p.Contains("TxtNumCaso [Label]: 1002") && !p.Contains("TxtNumCaso [Label]: 1001")), t.Pantalla());
@@ -149,6 +150,7 @@ namespace Mobile.Tests
             Menu(t, "Mis Casos");
             Hacer(t, "tap CmdBuscar");
             Hacer(t, "pick Desde 2026-01-01");
+            Hacer(t, "pick Hasta 2099-12-31");
             Hacer(t, "type TxtDescripcion para escalar");
             Hacer(t, "tap CmdAceptar");
             Assert.True(t.Esperar("TxtNumCaso [Label]: 1500"), t.Pantalla());

@@ -53,6 +53,7 @@ namespace helpdesk
             }
 
             gv1.DataSource = results; gv1.DataBind();
+            ADHelper.Close(ds);   // 关闭查询的连接, 不留给终结器
             return null;
         }
 

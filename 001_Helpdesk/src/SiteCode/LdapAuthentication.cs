@@ -1,5 +1,6 @@
 using System;
 using System.DirectoryServices;
+using System.Reflection;
 
 namespace FormsAuth
 {
@@ -36,7 +37,8 @@ namespace FormsAuth
                 DirectorySearcher search = new DirectorySearcher(entry);
                 search.Filter = "(objectClass=*)";
                 search.SearchScope = SearchScope.Base;
-                search.FindOne();
+                try { search.FindOne(); }
+                finally { Close(search); }
                 return true;
             }
             catch (Exception ex)
@@ -53,7 +55,9 @@ namespace FormsAuth
             DirectorySearcher search = new DirectorySearcher(root);
             search.Filter = "(|(sAMAccountName=" + sUser + ")(uid=" + sUser + ")(cn=" + sUser + "))";
             search.PropertiesToLoad.Add("cn");
-            SearchResult result = search.FindOne();
+            SearchResult result;
+            try { result = search.FindOne(); }
+            finally { Close(search); }
             if (result == null)
             {
                 return null;
@@ -61,6 +65,23 @@ namespace FormsAuth
             string sPath = result.Path;
             int n = sPath.IndexOf('/', "LDAP://".Length);
             return n >= 0 ? sPath.Substring(n + 1) : sPath;
+        }
+
+        // Closes the search's connection here rather than leaving it to the finalizer, where an error of Mono's LDAP
+        // client ends the process. Mono closes a connection bound with a password by sending unbind and closing the
+        // stream, which races with the client's reader thread (NullReferenceException, ObjectDisposedException on the
+        // reader thread); bound anonymously first, the connection closes without the unbind.
+        private static void Close(DirectorySearcher search)
+        {
+            FieldInfo f = typeof(DirectorySearcher).GetField("_conn", BindingFlags.NonPublic | BindingFlags.Instance);   // Mono only
+            object conn = f == null ? null : f.GetValue(search);
+            try
+            {
+                if (conn != null && (bool)conn.GetType().GetProperty("Connected").GetValue(conn, null))
+                    conn.GetType().GetMethod("Bind", new Type[] { typeof(string), typeof(string) }).Invoke(conn, new object[] { null, null });
+            }
+            catch (TargetInvocationException) { }   // the connection is gone already
+            search.Dispose();
         }
     }
 }

@@ -4,6 +4,8 @@ using System.Data;
 using System.Data.SqlClient;
 using System.DirectoryServices;
 using System.IO;
+using System.Linq;
+using System.Reflection;
 using System.Web;
 
 namespace Helpdesk.BLL
@@ -78,6 +80,38 @@ namespace Helpdesk.BLL
             return ds;
         }
 
+        /// <summary>
+        /// 执行查询, 取出全部结果后关闭其连接 (Mono 的 LDAP 客户端: 未关闭的连接留给终结器关闭, 在终结器线程上出错即结束进程)
+        /// </summary>
+        private static List<SearchResult> Find(DirectorySearcher ds)
+        {
+            try
+            {
+                return ds.FindAll().Cast<SearchResult>().ToList();
+            }
+            finally
+            {
+                Close(ds);
+            }
+        }
+
+        /// <summary>
+        /// 关闭查询的连接. Mono 关闭以账户绑定的连接时先发 unbind 并关闭流, 与其读线程的退出相竞争
+        /// (NullReferenceException, 读线程上的 ObjectDisposedException); 先以匿名重新绑定, 关闭便不发 unbind
+        /// </summary>
+        public static void Close(DirectorySearcher ds)
+        {
+            FieldInfo f = typeof(DirectorySearcher).GetField("_conn", BindingFlags.NonPublic | BindingFlags.Instance);   // 仅 Mono 有
+            object conn = f == null ? null : f.GetValue(ds);
+            try
+            {
+                if (conn != null && (bool)conn.GetType().GetProperty("Connected").GetValue(conn, null))
+                    conn.GetType().GetMethod("Bind", new Type[] { typeof(string), typeof(string) }).Invoke(conn, new object[] { null, null });
+            }
+            catch (TargetInvocationException) { }   // 连接已断开
+            ds.Dispose();
+        }
+
         public static string Escape(string value)
         {
             return (value ?? "").Replace("\\", "\\5c").Replace("*", "\\2a").Replace("(", "\\28").Replace(")", "\\29").Replace("\0", "\\00");
@@ -132,13 +166,13 @@ namespace Helpdesk.BLL
             try
             {
                 string name = username.Contains("\\") ? username.Substring(username.LastIndexOf('\\') + 1) : username;
-                SearchResult r = Searcher("(&" + UserFilter + "(|(sAMAccountName=" + Escape(name) + ")(uid=" + Escape(name) + ")))").FindOne();
+                SearchResult r = Find(Searcher("(&" + UserFilter + "(|(sAMAccountName=" + Escape(name) + ")(uid=" + Escape(name) + ")))")).FirstOrDefault();
                 if (r == null) return false;
                 string dn = Prop(r, "distinguishedName", "dn");
                 if (dn == "") dn = r.Path.Substring(r.Path.LastIndexOf('/') + 1);
                 DirectoryEntry de = new DirectoryEntry(Config()[0], dn, password, AuthenticationTypes.None);
                 // 以该账户读一次根条目: 密码错误时绑定失败, 抛出异常
-                new DirectorySearcher(de, "(objectClass=*)", new string[] { "objectClass" }, SearchScope.Base).FindOne();
+                Find(new DirectorySearcher(de, "(objectClass=*)", new string[] { "objectClass" }, SearchScope.Base));
                 return true;
             }
             catch
@@ -169,7 +203,7 @@ namespace Helpdesk.BLL
         {
             string s = Escape(search);
             List<ADUserInfo> list = new List<ADUserInfo>();
-            foreach (SearchResult r in Searcher("(&" + UserFilter + "(|(sAMAccountName=*" + s + "*)(uid=*" + s + "*)(cn=*" + s + "*)(displayName=*" + s + "*)))").FindAll())
+            foreach (SearchResult r in Find(Searcher("(&" + UserFilter + "(|(sAMAccountName=*" + s + "*)(uid=*" + s + "*)(cn=*" + s + "*)(displayName=*" + s + "*)))")))
             {
                 list.Add(ToUser(r));
             }
@@ -179,7 +213,7 @@ namespace Helpdesk.BLL
         public static List<ADUserInfo> GetAllAdUsers()
         {
             List<ADUserInfo> list = new List<ADUserInfo>();
-            foreach (SearchResult r in Searcher(UserFilter).FindAll())
+            foreach (SearchResult r in Find(Searcher(UserFilter)))
             {
                 ADUserInfo u = ToUser(r);
                 if (u.Username != "") list.Add(u);
@@ -190,7 +224,7 @@ namespace Helpdesk.BLL
         public static List<ADPCInfo> GetAllAdPcs()
         {
             List<ADPCInfo> list = new List<ADPCInfo>();
-            foreach (SearchResult r in Searcher("(|(objectClass=computer)(objectClass=device))").FindAll())
+            foreach (SearchResult r in Find(Searcher("(|(objectClass=computer)(objectClass=device))")))
             {
                 ADPCInfo p = new ADPCInfo();
                 p.Pcname = Prop(r, "cn");
@@ -229,7 +263,7 @@ namespace Helpdesk.BLL
         public static void InsertOuToDb()
         {
             List<string> paths = new List<string>();
-            foreach (SearchResult r in Searcher("(objectClass=organizationalUnit)").FindAll())
+            foreach (SearchResult r in Find(Searcher("(objectClass=organizationalUnit)")))
             {
                 string full = ParseOUFromDN(r.Path);
                 if (full != "" && !paths.Contains(full)) paths.Add(full);

@@ -56,6 +56,30 @@ namespace SqlServerStandIn
         }
     }
 
+    /// <summary>The columns of a database's tables that SQL Server would give 0 or 1900-01-01 for '' (integer, float,
+    /// date and datetime types), read from its catalogue once.</summary>
+    public sealed class EmptyStrings
+    {
+        public readonly string Database;
+        readonly Dictionary<string, string> values = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+
+        internal EmptyStrings(NpgsqlConnection pg, string database)
+        {
+            Database = database;
+            using (NpgsqlCommand cmd = new NpgsqlCommand("select table_name || '.' || column_name, case when data_type in ('date') or data_type like 'timestamp%' then '1900-01-01' else '0' end "
+                + "from information_schema.columns where table_schema = any (current_schemas(false)) and (data_type in ('smallint', 'integer', 'bigint', 'real', 'double precision', 'date') or data_type like 'timestamp%')", pg))
+            using (NpgsqlDataReader r = cmd.ExecuteReader())
+                while (r.Read()) values[r.GetString(0)] = r.GetString(1);
+        }
+
+        /// <summary>The value '' stands for in table.column, or null where it stays ''.</summary>
+        public string For(string table, string column)
+        {
+            string v;
+            return values.TryGetValue(table + "." + column, out v) ? v : null;
+        }
+    }
+
     public abstract class StandInConnection : DbConnection
     {
         string connectionString = "";
@@ -107,10 +131,14 @@ namespace SqlServerStandIn
                 uint known;
                 if (databases.TryGetValue(translated, out known) && known != oid) pg.ReloadTypes();
                 databases[translated] = oid;
+                string key = translated + "#" + oid.ToString(CultureInfo.InvariantCulture);
+                if (!empties.TryGetValue(key, out Empties)) empties[key] = Empties = new EmptyStrings(pg, key);
             }
         }
 
         static readonly Dictionary<string, uint> databases = new Dictionary<string, uint>();
+        static readonly Dictionary<string, EmptyStrings> empties = new Dictionary<string, EmptyStrings>();
+        internal EmptyStrings Empties;
 
         static uint DatabaseOid(NpgsqlConnection c)
         {
@@ -251,9 +279,11 @@ namespace SqlServerStandIn
         /// <summary>The value for PostgreSQL. SQL Server converts a value to whatever its place in the
         /// statement needs; PostgreSQL does so for an untyped literal, so every value but bytes goes as
         /// one (text of "unknown" type), converted first to the type the parameter was declared with.</summary>
-        internal NpgsqlParameter ToNpgsql(string pgName)
+        internal NpgsqlParameter ToNpgsql(string pgName, TSqlBatch batch)
         {
             object v = value;
+            string empty;
+            if (v is string && ((string)v).Trim().Length == 0 && (kind == ValueKind.None || kind == ValueKind.String) && batch.Empties.TryGetValue(pgName, out empty)) v = empty;
             NpgsqlParameter p = new NpgsqlParameter();
             p.ParameterName = pgName;
             if (v == null || v is DBNull)
@@ -409,7 +439,7 @@ namespace SqlServerStandIn
             }
             else if (CommandType == CommandType.TableDirect)
                 text = "select * from " + text;
-            return TSqlRewriter.Rewrite(text, Positional);
+            return TSqlRewriter.Rewrite(text, Positional, connection != null ? connection.Empties : null);
         }
 
         NpgsqlCommand Make(NpgsqlConnection pg, string sql, TSqlBatch batch, Dictionary<string, object> variables)
@@ -424,7 +454,7 @@ namespace SqlServerStandIn
                 if (inputs.Count < batch.PositionalCount)
                     throw new InvalidOperationException("No value given for one or more required parameters.");
                 for (int i = 0; i < batch.PositionalCount; i++)
-                    c.Parameters.Add(inputs[i].ToNpgsql(TSqlRewriter.PositionalPrefix + (i + 1).ToString(CultureInfo.InvariantCulture)));
+                    c.Parameters.Add(inputs[i].ToNpgsql(TSqlRewriter.PositionalPrefix + (i + 1).ToString(CultureInfo.InvariantCulture), batch));
             }
             else
             {
@@ -432,7 +462,7 @@ namespace SqlServerStandIn
                     if (p.Direction == ParameterDirection.Input || p.Direction == ParameterDirection.InputOutput)
                     {
                         string n = StandInParameterCollection.Bare(p.ParameterName);
-                        if (n.Length > 0 && !c.Parameters.Contains(n) && (variables == null || !variables.ContainsKey(n))) c.Parameters.Add(p.ToNpgsql(n));
+                        if (n.Length > 0 && !c.Parameters.Contains(n) && (variables == null || !variables.ContainsKey(n))) c.Parameters.Add(p.ToNpgsql(n, batch));
                     }
             }
             if (variables != null)

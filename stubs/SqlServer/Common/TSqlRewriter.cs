@@ -27,6 +27,8 @@ namespace SqlServerStandIn
         public readonly Dictionary<string, string> Spellings = new Dictionary<string, string>(StringComparer.Ordinal);
         /// <summary>Names of the positional parameters (OleDb '?'), in order.</summary>
         public int PositionalCount;
+        /// <summary>Parameters assigned to a number or date column: the value an empty string given for them stands for there.</summary>
+        public readonly Dictionary<string, string> Empties = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
 
         public bool IsPlain
         {
@@ -63,9 +65,9 @@ namespace SqlServerStandIn
 
         static readonly Dictionary<string, TSqlBatch> cache = new Dictionary<string, TSqlBatch>();
 
-        public static TSqlBatch Rewrite(string tsql, bool positional)
+        public static TSqlBatch Rewrite(string tsql, bool positional, EmptyStrings columns = null)
         {
-            string key = (positional ? "1" : "0") + tsql;
+            string key = (positional ? "1" : "0") + (columns != null ? columns.Database : "") + "\n" + tsql;
             lock (cache)
             {
                 TSqlBatch b;
@@ -91,6 +93,7 @@ namespace SqlServerStandIn
             int n = 0;
             toks = MapTokens(toks, positional, ref n);
             batch.PositionalCount = n;
+            if (columns != null) Empties(toks, columns, batch);
             int pos = 0;
             batch.Steps.AddRange(ParseSteps(toks, ref pos, false));
             lock (cache)
@@ -333,6 +336,62 @@ namespace SqlServerStandIn
                 o.Add(x);
             }
             return o;
+        }
+
+        /// <summary>SQL Server stores '' given to a column of a number or date type as 0 or 1900-01-01; PostgreSQL refuses it.
+        /// In UPDATE t SET col = x and INSERT INTO t (cols) VALUES (xs), a '' assigned to such a column becomes that value,
+        /// and a parameter assigned to one is noted in the batch (an empty value of it goes as that value).</summary>
+        static void Empties(List<Tok> t, EmptyStrings columns, TSqlBatch batch)
+        {
+            for (int i = 0; i < t.Count; i++)
+            {
+                int table = NextSig(t, i + 1);
+                if (t[i].Is("update"))
+                {
+                    int set = NextSig(t, table + 1);
+                    if (set >= t.Count || !t[set].Is("set")) continue;
+                    int end = set + 1, depth = 0;
+                    for (; end < t.Count; end++)
+                    {
+                        if (t[end].IsSym("(")) depth++;
+                        else if (t[end].IsSym(")") && --depth < 0) break;
+                        else if (depth == 0 && (t[end].IsSym(";") || t[end].Is("from") || t[end].Is("where") || t[end].Kind == K.Word && starters.Contains(t[end].Text))) break;
+                    }
+                    foreach (List<Tok> item in Split(t, set + 1, end))
+                    {
+                        int eq = item.FindIndex(x => x.IsSym("="));
+                        if (eq > 0) Empty(t[table], item.GetRange(0, eq), item.GetRange(eq + 1, item.Count - eq - 1), columns, batch);
+                    }
+                }
+                else if (t[i].Is("insert"))
+                {
+                    if (table < t.Count && t[table].Is("into")) table = NextSig(t, table + 1);
+                    int open = NextSig(t, table + 1);
+                    if (open >= t.Count || !t[open].IsSym("(")) continue;
+                    int close = Close(t, open);
+                    int row = NextSig(t, close + 1);
+                    if (row >= t.Count || !t[row].Is("values")) continue;
+                    List<List<Tok>> names = Args(t, open, close);
+                    for (row = NextSig(t, row + 1); row < t.Count && t[row].IsSym("("); row = NextSig(t, row + 1))
+                    {
+                        List<List<Tok>> values = Args(t, row, Close(t, row));
+                        for (int c = 0; c < names.Count && c < values.Count; c++) Empty(t[table], names[c], values[c], columns, batch);
+                        row = NextSig(t, Close(t, row) + 1);
+                        if (row >= t.Count || !t[row].IsSym(",")) break;
+                    }
+                }
+            }
+        }
+
+        static void Empty(Tok table, List<Tok> column, List<Tok> value, EmptyStrings columns, TSqlBatch batch)
+        {
+            int c = PrevSig(column, column.Count - 1), v = NextSig(value, 0);
+            if (c < 0 || v >= value.Count || PrevSig(value, value.Count - 1) != v) return;
+            string empty = columns.For(table.Text.Trim('"'), column[c].Text.Trim('"'));
+            Tok x = value[v];
+            if (empty == null) return;
+            if (x.Kind == K.Str && x.Text.Length > 1 && x.Text.Substring(1, x.Text.Length - 2).Trim().Length == 0) x.Text = "'" + empty + "'";
+            else if (IsVariable(x)) batch.Empties[x.Text.Substring(1)] = empty;
         }
 
         // ---------------------------------------------------------------- statements

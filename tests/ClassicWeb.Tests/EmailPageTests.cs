@@ -32,7 +32,7 @@ namespace ClassicWeb.Tests
         [Fact]
         public void ReceivedEmail_IsAnswered_AndTheAnswerReachesTheSmtpSink()
         {
-            string mailDir = Path.Combine(SiteClient.RepoRoot(), ".run", "mail");
+            string mailDir = Site.MailDir();
             Directory.CreateDirectory(mailDir);
             HashSet<string> before = new HashSet<string>(Directory.GetFiles(mailDir));
             SiteClient s = OpenReceived();

@@ -84,7 +84,7 @@ namespace ClassicWeb.Tests
         [Fact]
         public void ForgottenPassword_IsMailedToTheUser()
         {
-            string mailDir = Path.Combine(SiteClient.RepoRoot(), ".run", "mail");
+            string mailDir = Site.MailDir();
             Directory.CreateDirectory(mailDir);
             HashSet<string> before = new HashSet<string>(Directory.GetFiles(mailDir));
             SiteClient s = Site.Open();

@@ -42,7 +42,7 @@ namespace ClassicWeb.Tests
         public void RuleOnNewTickets_MailsItsTemplateToTheAdministrator_Once()
         {
             string token = Guid.NewGuid().ToString("N").Substring(0, 8);
-            string mailDir = Path.Combine(SiteClient.RepoRoot(), ".run", "mail");
+            string mailDir = Site.MailDir();
             Directory.CreateDirectory(mailDir);
             SiteClient s = Site.LogIn("admin", "admin");
 

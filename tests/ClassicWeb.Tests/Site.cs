@@ -1,4 +1,6 @@
+using System;
 using System.Collections.Generic;
+using System.IO;
 using WebHost;
 
 // The site keeps its settings in static dictionaries that concurrent first requests can leave
@@ -23,6 +25,12 @@ namespace ClassicWeb.Tests
             s.Get("LoginPage.aspx");
             s.Submit(new Dictionary<string, string> { { "UserName", user }, { "Password", password } }, "LoginButton");
             return s;
+        }
+
+        /// <summary>The folder where the SMTP sink stand-in stores the mails (start-site.sh's MAIL_DIR).</summary>
+        public static string MailDir()
+        {
+            return Environment.GetEnvironmentVariable("MAIL_DIR") ?? Path.Combine(SiteClient.RepoRoot(), ".run", "mail");
         }
     }
 }

@@ -180,7 +180,7 @@ namespace ClassicWeb.Tests
             SiteClient s = Site.LogIn("admin", "admin");
             string subject = NewSubject("Keyboard sticks");
             int id = CreateTicket(s, subject);
-            string mailDir = Path.Combine(SiteClient.RepoRoot(), ".run", "mail");
+            string mailDir = Site.MailDir();
             Directory.CreateDirectory(mailDir);
             HashSet<string> before = new HashSet<string>(Directory.GetFiles(mailDir));
 

@@ -15,7 +15,7 @@ namespace ClassicWeb.Tests
         [Fact]
         public void UninstallSurvey_IsMailedAndListedInItsReport()
         {
-            string mailDir = Path.Combine(SiteClient.RepoRoot(), ".run", "mail");
+            string mailDir = Site.MailDir();
             Directory.CreateDirectory(mailDir);
             HashSet<string> before = new HashSet<string>(Directory.GetFiles(mailDir));
             string version = "9." + new Random().Next(1000, 9999);

@@ -19,7 +19,7 @@ namespace ClassicWeb.Tests
         [Fact]
         public void ScanResultIsReported_AndTheNoteStoredAndMailed()
         {
-            string mailDir = Path.Combine(SiteClient.RepoRoot(), ".run", "mail");
+            string mailDir = Site.MailDir();
             Directory.CreateDirectory(mailDir);
             HashSet<string> before = new HashSet<string>(Directory.GetFiles(mailDir));
             string note = "Scan note " + Guid.NewGuid().ToString("N").Substring(0, 8);

@@ -24,7 +24,9 @@ public partial class GLOBAL
     {
         if (nEntityTypeID > 0 && nID == 0)
         {
-            return null;
+            DataSet empty = new DataSet();
+            empty.Tables.Add();
+            return empty;
         }
 
         string sFilter = "";

@@ -69,11 +69,9 @@ public partial class JobPage
         }
 
         LabelHiddenFieldJobNumber.Value = "New Ticket";
-        // a job not yet saved has no comments and no log (they show once it is opened by its ?ID=)
+        // a job not yet saved has no comments (they show once it is opened by its ?ID=)
         TabPanelComments.Visible = false;
         TabPanelComments.HeaderText = "";
-        TabPanelLogging.Visible = false;
-        TabPanelLogging.HeaderText = "";
         if (Request.QueryString["ParentJobID"] != null)
         {
             ParentJobNumber = StringToInt(Request.QueryString["ParentJobID"]);

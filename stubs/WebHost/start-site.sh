@@ -63,6 +63,9 @@ stop_pid() {  # stops the process whose id a pid file of this host names
 }
 
 port_open() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
+# The SMTP sink is asked as a mail client asks (greeting read, QUIT): hanging up on its greeting resets the connection,
+# and the reset ended the sink's process.
+smtp_answers() { timeout 5 bash -c 'exec 3<>"/dev/tcp/127.0.0.1/$1" && read -r g <&3 && [[ $g == 220* ]] && printf "QUIT\r\n" >&3 && read -r b <&3' _ "$1" 2>/dev/null; }
 
 stop_pid "$run/nginx.pid"
 stop_pid "$run/fastcgi.pid"
@@ -104,13 +107,13 @@ if [[ "$(as_postgres "psql -p $PGPORT -d postgres -tAc \"select count(*) from pg
 fi
 
 # ---- SMTP sink (stubs/SmtpSink), shared by the sites on this machine
-if ! port_open "$smtp_port"; then
+if ! smtp_answers "$smtp_port"; then
   sink="$root/stubs/SmtpSink/bin/SmtpSink/SmtpSink.exe"
   if [[ ! -f "$sink" ]]; then dotnet build -v q "$root/stubs/SmtpSink/SmtpSink.csproj" >"$run/logs/smtpsink-build.log" 2>&1; fi
   mkdir -p "$mail_dir"
   nohup mono "$sink" "$smtp_port" "$mail_dir" >"$run/logs/smtpsink.log" 2>&1 &
   echo $! >"$run/smtpsink.pid"
-  for _ in $(seq 100); do port_open "$smtp_port" && break; sleep 0.1; done
+  for _ in $(seq 100); do smtp_answers "$smtp_port" && break; sleep 0.1; done
 fi
 
 # ---- fastcgi-mono-server4 + nginx

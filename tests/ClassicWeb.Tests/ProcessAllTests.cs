@@ -55,7 +55,7 @@ namespace ClassicWeb.Tests
 
             s.Get("TemplateList.aspx");
             s.Submit(null, "Button_Insert");
-            s.PostBack(P + "Button_Save", "", new Dictionary<string, string> { { "Name", "Rule mail " + token }, { "Subject", "New ticket %SUBJECT%" }, { "Body", "Rule " + token } });
+            s.PostBack(P + "Button_Save", "", new Dictionary<string, string> { { "Name", "Rule mail " + token }, { "Subject", "New ticket %TICKET_SUBJECT%" }, { "Body", "Rule " + token } });
             int template = Lists.IdOf(s, "TemplatePage", "Rule mail " + token);
 
             // when a ticket is inserted, mail the template to its administrator
@@ -76,7 +76,7 @@ namespace ClassicWeb.Tests
                 string mail = WaitForMail(mailDir, before, "Rule " + token);
                 Assert.NotNull(mail);
                 Assert.Contains("To: " + tech + "@example.com", mail);
-                Assert.Contains("New ticket", mail);
+                Assert.Contains("New ticket Printer " + token, mail);
 
                 // a ticket the rule has handled is not mailed again
                 before = new HashSet<string>(Directory.GetFiles(mailDir));

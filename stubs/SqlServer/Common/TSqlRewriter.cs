@@ -309,6 +309,11 @@ namespace SqlServerStandIn
                     o.Add(new Tok(K.Word, "tmp_" + w.Substring(1)));
                     continue;
                 }
+                if (w.Equals("INFORMATION_SCHEMA", StringComparison.OrdinalIgnoreCase) && nx < t.Count && t[nx].IsSym("."))
+                {
+                    o.Add(new Tok(K.Word, "tsql_information_schema"));
+                    continue;
+                }
                 // dbo.name, db.dbo.name
                 if (w.Equals("dbo", StringComparison.OrdinalIgnoreCase) && nx < t.Count && t[nx].IsSym("."))
                 {

@@ -110,3 +110,12 @@ end $$;
 create or replace function object_id(text) returns integer language sql stable as $$
   select to_regclass(regexp_replace(regexp_replace($1, '^.*\.', ''), '^#', 'tmp_'))::oid::integer $$;
 create or replace function object_id(text, text) returns integer language sql stable as $$ select object_id($1) $$;
+
+-- INFORMATION_SCHEMA.COLUMNS as SQL Server answers it: names compared without regard to case, column names as created
+-- (upper case), datetime for timestamps. The rewrite sends INFORMATION_SCHEMA.x here.
+create schema if not exists tsql_information_schema;
+create or replace view tsql_information_schema.columns as
+  select table_schema::citext as table_schema, table_name::citext as table_name, upper(column_name) as column_name,
+         ordinal_position,
+         case when data_type like 'timestamp%' then 'datetime' else data_type end as data_type
+  from information_schema.columns where table_schema = any (current_schemas(false));

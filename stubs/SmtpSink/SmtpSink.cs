@@ -30,6 +30,12 @@ static class SmtpSink
 
     static void Serve(TcpClient client, string folder)
     {
+        try { Converse(client, folder); }
+        catch (IOException) { }   // a client that drops its connection ends only its own conversation
+    }
+
+    static void Converse(TcpClient client, string folder)
+    {
         using (client)
         using (var stream = client.GetStream())
         {

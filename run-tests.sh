@@ -17,23 +17,28 @@ for dir in tests/*/; do
   dll=$(ls "$dir"bin/*/"$name".dll 2>/dev/null | head -1)
   [ -n "$dll" ] || continue
   if [ -x "$dir/setup.sh" ]; then "$dir/setup.sh" || { echo "$name: setup failed"; status=1; continue; }; fi
-  xml=$(mktemp)
-  mono "$runner/xunit.console.exe" "$dll" -nologo -noshadow -xml "$xml" &
+  xml=$(mktemp); out=$(mktemp)
+  mono "$runner/xunit.console.exe" "$dll" -nologo -noshadow -verbose -xml "$xml" > >(tee "$out") 2>&1 &
   pid=$!
-  # the runner may hang on shutdown after it has written its results: it gets 30 s, then it is stopped
-  waited=0
+  # Mono's runner may hang while it unloads the tests' application domain, after the tests have finished:
+  # it gets 60 s after "Finished", then it is stopped and the results are read from its output
+  waited=0; ran=0
   while kill -0 $pid 2>/dev/null; do
-    if [ -s "$xml" ]; then waited=$((waited + 1)); [ $waited -gt 30 ] && { kill -9 $pid; break; }; fi
+    ran=$((ran + 1)); [ $ran -gt 1800 ] && { echo "$name: stopped after 30 minutes"; kill -9 $pid; break; }
+    if [ -s "$xml" ] || grep -q "Finished: *$name\$" "$out"; then waited=$((waited + 1)); [ $waited -gt 60 ] && { kill -9 $pid; break; }; fi
     sleep 1
   done
   wait $pid; rc=$?
-  [ $waited -gt 30 ] && rc=0
   t=$(grep -o 'total="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)
-  e=$(grep -o 'errors="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$((f + ${e:-0}))
+  e=$(grep -o 'errors="[0-9]*"' "$xml" | head -1 | tr -dc 0-9); f=$((${f:-0} + ${e:-0}))
+  if [ -z "$t" ] && [ $waited -gt 60 ]; then
+    echo "$name: the runner hung after the tests finished; results from its output"
+    t=$(grep -o '\[FINISHED\]' "$out" | wc -l); f=$(grep -o '\[FAIL\]' "$out" | wc -l); rc=0
+  fi
   if [ -z "$t" ]; then echo "$name: the runner gave no result"; status=1; f=1; t=1; fi
   [ "$rc" -ne 0 ] && status=1
   passed=$((passed + t - f)); failed=$((failed + f))
-  rm -f "$xml"
+  rm -f "$xml" "$out"
 done
 echo "$passed passed, $failed failed"
 [ "$failed" -eq 0 ] && exit $status || exit 1

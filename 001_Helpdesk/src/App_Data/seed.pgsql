@@ -125,6 +125,24 @@ insert into TAttributeType (ATTRIBUTETYPE_ID, ATTRIBUTETYPE_NAME, ATTRIBUTETYPE_
 insert into TAttributeEnum (ATTRIBUTEENUM_ATTRIBUTETYPE_ID, ATTRIBUTEENUM_NATIVEID, ATTRIBUTEENUM_VALUE) values
   (35, 1, 'Owner'), (35, 2, 'User'), (35, 3, 'Administrator');
 
+-- the rights-request variant (web.config AllazoPoj and QuameNo = 1; CalteVo on the ticket page, ReportKP1-3):
+-- request, role and asset types with the attributes each carries (2 ticket number, native 45 date), the
+-- definitions GLOBAL.Init finds by name (systems with their roles, assets), the evidence the requests go
+-- under and the category of the orders they raise
+insert into TAssetType (ASSETTYPE_ID, ASSETTYPE_NAME, ASSETTYPE_NATIVEID, ASSETTYPE_FLAGS) values
+  (5, 'Požadavek', 5, 0), (6, 'Roles in systems', 6, 0), (7, 'Assets', 7, 0), (8, 'Definition', 8, 0);
+insert into TAttributeType (ATTRIBUTETYPE_ID, ATTRIBUTETYPE_NAME, ATTRIBUTETYPE_NATIVEID) values
+  (2, 'Ticket number', 2), (45, 'Datum', 45), (46, 'Čtení', 46), (47, 'Zápis', 47);
+insert into TAttributeShare (ATTRIBUTESHARE_ASSETTYPE_ID, ATTRIBUTESHARE_ATTRIBUTETYPE_ID) values
+  (5, 2), (5, 45), (6, 17), (7, 17), (7, 46), (7, 47), (8, 17);
+insert into TAsset (ASSET_ID, ASSET_PARENT_ID, ASSET_ASSETTYPE_ID, ASSET_STATUS) values
+  (1, null, 8, 1), (2, 1, 8, 1), (3, 2, 8, 1), (4, 2, 8, 1), (5, null, 8, 1), (6, 5, 8, 1), (7, 5, 8, 1), (8, null, 8, 1);
+insert into TAttribute (ATTRIBUTE_ASSET_ID, ATTRIBUTE_ATTRIBUTETYPE_ID, ATTRIBUTE_STRING) values
+  (1, 17, 'Definice práv'), (2, 17, 'Payroll'), (3, 17, 'Clerk'), (4, 17, 'Approver'),
+  (5, 17, 'Definice aktiv'), (6, 17, 'Shared drive P:'), (7, 17, 'Archive'), (8, 17, 'Evidence práv');
+insert into TItemCategory (ITEMCATEGORY_ID, ITEMCATEGORY_NAME, ITEMCATEGORY_DESCRIPTION, ITEMCATEGORY_ENTITYTYPE_FLAG, ITEMCATEGORY_ENUMORDER) values
+  (5, 'Přidělení práv', 'Rights requested on a ticket', 131072, 5);
+
 -- mail templates the code reads by TEMPLATE_NATIVEID: 1 reply header and signature, 2 forward,
 -- 3 reply to a ticket, 4 password recovery (LoginPage)
 insert into TTemplate (TEMPLATE_NATIVEID, TEMPLATE_NAME, TEMPLATE_DESCRIPTION, TEMPLATE_SUBJECT, TEMPLATE_BODY, TEMPLATE_ORGUNIT_ID, TEMPLATE_FLAGS) values
@@ -211,6 +229,7 @@ begin
     ['titemimpact', 'itemimpact_id'],
     ['titemsubject', 'itemsubject_id'],
     ['tassettype', 'assettype_id'],
+    ['tasset', 'asset_id'],
     ['tattributetype', 'attributetype_id'],
     ['tcomputer', 'computer_id'],
     ['tmanufacturer', 'manufacturer_id'],

@@ -143,6 +143,16 @@ insert into TAttribute (ATTRIBUTE_ASSET_ID, ATTRIBUTE_ATTRIBUTETYPE_ID, ATTRIBUT
 insert into TItemCategory (ITEMCATEGORY_ID, ITEMCATEGORY_NAME, ITEMCATEGORY_DESCRIPTION, ITEMCATEGORY_ENTITYTYPE_FLAG, ITEMCATEGORY_ENUMORDER) values
   (5, 'Přidělení práv', 'Rights requested on a ticket', 131072, 5);
 
+-- the Support add-in (Support.aspx): the TalroDor device type (GLOBAL.ASSETTYPE_TALRODORDEVICE), the IP phone
+-- it orders for a web-posted ticket, with the attributes it sets by native id (Attribute_Types: 48 MAC address,
+-- 49 web server, 50 voice-mail number); one device the page lists (ASSET_STATUS 65536, its attribute 16 value)
+insert into TAssetType (ASSETTYPE_ID, ASSETTYPE_NAME, ASSETTYPE_NATIVEID, ASSETTYPE_FLAGS) values (27, 'IP phone', 27, 0);
+insert into TAttributeType (ATTRIBUTETYPE_ID, ATTRIBUTETYPE_NAME, ATTRIBUTETYPE_NATIVEID) values
+  (48, 'MAC address', 48), (49, 'Web server', 49), (50, 'Voice-mail number', 50);
+insert into TAttributeShare (ATTRIBUTESHARE_ASSETTYPE_ID, ATTRIBUTESHARE_ATTRIBUTETYPE_ID) values (27, 48), (27, 49), (27, 50);
+insert into TAsset (ASSET_ID, ASSET_PARENT_ID, ASSET_ASSETTYPE_ID, ASSET_STATUS) values (9, null, 27, 65536);
+insert into TAttribute (ATTRIBUTE_ASSET_ID, ATTRIBUTE_ATTRIBUTETYPE_ID, ATTRIBUTE_STRING) values (9, 16, '00:0B:82:1A:2B:3C');
+
 -- mail templates the code reads by TEMPLATE_NATIVEID: 1 reply header and signature, 2 forward,
 -- 3 reply to a ticket, 4 password recovery (LoginPage)
 insert into TTemplate (TEMPLATE_NATIVEID, TEMPLATE_NAME, TEMPLATE_DESCRIPTION, TEMPLATE_SUBJECT, TEMPLATE_BODY, TEMPLATE_ORGUNIT_ID, TEMPLATE_FLAGS) values

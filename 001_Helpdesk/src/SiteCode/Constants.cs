@@ -163,3 +163,19 @@ namespace HelpDesk
 {
     public static class Settings { public const string LANGUAGE = "Language"; }
 }
+// Support add-in (Support.aspx): AddUser's role of a web-posted user (the end-user role)
+public static class User_Statuses { public const int LDAP = GLOBAL.ROLE_ENDUSER; }
+// AddUser's USER_FLAGS of a web-posted user: 1, as Service gives users made from received mail (no bit 2, no helpdesk login)
+public static class User_Types { public const int Customer = GLOBAL.USER_TYPE.HELPDESK; }
+// TAssetType id of the IP phone the Support add-in orders (seed: the TalroDor device type)
+public static class Certificates { public const int IPPhone = GLOBAL.ASSETTYPE_TALRODORDEVICE; }
+// TAsset.ASSET_STATUS of an ordered asset
+public static class Asset_Statuses { public const int Ordered = GLOBAL.ASSET_STATUS_ORDER; }
+// TAttributeType NATIVEIDs of the IP phone's attributes (seed: shared with the TalroDor device type)
+public static class Attribute_Types { public const int MAC_Address = 48, Server_WWW = 49, VoiceMail_Number = 50; }
+// TEntityLink entity type of a ticket
+public static class Entities { public const int TICKET_ENTITY = GLOBAL.ET_Ticket; }
+// TEntityLink entity type of the device (asset) linked to a ticket
+public static class Link_Types { public const int Device = GLOBAL.ET_Asset; }
+// TAssetShare.ASSETSHARE_FLAGS: the "Owner" value 1 of the share types (attribute type native 35)
+public static class Share_Types { public const int Owner = 1; }

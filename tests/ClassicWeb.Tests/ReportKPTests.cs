@@ -20,9 +20,7 @@ namespace ClassicWeb.Tests
         [Fact]
         public void RightsAskedForOnATicket_ShowInTheKPReports()
         {
-            SiteClient s = SiteClient.ForSite("classic", 8095);
-            s.Get("LoginPage.aspx");
-            s.Submit(new Dictionary<string, string> { { "UserName", "admin" }, { "Password", "admin" } }, "LoginButton");
+            SiteClient s = Site.LogIn("admin", "admin", 8095);
             s.Get("TicketPage.aspx");
             string user = Regex.Match(s.Html, "<option value=\"(\\d+)\">user \\[").Groups[1].Value;
             s.PostBack(Rights + "SystemList1", "", new Dictionary<string, string> { { Rights + "SystemList1", "2" } });

@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using System.Diagnostics;
 using System.Text.RegularExpressions;
 using WebHost;
 using Xunit;
@@ -10,22 +9,6 @@ namespace ClassicWeb.Tests
     // A ticket's link (TicketPage.aspx?UID=, as a mail gives it) opened by a visitor who is not signed in.
     public class SignedOutTests
     {
-        // The ticket's UID, read from the site's database (start-site.sh's PostgreSQL and role).
-        static string TicketUid(int id)
-        {
-            ProcessStartInfo psi = new ProcessStartInfo("psql", "-h 127.0.0.1 -p " + (Environment.GetEnvironmentVariable("PGPORT") ?? "5432")
-                + " -U helpdesk -d helpdesk_classic -tAc \"select TICKET_UID from TTicket where TICKET_ID = " + id + "\"");
-            psi.EnvironmentVariables["PGPASSWORD"] = "helpdesk";
-            psi.UseShellExecute = false;
-            psi.RedirectStandardOutput = true;
-            using (Process p = Process.Start(psi))
-            {
-                string uid = p.StandardOutput.ReadToEnd().Trim();
-                p.WaitForExit();
-                return uid;
-            }
-        }
-
         [Fact]
         public void A_ticket_link_opened_signed_out_goes_to_the_login_page_and_after_the_login_to_the_ticket()
         {
@@ -38,7 +21,7 @@ namespace ClassicWeb.Tests
             Match m = Regex.Match(admin.Html, "href=\"TicketPage\\.aspx\\?ID=(\\d+)\">" + Regex.Escape(subject) + "<");
             admin.Submit(null, "buttonClear");
             Assert.True(m.Success);
-            string uid = TicketUid(int.Parse(m.Groups[1].Value));
+            string uid = Site.Row("select TICKET_UID from TTicket where TICKET_ID = " + int.Parse(m.Groups[1].Value));
             Assert.NotEqual("", uid);
 
             SiteClient visitor = Site.Open();

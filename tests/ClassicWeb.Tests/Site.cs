@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Diagnostics;
 using System.IO;
 using WebHost;
 
@@ -14,17 +15,33 @@ namespace ClassicWeb.Tests
     {
         public const int Port = 8093;
 
-        public static SiteClient Open()
+        public static SiteClient Open(int port = Port)
         {
-            return SiteClient.ForSite("classic", Port);
+            return SiteClient.ForSite("classic", port);
         }
 
-        public static SiteClient LogIn(string user, string password)
+        public static SiteClient LogIn(string user, string password, int port = Port)
         {
-            SiteClient s = Open();
+            SiteClient s = Open(port);
             s.Get("LoginPage.aspx");
             s.Submit(new Dictionary<string, string> { { "UserName", user }, { "Password", password } }, "LoginButton");
             return s;
+        }
+
+        /// <summary>One row of the site's database (start-site.sh's PostgreSQL and role), its columns joined by '|'.</summary>
+        public static string Row(string sql)
+        {
+            ProcessStartInfo psi = new ProcessStartInfo("psql", "-h 127.0.0.1 -p " + (Environment.GetEnvironmentVariable("PGPORT") ?? "5432")
+                + " -U helpdesk -d helpdesk_classic -tA -c \"" + sql + "\"");
+            psi.EnvironmentVariables["PGPASSWORD"] = "helpdesk";
+            psi.UseShellExecute = false;
+            psi.RedirectStandardOutput = true;
+            using (Process p = Process.Start(psi))
+            {
+                string row = p.StandardOutput.ReadToEnd().Trim();
+                p.WaitForExit();
+                return row;
+            }
         }
 
         /// <summary>The folder where the SMTP sink stand-in stores the mails (start-site.sh's MAIL_DIR).</summary>

@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using System.Diagnostics;
 using WebHost;
 using Xunit;
 
@@ -11,22 +10,6 @@ namespace ClassicWeb.Tests
     public class SupportPageTests
     {
         const string Device = "00:0B:82:1A:2B:3C";   // the device the seed lists (ASSET_STATUS 65536, attribute 16)
-
-        // One row of the site's database (start-site.sh's PostgreSQL and role), its columns joined by '|'.
-        static string Row(string sql)
-        {
-            ProcessStartInfo psi = new ProcessStartInfo("psql", "-h 127.0.0.1 -p " + (Environment.GetEnvironmentVariable("PGPORT") ?? "5432")
-                + " -U helpdesk -d helpdesk_classic -tA -c \"" + sql + "\"");
-            psi.EnvironmentVariables["PGPASSWORD"] = "helpdesk";
-            psi.UseShellExecute = false;
-            psi.RedirectStandardOutput = true;
-            using (Process p = Process.Start(psi))
-            {
-                string row = p.StandardOutput.ReadToEnd().Trim();
-                p.WaitForExit();
-                return row;
-            }
-        }
 
         [Fact]
         public void A_posted_problem_makes_the_user_the_ticket_and_the_ordered_phone_linked_to_it()
@@ -43,7 +26,7 @@ namespace ClassicWeb.Tests
             Assert.Equal("", s.Field("Email"));
 
             // user (end-user role, no helpdesk login), ticket, asset (IP phone, ordered) with its attributes, link and share
-            string row = Row("select u.USER_NAME, u.USER_ROLE_ID, u.USER_FLAGS, t.TICKET_UID, convert_from(t.TICKET_BODY, 'UTF8'), "
+            string row = Site.Row("select u.USER_NAME, u.USER_ROLE_ID, u.USER_FLAGS, t.TICKET_UID, convert_from(t.TICKET_BODY, 'UTF8'), "
                 + "a.ASSET_ASSETTYPE_ID, a.ASSET_STATUS, mac.ATTRIBUTE_STRING, www.ATTRIBUTE_STRING, vm.ATTRIBUTE_NUMBER = t.TICKET_NUMBER, s.ASSETSHARE_FLAGS "
                 + "from TUser u join TTicket t on t.TICKET_USER_ID = u.USER_ID "
                 + "join TEntityLink l on l.ENTITYLINK_ENTITYTYPE1_FLAG = 1 and l.ENTITYLINK_ENTITY1_ID = t.TICKET_ID and l.ENTITYLINK_ENTITYTYPE2_FLAG = 262144 "

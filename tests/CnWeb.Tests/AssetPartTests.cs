@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.IO.Compression;
 using System.Net;
@@ -29,7 +30,7 @@ namespace CnWeb.Tests
         }
 
         [Fact]
-        public void A_part_unbound_on_the_PC_s_parts_page_leaves_the_list_and_the_unbinding_is_logged()
+        public void A_part_unbound_on_the_PC_s_parts_page_leaves_the_list_is_logged_and_is_bound_again_by_the_picker()
         {
             SiteClient admin = Site.LogIn("admin", "admin");
             string pcCode = Unique("U-"), tag = Unique("PJ-");
@@ -49,6 +50,17 @@ namespace CnWeb.Tests
             Assert.DoesNotContain(tag, admin.Html);
             admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + pcid);
             Assert.Contains("解除了对配件RAM " + tag, admin.Html);
+
+            // bound again by the parts page's picker: its script calls the bind link, then shows the parts page
+            admin.Get("/helpdesk/Asset_New_PjList.aspx?id=" + pcid);
+            admin.Get("/helpdesk/" + Regex.Match(admin.Html, "href=\"(Pop_SelectPj\\.aspx\\?pcid=\\d+)\"").Groups[1].Value);
+            admin.Submit(new Dictionary<string, string> { { "txt_key", tag } }, "txt_search");
+            Match bind = Regex.Match(admin.Html, "href=\"(Pop_SelectPj\\.aspx\\?t=add[^\"]*)\" onclick=\"return bind\\(this.href\\)\"");
+            Assert.True(bind.Success);
+            Assert.Contains("location.href = \"Asset_New_PjList.aspx?id=" + pcid + "\"", admin.Html);
+            admin.Get("/helpdesk/" + WebUtility.HtmlDecode(bind.Groups[1].Value));
+            admin.Get("/helpdesk/Asset_New_PjList.aspx?id=" + pcid);
+            Assert.Contains(tag, admin.Html);
         }
 
         [Fact]

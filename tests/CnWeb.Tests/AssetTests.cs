@@ -57,11 +57,24 @@ namespace CnWeb.Tests
             Assert.Contains("\"recordsTotal\":1", list);
             Assert.Contains("\"code\":\"" + code + "\"", list);
 
+            // the asset's own pages, linked from its row in the assets of the inventory plan (asset menu → 计划)
+            admin.Get("/helpdesk/Asset_Schedule.aspx");
+            admin.Get("/helpdesk/" + Regex.Match(admin.Html, "Pc_Pd\\.aspx\\?sid=\\d+").Value);
+            admin.Submit(new Dictionary<string, string> { { "txt_key", name } }, "btn_search");
+            foreach (string page in new[] { "Log", "InOut", "Purchase", "Scan", "PjList" })
+                Assert.Contains("href=\"Asset_New_" + page + ".aspx?id=" + id + "\"", admin.Html);
+
             admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + id);
             Assert.Contains("新增资产", admin.Html);
             admin.Submit(new Dictionary<string, string> { { "txt_contents", "moved to room 3" } }, "btn_add");
             admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + id);
             Assert.Contains("moved to room 3", admin.Html);
+
+            // its purchase record keeps each saved entry
+            admin.Get("/helpdesk/Asset_New_Purchase.aspx?id=" + id);
+            admin.Submit(new Dictionary<string, string> { { "supplyname", "Dell" }, { "amount", "5000" } }, null);
+            admin.Get("/helpdesk/Asset_New_Purchase.aspx?id=" + id);
+            Assert.Contains("供应商 Dell", admin.Field("purchaselogs"));
 
             admin.Get("/helpdesk/Asset_Intro.aspx");
             Assert.Contains("资产概况", admin.Html);
@@ -80,9 +93,21 @@ namespace CnWeb.Tests
             Assert.Equal("wrong room", admin.Field("lastpdnote"));
             Assert.Contains("<option selected=\"selected\" value=\"不相符\">", admin.Html);
 
+            // the asset added to the current inventory plan on its page (asset menu → 计划), as its script asks pd_action, and the phone's check counted there
+            admin.Get("/helpdesk/Asset_Schedule.aspx");
+            string sid = Regex.Match(admin.Html, "Pc_Pd\\.aspx\\?sid=(\\d+)").Groups[1].Value;
+            admin.Get("/helpdesk/Pc_Pd.aspx?sid=" + sid);
+            Assert.Contains("\"ajax_asset/pd_action.aspx\"", admin.Html);
+            Assert.Contains("\"t=\" + t + \"&sid=" + sid + "&ids=\"", admin.Html);
+            string[] before = Post(admin, "/helpdesk/ajax_asset/pd_action.aspx", "t=total&sid=" + sid).Split('$');
+            Post(admin, "/helpdesk/ajax_asset/pd_action.aspx", "t=add_page&sid=" + sid + "&ids=" + id + "&key=&usestatus=");
+
             admin.Get("/m/pcpd.aspx?code=" + code);
             Assert.Contains(name, admin.Html);
             admin.Submit(new Dictionary<string, string> { { "lastpddate", "2026-12-01" }, { "lastpdusername", "phone" }, { "lastpdresult", "相符" }, { "lastpdnote", "found it" } }, null);
+            string[] after = Post(admin, "/helpdesk/ajax_asset/pd_action.aspx", "t=total&sid=" + sid).Split('$');
+            Assert.Equal(int.Parse(before[0]) + 1, int.Parse(after[0]));
+            Assert.Equal(int.Parse(before[1]) + 1, int.Parse(after[1]));
             admin.Get("/helpdesk/Asset_New_Pd.aspx?id=" + id);
             Assert.Equal("found it", admin.Field("lastpdnote"));
             Assert.Equal("phone", admin.Field("lastpdusername"));
@@ -120,6 +145,13 @@ namespace CnWeb.Tests
             string pcName = Unique("PC-"), pcCode = Unique("B-");
             string pcid = SaveAsset(admin, pcName, pcCode);
             string tag = Unique("PJ-"), soft = Unique("Office-");
+
+            // the part form's picker lists what its t=getdata gives and fills the form's pcid and pcassettag
+            admin.Get("/helpdesk/Asset_PJ_New.aspx");
+            admin.Get("/helpdesk/" + Regex.Match(admin.Html, "href=\"(Pop_Asset2\\.aspx)\"").Groups[1].Value);
+            Assert.Contains("\"Pop_Asset2.aspx?t=getdata&limit=20&page=\"", admin.Html);
+            Assert.Contains("opener.document.getElementById(\"pcassettag\").value = rows[i].code", admin.Html);
+            Assert.Contains("\"id\":" + pcid + ",\"name\":\"" + pcName + "\",\"code\":\"" + pcCode + "\"", GetText(admin, "/helpdesk/Pop_Asset2.aspx?t=getdata&limit=20&page=1&key=" + pcCode + "&usestatus="));
 
             string pj = Post(admin, "/helpdesk/PC/asset_pj_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString(
                 "{\"assetname\":\"SSD " + tag + "\",\"assettag\":\"" + tag + "\",\"usestatus\":\"在用\",\"pcid\":\"" + pcid + "\",\"pcassettag\":\"" + pcCode + "\"}"));

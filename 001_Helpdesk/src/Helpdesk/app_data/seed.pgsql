@@ -80,3 +80,7 @@ INSERT INTO helpdesk_pc_param (paramname, types, orderid) VALUES
     ('内存', 'pjcat', 1), ('硬盘', 'pjcat', 2),
     ('仓库', 'storeplace', 1), ('机房', 'storeplace', 2),
     ('公司', 'belongto', 1);
+
+-- The inventory plan of the current year (盘点计划: Asset_Schedule → Pc_Pd.aspx?sid=1; m/pcpd.aspx checks against it).
+INSERT INTO helpdesk_pd_lists (name, begintime, endtime, opname, note)
+VALUES ('年度盘点', date_trunc('year', now()), date_trunc('year', now()) + interval '1 year' - interval '1 day', 'admin', '');

@@ -15,7 +15,7 @@
             <tr><td>归属</td><td><asp:DropDownList ID="belongto" runat="server" AppendDataBoundItems="true"><asp:ListItem Value=""></asp:ListItem></asp:DropDownList></td></tr>
             <tr><td>使用人</td><td><asp:TextBox ID="enduser" runat="server" /> <asp:TextBox ID="displayname" runat="server" /> <asp:TextBox ID="dept" runat="server" /></td></tr>
             <tr><td>状态</td><td><asp:DropDownList ID="usestatus" runat="server" /><asp:RequiredFieldValidator ID="RequiredFieldValidator3" runat="server" ControlToValidate="usestatus" ErrorMessage="*" /></td></tr>
-            <tr><td>主设备</td><td><asp:TextBox ID="pcid" runat="server" /> <asp:TextBox ID="pcassettag" runat="server" /> <asp:HyperLink ID="a_poppc" runat="server" NavigateUrl="Pop_Asset2.aspx" Target="_blank" Text="选择" /></td></tr>
+            <tr><td>主设备</td><td><asp:TextBox ID="pcid" runat="server" /> <asp:TextBox ID="pcassettag" runat="server" /> <asp:HyperLink ID="a_poppc" runat="server" NavigateUrl="Pop_Asset2.aspx" Target="_blank" Text="选择" onclick="return !window.open(this.href, 'pop_asset', 'width=760,height=520')" /></td></tr>
             <tr><td>购买日期</td><td><asp:TextBox ID="buydate" runat="server" /> 过保日期 <asp:TextBox ID="expiredate" runat="server" /></td></tr>
             <tr><td>供应商</td><td><asp:TextBox ID="supplyname" runat="server" /> 金额 <asp:TextBox ID="money" runat="server" /></td></tr>
             <tr><td>备注</td><td><asp:TextBox ID="note" runat="server" TextMode="MultiLine" /></td></tr>

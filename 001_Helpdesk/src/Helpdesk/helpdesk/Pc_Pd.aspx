@@ -11,11 +11,33 @@
         <asp:ListItem Value="3">三个月内过保</asp:ListItem><asp:ListItem Value="4">已过保</asp:ListItem>
     </asp:RadioButtonList>
     <input type="hidden" name="hf_ids" id="hf_ids" />
+    <% if (!string.IsNullOrEmpty(Request.QueryString["sid"])) { %>
+    <p>盘点计划: <span id="pd_totals"></span> <button type="button" onclick="return pd('add_page')">选中资产加入计划</button> <button type="button" onclick="return pd('add_all')">查询结果全部加入计划</button></p>
+    <script>
+        // the plan's handler ajax_asset/pd_action.aspx: adds the checked assets (add_page) or all that key and status find (add_all), then shows the plan's totals
+        function pd(t) {
+            var ids = [], boxes = document.getElementsByName("hf_ids"), xhr = new XMLHttpRequest();
+            for (var i = 0; i < boxes.length; i++) if (boxes[i].checked) ids.push(boxes[i].value);
+            xhr.open("POST", "ajax_asset/pd_action.aspx");
+            xhr.setRequestHeader("Content-Type", "application/x-www-form-urlencoded");
+            xhr.onload = function () {
+                var n = xhr.responseText.split("$");
+                if (t != "total") pd("total"); else document.getElementById("pd_totals").innerHTML = "资产 " + n[0] + ", 已盘点 " + n[1] + ", 不相符未处理 " + n[2];
+            };
+            xhr.send("t=" + t + "&sid=<%= HttpUtility.JavaScriptStringEncode(Request.QueryString["sid"]) %>&ids=" + ids.join(",") + "&key=" + encodeURIComponent(document.getElementById("<%= txt_key.ClientID %>").value)
+                + "&usestatus=" + encodeURIComponent(document.getElementById("<%= ddl_usestatus.ClientID %>").value));
+            return false;
+        }
+        pd("total");
+    </script>
+    <% } %>
     <asp:ListView ID="lv_lists" runat="server" OnPagePropertiesChanging="lv_lists_PagePropertiesChanging">
-        <LayoutTemplate><table class="list"><tr><th>编号</th><th>名称</th><th>状态</th><th>使用人</th><th>用途</th><th>过保</th><th>结果</th><th></th></tr><tr id="itemPlaceholder" runat="server" /></table></LayoutTemplate>
-        <ItemTemplate><tr><td><%# HttpUtility.HtmlEncode(Eval("code").ToString()) %></td><td><%# HttpUtility.HtmlEncode(Eval("name").ToString()) %></td><td><%# Eval("usestatus") %></td>
+        <LayoutTemplate><table class="list"><tr><th></th><th>编号</th><th>名称</th><th>状态</th><th>使用人</th><th>用途</th><th>过保</th><th>结果</th><th></th></tr><tr id="itemPlaceholder" runat="server" /></table></LayoutTemplate>
+        <ItemTemplate><tr><td><input type="checkbox" name="hf_ids" value="<%# Eval("id") %>" /></td><td><%# HttpUtility.HtmlEncode(Eval("code").ToString()) %></td><td><%# HttpUtility.HtmlEncode(Eval("name").ToString()) %></td><td><%# Eval("usestatus") %></td>
             <td><%# HttpUtility.HtmlEncode(Eval("displayname").ToString()) %></td><td><%# HttpUtility.HtmlEncode(Eval("usetype").ToString()) %></td>
-            <td><%# string.Format("{0:yyyy-MM-dd}", Eval("expiredate")) %></td><td><%# Eval("lastpdresult") %></td><td><a href="Asset_New_Pd.aspx?id=<%# Eval("id") %>">盘点</a></td></tr></ItemTemplate>
+            <td><%# string.Format("{0:yyyy-MM-dd}", Eval("expiredate")) %></td><td><%# Eval("lastpdresult") %></td><td><a href="Asset_New_Pd.aspx?id=<%# Eval("id") %>">盘点</a>
+            <a href="Asset_New_Log.aspx?id=<%# Eval("id") %>">日志</a> <a href="Asset_New_InOut.aspx?id=<%# Eval("id") %>">出入库</a> <a href="Asset_New_Purchase.aspx?id=<%# Eval("id") %>">采购</a>
+            <a href="Asset_New_Scan.aspx?id=<%# Eval("id") %>">扫描</a> <a href="Asset_New_PjList.aspx?id=<%# Eval("id") %>">配件</a></td></tr></ItemTemplate>
         <EmptyDataTemplate><p>没有资产</p></EmptyDataTemplate>
     </asp:ListView>
     <asp:DataPager ID="DataPager1" runat="server" PagedControlID="lv_lists" PageSize="20"><Fields><asp:NextPreviousPagerField /></Fields></asp:DataPager>

@@ -9,7 +9,7 @@
     <asp:ListView ID="lv_lists" runat="server" DataSourceID="sds">
         <LayoutTemplate><table class="list"><tr><th>名称</th><th>编号</th><th>类型</th><th></th></tr><tr id="itemPlaceholder" runat="server" /></table></LayoutTemplate>
         <ItemTemplate><tr><td><%# HttpUtility.HtmlEncode(Eval("assetname").ToString()) %></td><td><%# HttpUtility.HtmlEncode(Eval("assettag").ToString()) %></td><td><%# Eval("types") %></td>
-            <td><a href="Pop_SelectPj.aspx?t=add&amp;id=<%# Eval("id") %>&amp;pcid=<%= HttpUtility.UrlEncode(Request.QueryString["pcid"]) %>">绑定</a></td></tr></ItemTemplate>
+            <td><a href="Pop_SelectPj.aspx?t=add&amp;id=<%# Eval("id") %>&amp;pcid=<%= HttpUtility.UrlEncode(Request.QueryString["pcid"]) %>" onclick="return bind(this.href)">绑定</a></td></tr></ItemTemplate>
         <EmptyDataTemplate><p>没有未绑定的配件</p></EmptyDataTemplate>
     </asp:ListView>
     <asp:DataPager ID="DataPager1" runat="server" PagedControlID="lv_lists" PageSize="20"><Fields><asp:NextPreviousPagerField /></Fields></asp:DataPager>
@@ -20,6 +20,16 @@
             <asp:ControlParameter Name="key" ControlID="txt_key" PropertyName="Text" Type="String" ConvertEmptyStringToNull="false" />
         </SelectParameters>
     </asp:SqlDataSource>
+    <script>
+        // t=add binds the part and ends without a page (an answer for a script); then the asset's parts list
+        function bind(url) {
+            var xhr = new XMLHttpRequest();
+            xhr.open("GET", url);
+            xhr.onload = function () { location.href = "Asset_New_PjList.aspx?id=<%= HttpUtility.UrlEncode(Request.QueryString["pcid"]) %>"; };
+            xhr.send();
+            return false;
+        }
+    </script>
     </form>
 </body>
 </html>

@@ -41,6 +41,7 @@ namespace helpdesk.helpdesk.PC
                 string num = (DBHelper.Instance.ExeScalar(sql))?.ToString()??"";
                 if (num != "0") { Response.Write("机器名冲突"); return; }
                 AssetDataClassesDataContext db = new AssetDataClassesDataContext(Helper.GetCon());
+                asset.purchaselogs = asset.lastpdlogs = "";   // 采购、盘点记录以 @logs+purchaselogs 追加, NULL 会使记录一直为空
                 db.helpdesk_asset.InsertOnSubmit(asset);
                 db.SubmitChanges();
                 int ID = asset.id;

@@ -31,12 +31,38 @@ namespace CnWeb.Tests
             Assert.Matches(Regex.Escape(name) + " 显示器 Dell SN-" + Regex.Escape(name) + " 报废", Site.Text(admin));
             admin.Get("/helpdesk/pc_addeditasset.aspx?id=" + id);
             Assert.Equal(name, admin.Field("txt_assetname"));
+            admin.Submit(null, "Button2");   // 返回
+            Assert.EndsWith("/helpdesk/Pc_listasset.aspx", admin.Url.AbsolutePath);
 
             admin.Get("/helpdesk/pc_addeditrepair.aspx");
             admin.Submit(new Dictionary<string, string> { { "ddl_assettype", "资材" }, { "txt_assetname", name }, { "txt_note", "cable replaced" } }, "Button1");
             admin.Get("/helpdesk/pc_hdrepairlist.aspx");
             Assert.Contains(name, admin.Html);
             Assert.Contains("cable replaced", admin.Html);
+        }
+
+        [Fact]
+        public void A_scanned_pc_is_imported_into_the_pc_list_and_its_hardware_entered_on_its_detail_page()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/helpdesk/pc_login_scan_hardware.aspx");
+            Match row = Regex.Match(admin.Html, "name=\"ids\" value=\"(\\d+)\" /></td><td>IT-PC-001<");
+            Assert.True(row.Success, "the seeded scan of IT-PC-001 is listed with a box to tick");
+            // what the import button sends: the ticked boxes, to its formaction
+            admin.Get("/helpdesk/" + Regex.Match(admin.Html, "formaction=\"([^\"]+)\"").Groups[1].Value + "?ids=" + row.Groups[1].Value);
+            Assert.Contains("导入完成", admin.Html);
+
+            string id = HttpExtras.Sql("select id from helpdesk_pc where pcname='IT-PC-001'");
+            admin.Get("/helpdesk/PC_detail.aspx?id=" + id);
+            Assert.Equal(200, admin.Status);
+            Assert.Equal("IT-PC-001", admin.Field("txt_pcname"));
+            admin.Get("/helpdesk/pc_detailsub.aspx?types=hardware&id=" + id);
+            admin.Submit(new Dictionary<string, string> { { Regex.Match(admin.Html, "CPU</td><td[^>]*><input type=\"text\" name=\"([^\"]+)\"").Groups[1].Value, "i5-8500, 6 cores" } }, "Button1");
+            Assert.Contains("操作成功", Site.Alerts(admin));
+            admin.Get("/helpdesk/PC_detail.aspx?id=" + id);
+            Assert.Matches("CPU</td><td[^>]*><input type=\"text\" value=\"i5-8500, 6 cores\"", admin.Html);
+            admin.Get("/helpdesk/pc_detailsub.aspx?types=software&id=" + id);
+            Assert.Contains("办公软件", admin.Html);
         }
     }
 }

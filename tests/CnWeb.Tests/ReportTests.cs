@@ -88,6 +88,13 @@ namespace CnWeb.Tests
             }
             admin.Get("/helpdesk/reporting_.aspx");
             Assert.Contains("chart_time.aspx?st=", admin.Html);
+            List<string> links = Regex.Matches(admin.Html, "href=\"(reporting_(ticket_list|chart_ticket|ticket_time)\\.aspx\\?st=[^\"]+)\"").Cast<Match>().Select(m => m.Groups[1].Value).ToList();
+            Assert.Equal(5, links.Count);   // tickets of the last 7/30 days as a list and a chart, handling time
+            foreach (string link in links)
+            {
+                admin.Get("/helpdesk/" + System.Net.WebUtility.HtmlDecode(link));
+                Assert.Contains(link.Contains("chart") ? "<td>" + today + "</td>" : "Disk 1 of " + user, admin.Html);
+            }
             admin.Get("/helpdesk/Reporting_Tip.aspx");
             Assert.Matches("<td>Helpdesk在线提交</td><td>\\d+</td>", admin.Html);
             admin.Get("/helpdesk/Reporting_Trending.aspx");

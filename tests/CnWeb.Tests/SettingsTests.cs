@@ -137,6 +137,16 @@ namespace CnWeb.Tests
             }
             Assert.NotNull(mail);
             Assert.Contains("test email", mail);
+
+            // 改用 SMTP 设置: the SMTP page (Config_Email) of app_data/email.xml, where the Exchange page now sends
+            s.PostBack(Regex.Match(s.Html, "__doPostBack\\(&#39;([^&]*lb_switch)&#39;").Groups[1].Value, "", null);
+            Assert.EndsWith("/Appform/Admin/Config_Email.aspx", s.Url.AbsolutePath);
+            Assert.Equal("2525", s.Field("txt_smtpport"));
+            s.Submit(new Dictionary<string, string> { { "txt_displayname", "Desk SMTP" } }, "Button1");
+            Assert.Contains("保存成功", Site.Alerts(s));
+            s.Get("/Appform/Admin/Config_Email_EWS.aspx");
+            Assert.EndsWith("/Appform/Admin/Config_Email.aspx", s.Url.AbsolutePath);
+            Assert.Equal("Desk SMTP", s.Field("txt_displayname"));
         }
     }
 }

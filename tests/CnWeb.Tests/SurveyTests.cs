@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Net;
 using System.Text.RegularExpressions;
 using WebHost;
 using Xunit;
@@ -70,11 +71,24 @@ namespace CnWeb.Tests
             admin.Get("/Survery/Pages.aspx?activeid=" + id);
             Assert.Contains(question, admin.Html);
 
-            // the question is taken out again so that the survey stays as seeded
-            Match row = Regex.Match(admin.Get("/Survery/admin/step2.aspx?activeid=" + id), Regex.Escape(question) + ".*?__doPostBack\\(&#39;([^&]+)&#39;,&#39;(Delete\\$\\d+)&#39;\\)", RegexOptions.Singleline);
-            Assert.True(row.Success, "a delete link for the question");
-            admin.PostBack(row.Groups[1].Value, row.Groups[2].Value, null);
-            Assert.DoesNotContain(question, admin.Html);
+            // a single-choice question gets its options through the link of step two (items.aspx)
+            string choice = question.Replace("room", "floor");
+            admin.Get("/Survery/admin/step2.aspx?activeid=" + id);
+            admin.Submit(new Dictionary<string, string> { { "subject", choice }, { "types", "RadioButtonList" } }, "btn_insert");
+            admin.Get("/Survery/admin/" + WebUtility.HtmlDecode(Regex.Match(admin.Html, Regex.Escape(choice) + ".*?window\\.open\\('(items\\.aspx\\?[^']+)'", RegexOptions.Singleline).Groups[1].Value));
+            admin.Submit(new Dictionary<string, string> { { "item", "Third floor" } }, "btn_insert");
+            Assert.Contains("Third floor", admin.Html);
+            admin.Get("/Survery/Pages.aspx?activeid=" + id);
+            Assert.Contains("value=\"Third floor\"", admin.Html);
+
+            // the questions are taken out again so that the survey stays as seeded
+            foreach (string q in new[] { choice, question })
+            {
+                Match row = Regex.Match(admin.Get("/Survery/admin/step2.aspx?activeid=" + id), Regex.Escape(q) + ".*?__doPostBack\\(&#39;([^&]+)&#39;,&#39;(Delete\\$\\d+)&#39;\\)", RegexOptions.Singleline);
+                Assert.True(row.Success, "a delete link for the question");
+                admin.PostBack(row.Groups[1].Value, row.Groups[2].Value, null);
+                Assert.DoesNotContain(q, admin.Html);
+            }
         }
     }
 }

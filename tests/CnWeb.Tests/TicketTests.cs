@@ -60,6 +60,9 @@ namespace CnWeb.Tests
             admin.Get(page);
             admin.Submit(new Dictionary<string, string> { { "txtNewComment", "Restart the client, " + user } }, "btnreply");
             Assert.Contains("操作成功", Site.Alerts(admin));
+            string mail = Site.MailTo(user + "@example.com");   // the reply template, every placeholder filled
+            Assert.Contains("Restart the client, " + user, mail);
+            Assert.DoesNotContain("$", mail);
 
             admin.Get(page);
             admin.PostBack(Main + "ddl_priority", "", new Dictionary<string, string> { { "ddl_priority", "紧急" } });
@@ -106,6 +109,8 @@ namespace CnWeb.Tests
             Assert.Contains(title, admin.Html);
             admin.Get("/helpdesk/Dashboard.aspx");
             Assert.Matches("指派给我的问题 [1-9]", Site.Text(admin));
+            admin.Get("/helpdesk/Dashboard_main.aspx");   // 工作台: my unsolved tickets
+            Assert.Contains("ticket_view.aspx?id=" + id + "\">" + title + "<", admin.Html);
         }
 
         [Fact]

@@ -246,8 +246,8 @@ CREATE TABLE helpdesk_pc (
     usetype                 varchar(100),
     usestatus               varchar(100),
     storeplace              varchar(200),
-    buydate                 timestamp,
-    expiredate              timestamp,
+    buydate                 timestamp DEFAULT '1900-01-01',   -- 1900-01-01: none
+    expiredate              timestamp DEFAULT '1900-01-01',
     prezver1                varchar(200),
     prezver2                varchar(200),
     note                    text,

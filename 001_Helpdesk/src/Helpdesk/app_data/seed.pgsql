@@ -80,3 +80,23 @@ INSERT INTO helpdesk_pc_param (paramname, types, orderid) VALUES
     ('内存', 'pjcat', 1), ('硬盘', 'pjcat', 2),
     ('仓库', 'storeplace', 1), ('机房', 'storeplace', 2),
     ('公司', 'belongto', 1);
+
+-- Fields of a PC's hardware and software (PC_detail, pc_detailsub.aspx?types=hardware|software).
+INSERT INTO helpdesk_pc_param (paramname, types, orderid) VALUES
+    ('CPU', 'hardware', 1), ('内存', 'hardware', 2), ('硬盘', 'hardware', 3), ('网卡', 'hardware', 4),
+    ('操作系统', 'software', 1), ('办公软件', 'software', 2);
+
+-- PCs as the login scan on the clients reported them (pc_login_scan_hardware.aspx imports them into the PC list).
+INSERT INTO helpdesk_loginscan_hardware (pcname, loginname, os_caption, os_totalvirtualmemorysize, processor, processorcount,
+    bios_manufacturer, bios_serialnumber, board_manufacturer, board_serialnumber, ip, mac, disks) VALUES
+    ('IT-PC-001', 'admin', 'Windows 10 Pro', '16384', 'Intel Core i5-8500', '6', 'Dell Inc.', 'DL8X2Q2', 'Dell Inc.', '0J3C2F', '192.168.1.21', '00:1A:2B:3C:4D:21', 'C: 237 GB'),
+    ('FIN-PC-002', 'zhangsan', 'Windows 11 Pro', '8192', 'Intel Core i3-10100', '4', 'Lenovo', 'PF2K9ZLM', 'Lenovo', 'L1M0B1', '192.168.1.35', '00:1A:2B:3C:4D:35', 'C: 476 GB');
+
+-- Knowledge base articles (the site has no page that writes them): one for every role, one for the support roles,
+-- and an outdated one for the manager to move and delete.
+INSERT INTO helpdesk_kbase (kcatid, title, keyword, intro, contents, author)
+SELECT id, 'VPN 连接指南', 'VPN 远程', '在家连接公司网络', '<p>打开 VPN 客户端, 输入服务器 vpn.example.com 与域账号。</p>', 'admin' FROM helpdesk_kbcategory WHERE catname = '使用指南';
+INSERT INTO helpdesk_kbase (kcatid, title, keyword, intro, contents, author)
+SELECT id, '服务器重启步骤', '服务器', '机房服务器的重启顺序', '<p>先通知用户, 再依次重启应用服务器与数据库服务器。</p>', 'admin' FROM helpdesk_kbcategory WHERE catname = '内部知识';
+INSERT INTO helpdesk_kbase (kcatid, title, keyword, intro, contents, author)
+SELECT id, '旧打印机驱动', '打印机', '已停用的打印机型号', '<p>旧型号的驱动不再提供。</p>', 'admin' FROM helpdesk_kbcategory WHERE catname = '使用指南';

@@ -23,7 +23,8 @@ public partial class Dashboard_main : System.Web.UI.Page
             
             DataView dv = new DataView(dt);
             dv.RowFilter = "status='unsolved'";
-          
+            lv_lists.DataSource = dv;
+            lv_lists.DataBind();
 
         }
     }

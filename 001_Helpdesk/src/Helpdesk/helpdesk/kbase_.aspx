@@ -7,7 +7,6 @@
                 <asp:TreeView ID="tv_nav" runat="server" ExpandDepth="1" />
                 <asp:Panel ID="pnl_support" runat="server">
                     <h3>维护</h3>
-                    <a href="kbase_add.aspx" target="themain">添加知识</a><br />
                     <a href="kbasemgr.aspx" target="themain">知识管理</a><br />
                     <a href="kbase_catlist.aspx" target="themain">知识分类</a><br />
                     <a href="searchlist.aspx" target="themain">搜索统计</a>

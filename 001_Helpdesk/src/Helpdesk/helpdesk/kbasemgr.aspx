@@ -5,7 +5,6 @@
         标题: <asp:TextBox ID="txt_key" runat="server" />
         分类: <asp:DropDownList ID="parentname" runat="server" />
         <asp:Button ID="btn_search" runat="server" Text="查询" />
-        <a href="kbase_add.aspx">添加知识</a>
     </div>
     <asp:GridView ID="GridView1" runat="server" DataSourceID="SqlDataSource1" AutoGenerateColumns="False" AllowPaging="True" PageSize="50" CssClass="list">
         <Columns>

@@ -42,7 +42,7 @@ namespace Helpdesk.Helpdesk
         {
 
 
-            Response.Redirect("PC_List.aspx");
+            Response.Redirect("Pc_listasset.aspx");
         }
 
 

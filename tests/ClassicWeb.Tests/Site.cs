@@ -10,17 +10,18 @@ using WebHost;
 
 namespace ClassicWeb.Tests
 {
-    /// <summary>The classic site on 127.0.0.1:8093 (started by setup.sh, or by SiteClient when nothing answers) and its login form.</summary>
+    /// <summary>The classic site on 127.0.0.1:8093 (started by setup.sh, or by SiteClient when nothing answers) and its login form;
+    /// CLASSICWEB_TEST_PORT points the tests at another instance of the site.</summary>
     static class Site
     {
-        public const int Port = 8093;
+        public static readonly int Port = int.Parse(Environment.GetEnvironmentVariable("CLASSICWEB_TEST_PORT") ?? "8093");
 
-        public static SiteClient Open(int port = Port)
+        public static SiteClient Open(int port = 0)
         {
-            return SiteClient.ForSite("classic", port);
+            return SiteClient.ForSite("classic", port == 0 ? Port : port);
         }
 
-        public static SiteClient LogIn(string user, string password, int port = Port)
+        public static SiteClient LogIn(string user, string password, int port = 0)
         {
             SiteClient s = Open(port);
             s.Get("LoginPage.aspx");

@@ -51,6 +51,23 @@ namespace ClassicWeb.Tests
         }
 
         [Fact]
+        public void Many_posted_problems_leave_the_database_sessions_of_the_site_bounded()
+        {
+            // each post leaves connections unclosed (GLOBAL.AddAsset, AddAttribute, AddEntityLink ...): as SQL Server's
+            // provider pool, the stand-in takes them back once they are collected
+            string sessions = "select count(*) from pg_stat_activity where datname = current_database()";
+            int before = int.Parse(Site.Row(sessions));
+            for (int i = 0; i < 30; i++)
+            {
+                SiteClient s = Site.Open();
+                s.Get("Support.aspx");
+                s.Submit(new Dictionary<string, string> { { "TalroDorDeviceList", Device }, { "Body", "Call " + i }, { "Email", "many" + i + "@example.com" } }, "Button_Submit");
+                Assert.Contains("Thank you", s.Html);
+            }
+            Assert.InRange(int.Parse(Site.Row(sessions)), 1, before + 40);
+        }
+
+        [Fact]
         public void The_existing_user_button_fills_the_name_and_phone_of_the_user_with_that_email()
         {
             SiteClient s = Site.Open();

@@ -191,9 +191,11 @@ namespace SqlServerStandIn
                 if (ReferenceEquals(b.Value, reader)) busy.Remove(b.Key);
         }
 
+        /// <summary>As SQL Server's provider pool does, a connection that the code drops, alone or with its reader, is given
+        /// back when it is collected (Component's finalizer calls Dispose(false)); an error there would end the process.</summary>
         protected override void Dispose(bool disposing)
         {
-            if (disposing) Close();
+            try { Close(); } catch (Exception) when (!disposing) { }
             base.Dispose(disposing);
         }
     }

@@ -94,13 +94,13 @@ public partial class AnnouncementPage : BasePage
                         object objDate = reader["ANNOUNCEMENT_DATESTART"];
                         if (objDate != System.DBNull.Value)
                         {
-                            this.StartDate.Text = ((DateTime)objDate).ToShortDateString();
+                            this.StartDate.Text = ((DateTime)objDate).ToString(Resources.Resource.DateFormat);
                         }
 
                         object objDateEnd = reader["ANNOUNCEMENT_DATEEND"];
                         if (objDateEnd != System.DBNull.Value)
                         {
-                            this.EndDate.Text = ((DateTime)objDateEnd).ToShortDateString();
+                            this.EndDate.Text = ((DateTime)objDateEnd).ToString(Resources.Resource.DateFormat);
                         }
 
                         this.Date.Text = Convert.ToString(reader["ANNOUNCEMENT_DATE"]);

@@ -27,6 +27,9 @@ public partial class EmailPage : BasePage
         }
 
         nID = GLOBAL.GetObjectInt(Request.QueryString["ID"]);
+        // a reply or forward saved by an earlier postback (a send the mail server refused) is saved again, not the e-mail of ?ID=
+        if (ViewState["EmailID"] != null)
+            nID = (int)ViewState["EmailID"];
         nReplyID = GLOBAL.GetObjectInt(Request.QueryString["ReplyID"]);
         if (nReplyID > 0)
         {
@@ -523,6 +526,7 @@ public partial class EmailPage : BasePage
             {
                 nID = GLOBAL.GetLastInsertedItemID(oConn, "TEmail");
                 ViewState["EmailFlags"] = "0";
+                ViewState["EmailID"] = nID;
             }
         }
         catch (Exception ex)

@@ -53,6 +53,7 @@ static class SmtpSink
                 else if (verb == "AUTH") Authenticate(line, reader, writer);
                 else if (verb == "MAIL") { from = Address(line); to.Clear(); writer.WriteLine("250 OK"); }
                 else if (verb == "RCPT") { to.Add(Address(line)); writer.WriteLine("250 OK"); }
+                else if (verb == "DATA" && to.Count == 0) writer.WriteLine("503 5.5.1 Need RCPT (recipient)");
                 else if (verb == "DATA")
                 {
                     writer.WriteLine("354 End data with <CR><LF>.<CR><LF>");

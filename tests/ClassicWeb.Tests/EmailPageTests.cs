@@ -38,9 +38,15 @@ namespace ClassicWeb.Tests
             SiteClient s = OpenReceived();
 
             s.Submit(null, "Button_Reply");
-            Assert.Contains("jane.roe@example.com", s.Field("To"));
+            string to = s.Field("To");
+            Assert.Contains("jane.roe@example.com", to);
             Assert.Equal("RE: " + Received, s.Field("Subject"));
-            s.Submit(null, "Button_Send");
+            // without a recipient the mail server refuses the mail and the page says so
+            string cc = s.Field("CC");
+            s.Submit(new Dictionary<string, string> { { "To", "" }, { "CC", "" } }, "Button_Send");
+            Assert.EndsWith("/EmailPage.aspx", s.Url.AbsolutePath);
+            Assert.Contains("Error: ", s.Html);
+            s.Submit(new Dictionary<string, string> { { "To", to }, { "CC", cc } }, "Button_Send");
 
             Assert.EndsWith("/EmailList.aspx", s.Url.AbsolutePath);
             string mail = null;
@@ -52,6 +58,7 @@ namespace ClassicWeb.Tests
             }
             Assert.NotNull(mail);
             Assert.Contains("Subject: RE: " + Received, mail);
+            OpenReceived();   // the answer is a mail of its own: the received one is kept as it was
         }
 
         [Fact]

@@ -90,14 +90,14 @@ namespace ClassicWeb.Tests
             SiteClient s = Site.Open();
             s.Get("LoginPage.aspx");
             s.PostBack("Button_ForgotPassword", "", null);
-            s.PostBack("Button_Submit", "", new Dictionary<string, string> { { "PwdRecovery_Email", "user@localhost" } });
+            s.PostBack("Button_Submit", "", new Dictionary<string, string> { { "PwdRecovery_Email", "user@helpdesk.local" } });
 
             Assert.DoesNotContain("Error", s.Html);
             string mail = null;
             for (int i = 0; i < 50 && mail == null; i++)
             {
                 mail = Directory.GetFiles(mailDir).Where(f => !before.Contains(f)).Select(File.ReadAllText)
-                    .FirstOrDefault(t => t.Contains("To: user@localhost"));
+                    .FirstOrDefault(t => t.Contains("To: user@helpdesk.local"));
                 if (mail == null) Thread.Sleep(100);
             }
             Assert.NotNull(mail);

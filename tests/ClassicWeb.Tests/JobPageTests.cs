@@ -74,6 +74,13 @@ namespace ClassicWeb.Tests
             s.Submit(null, expand.Groups[1].Value);
             Assert.Contains(child, s.Html);
             s.Submit(null, "buttonClear");
+
+            // a user who may not view jobs is sent to the customers' job page, which shows only the customer's own jobs
+            SiteClient user = Site.LogIn("user", "user");
+            user.Get("JobPage.aspx?ID=" + nParentID);
+            Assert.Equal("/CustomJobPage.aspx?id=" + nParentID, user.Url.PathAndQuery);
+            Assert.Equal("You are not authorized to open this page.", Label1(user));
+            Assert.DoesNotContain(parent, user.Html);
         }
 
         [Fact]
@@ -105,7 +112,7 @@ namespace ClassicWeb.Tests
             s.Get("JobPage.aspx");
             s.Submit(new Dictionary<string, string> { { "Name", NewName("No customer") }, { "chkDeleteOriginalTicket", null } }, "Button_Save");
 
-            Assert.Contains("customer", Label1(s), StringComparison.OrdinalIgnoreCase);
+            Assert.Equal("Select the customer of the job.", Label1(s));
             Assert.Equal("New Ticket", s.Field("LabelHiddenFieldJobNumber"));
         }
     }

@@ -31,7 +31,7 @@ namespace ClassicWeb.Tests
                 + "from TUser u join TTicket t on t.TICKET_USER_ID = u.USER_ID "
                 + "join TEntityLink l on l.ENTITYLINK_ENTITYTYPE1_FLAG = 1 and l.ENTITYLINK_ENTITY1_ID = t.TICKET_ID and l.ENTITYLINK_ENTITYTYPE2_FLAG = 262144 "
                 + "join TAsset a on a.ASSET_ID = l.ENTITYLINK_ENTITY2_ID "
-                + "join TAttribute mac on mac.ATTRIBUTE_ASSET_ID = a.ASSET_ID and mac.ATTRIBUTE_ATTRIBUTETYPE_ID = 48 "
+                + "join TAttribute mac on mac.ATTRIBUTE_ASSET_ID = a.ASSET_ID and mac.ATTRIBUTE_ATTRIBUTETYPE_ID = 51 "
                 + "join TAttribute www on www.ATTRIBUTE_ASSET_ID = a.ASSET_ID and www.ATTRIBUTE_ATTRIBUTETYPE_ID = 49 "
                 + "join TAttribute vm on vm.ATTRIBUTE_ASSET_ID = a.ASSET_ID and vm.ATTRIBUTE_ATTRIBUTETYPE_ID = 50 "
                 + "join TAssetShare s on s.ASSETSHARE_ASSET_ID = a.ASSET_ID and s.ASSETSHARE_USER_ID = u.USER_ID "
@@ -55,7 +55,7 @@ namespace ClassicWeb.Tests
         {
             SiteClient s = Site.Open();
             s.Get("Support.aspx");
-            s.Submit(new Dictionary<string, string> { { "Email", "user@localhost" } }, "Button_Existing");
+            s.Submit(new Dictionary<string, string> { { "Email", "user@helpdesk.local" } }, "Button_Existing");
             Assert.Equal("Ordinary", s.Field("FirstName"));
             Assert.Equal("User", s.Field("LastName"));
             Assert.DoesNotContain("Thank you", s.Html);

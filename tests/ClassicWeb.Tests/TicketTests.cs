@@ -179,18 +179,19 @@ namespace ClassicWeb.Tests
         {
             SiteClient s = Site.LogIn("admin", "admin");
             string subject = NewSubject("Keyboard sticks");
-            int id = CreateTicket(s, subject);
+            int id = CreateTicket(s, subject, new Dictionary<string, string> { { "UserList", "2" } });
             string mailDir = Site.MailDir();
             Directory.CreateDirectory(mailDir);
             HashSet<string> before = new HashSet<string>(Directory.GetFiles(mailDir));
 
+            // the address is the ticket's user's (the seeded user)
             s.Get("TicketPage.aspx?ID=" + id);
             s.PostBack("ctl00$ContentPlaceHolder1$CheckBox_EmailReply", "", new Dictionary<string, string> { { "ctl00$ContentPlaceHolder1$CheckBox_EmailReply", "on" } });
-            s.PostBack(Save, "", new Dictionary<string, string> { { "EmailTo", "reporter@example.com" }, { "Resolution", "Keyboard cleaned" } });
+            s.PostBack(Save, "", new Dictionary<string, string> { { "Resolution", "Keyboard cleaned" } });
             Assert.EndsWith("/TicketList.aspx", s.Url.AbsolutePath);
 
             string mail = WaitForMail(mailDir, before, subject);
-            Assert.Contains("To: reporter@example.com", mail);
+            Assert.Contains("To: user@helpdesk.local", mail);
             Assert.Contains("Keyboard cleaned", mail);
             // the mail is kept with the ticket (its e-mails tab), which now offers a reply
             s.Get("TicketPage.aspx?ID=" + id);

@@ -15,8 +15,8 @@ insert into TRole (ROLE_ID, ROLE_NAME, ROLE_DESCRIPTION) values
 -- USER_STATUS bit 1: active; USER_FLAGS bit 2: may use the helpdesk; USER_TYPE_ID 1: helpdesk user
 insert into TUser (USER_ID, USER_USERNAME, USER_PASSWORD, USER_EMAIL, USER_NAME, USER_SURNAME, USER_PHONE, USER_NOTE,
   USER_STATUS, USER_FLAGS, USER_ROLE_ID, USER_ORGUNIT_ID, USER_CUSTOMER_ID, USER_TYPE_ID) values
-  (1, 'admin', '45DE315522BA3F85', 'admin@localhost', 'Helpdesk', 'Administrator', '', '', 1, 2, 2, 1, 0, 1),
-  (2, 'user', '9FBAF9BA2C684E74', 'user@localhost', 'Ordinary', 'User', '', '', 1, 2, 1, 1, 0, 1);
+  (1, 'admin', '45DE315522BA3F85', 'admin@helpdesk.local', 'Helpdesk', 'Administrator', '', '', 1, 2, 2, 1, 0, 1),
+  (2, 'user', '9FBAF9BA2C684E74', 'user@helpdesk.local', 'Ordinary', 'User', '', '', 1, 2, 1, 1, 0, 1);
 
 -- the menu (Navigation.master): SITEMAP_ID = SITEMAP_NATIVEID (GLOBAL.SITEMAP_*); names are keys
 -- of Resources/Resource.resx where one fits, shown as they are otherwise
@@ -117,24 +117,37 @@ insert into TItem (ITEM_TABLE, ITEM_NUMBER, ITEM_LABEL) values
   ('TComputer', 1, 'Location'), ('TComputer', 2, 'Inventory number'), ('TComputer', 3, 'Owner'), ('TComputer', 4, 'Note');
 
 -- assets: types that can be ordered (ASSETTYPE_FLAGS bit 1) and the attribute types the code
--- uses by id (16 model, 17 name, native 35 share types with their values)
+-- uses by id (16 model, 17 name, native 35 share types with their values); the order (native 22) that
+-- OrderPage makes with its stock as children, and the order's attributes by native id (42 supplier,
+-- 46 number, 1 price, 47 quantity on OrderPage and order date on OrderList's stock, 45 order date,
+-- 48 delivery date), shared with the order and, with the model, with the types that can be ordered;
+-- one asset with a model of the first three types (the models CddService.GetModels offers)
 insert into TAssetType (ASSETTYPE_ID, ASSETTYPE_NAME, ASSETTYPE_NATIVEID, ASSETTYPE_FLAGS) values
-  (1, 'Computer', 1, 1), (2, 'Monitor', 2, 1), (3, 'Printer', 3, 1), (4, 'Software licence', 4, 1);
+  (1, 'Computer', 1, 1), (2, 'Monitor', 2, 1), (3, 'Printer', 3, 1), (4, 'Software licence', 4, 1), (22, 'Order', 22, 0);
 insert into TAttributeType (ATTRIBUTETYPE_ID, ATTRIBUTETYPE_NAME, ATTRIBUTETYPE_NATIVEID) values
-  (16, 'Model', 16), (17, 'Name', 17), (35, 'Share type', 35);
+  (16, 'Model', 16), (17, 'Name', 17), (35, 'Share type', 35), (1, 'Price', 1), (42, 'Supplier', 42),
+  (46, 'Order number', 46), (47, 'Ordered', 47), (48, 'Delivery date', 48);
 insert into TAttributeEnum (ATTRIBUTEENUM_ATTRIBUTETYPE_ID, ATTRIBUTEENUM_NATIVEID, ATTRIBUTEENUM_VALUE) values
   (35, 1, 'Owner'), (35, 2, 'User'), (35, 3, 'Administrator');
+insert into TAttributeShare (ATTRIBUTESHARE_ASSETTYPE_ID, ATTRIBUTESHARE_ATTRIBUTETYPE_ID)
+  select t, a from unnest(array[1, 2, 3, 4]) t, unnest(array[16, 42, 46, 1, 47, 48]) a
+  union all select 22, a from unnest(array[42, 46, 1, 47, 45, 48]) a;
+insert into TAsset (ASSET_ID, ASSET_PARENT_ID, ASSET_ASSETTYPE_ID, ASSET_STATUS) values
+  (10, null, 1, 2), (11, null, 2, 2), (12, null, 3, 2);
+insert into TAttribute (ATTRIBUTE_ASSET_ID, ATTRIBUTE_ATTRIBUTETYPE_ID, ATTRIBUTE_STRING) values
+  (10, 16, 'Latitude 5440'), (11, 16, 'P2422H'), (12, 16, 'LaserJet M404');
 
 -- the rights-request variant (web.config AllazoPoj and QuameNo = 1; CalteVo on the ticket page, ReportKP1-3):
--- request, role and asset types with the attributes each carries (2 ticket number, native 45 date), the
+-- request, role and asset types with the attributes each carries (2 ticket number, native 45 date; read and
+-- write found by their names), the
 -- definitions GLOBAL.Init finds by name (systems with their roles, assets), the evidence the requests go
 -- under and the category of the orders they raise
 insert into TAssetType (ASSETTYPE_ID, ASSETTYPE_NAME, ASSETTYPE_NATIVEID, ASSETTYPE_FLAGS) values
   (5, 'Požadavek', 5, 0), (6, 'Roles in systems', 6, 0), (7, 'Assets', 7, 0), (8, 'Definition', 8, 0);
 insert into TAttributeType (ATTRIBUTETYPE_ID, ATTRIBUTETYPE_NAME, ATTRIBUTETYPE_NATIVEID) values
-  (2, 'Ticket number', 2), (45, 'Datum', 45), (46, 'Čtení', 46), (47, 'Zápis', 47);
+  (2, 'Ticket number', 2), (45, 'Datum', 45), (52, 'Čtení', 52), (53, 'Zápis', 53);
 insert into TAttributeShare (ATTRIBUTESHARE_ASSETTYPE_ID, ATTRIBUTESHARE_ATTRIBUTETYPE_ID) values
-  (5, 2), (5, 45), (6, 17), (7, 17), (7, 46), (7, 47), (8, 17);
+  (5, 2), (5, 45), (6, 17), (7, 17), (7, 52), (7, 53), (8, 17);
 insert into TAsset (ASSET_ID, ASSET_PARENT_ID, ASSET_ASSETTYPE_ID, ASSET_STATUS) values
   (1, null, 8, 1), (2, 1, 8, 1), (3, 2, 8, 1), (4, 2, 8, 1), (5, null, 8, 1), (6, 5, 8, 1), (7, 5, 8, 1), (8, null, 8, 1);
 insert into TAttribute (ATTRIBUTE_ASSET_ID, ATTRIBUTE_ATTRIBUTETYPE_ID, ATTRIBUTE_STRING) values
@@ -144,12 +157,12 @@ insert into TItemCategory (ITEMCATEGORY_ID, ITEMCATEGORY_NAME, ITEMCATEGORY_DESC
   (5, 'Přidělení práv', 'Rights requested on a ticket', 131072, 5);
 
 -- the Support add-in (Support.aspx): the TalroDor device type (GLOBAL.ASSETTYPE_TALRODORDEVICE), the IP phone
--- it orders for a web-posted ticket, with the attributes it sets by native id (Attribute_Types: 48 MAC address,
+-- it orders for a web-posted ticket, with the attributes it sets by native id (Attribute_Types: 51 MAC address,
 -- 49 web server, 50 voice-mail number); one device the page lists (ASSET_STATUS 65536, its attribute 16 value)
 insert into TAssetType (ASSETTYPE_ID, ASSETTYPE_NAME, ASSETTYPE_NATIVEID, ASSETTYPE_FLAGS) values (27, 'IP phone', 27, 0);
 insert into TAttributeType (ATTRIBUTETYPE_ID, ATTRIBUTETYPE_NAME, ATTRIBUTETYPE_NATIVEID) values
-  (48, 'MAC address', 48), (49, 'Web server', 49), (50, 'Voice-mail number', 50);
-insert into TAttributeShare (ATTRIBUTESHARE_ASSETTYPE_ID, ATTRIBUTESHARE_ATTRIBUTETYPE_ID) values (27, 48), (27, 49), (27, 50);
+  (51, 'MAC address', 51), (49, 'Web server', 49), (50, 'Voice-mail number', 50);
+insert into TAttributeShare (ATTRIBUTESHARE_ASSETTYPE_ID, ATTRIBUTESHARE_ATTRIBUTETYPE_ID) values (27, 51), (27, 49), (27, 50);
 insert into TAsset (ASSET_ID, ASSET_PARENT_ID, ASSET_ASSETTYPE_ID, ASSET_STATUS) values (9, null, 27, 65536);
 insert into TAttribute (ATTRIBUTE_ASSET_ID, ATTRIBUTE_ATTRIBUTETYPE_ID, ATTRIBUTE_STRING) values (9, 16, '00:0B:82:1A:2B:3C');
 
@@ -169,7 +182,7 @@ insert into TTemplate (TEMPLATE_NATIVEID, TEMPLATE_NAME, TEMPLATE_DESCRIPTION, T
 insert into T2Settings (SETTINGS_NAME, SETTINGS_DATE, SETTINGS_NUMBER, SETTINGS_STRING, SETTINGS_ORGUNIT_ID) values
   ('SmtpServer', null, 0, '127.0.0.1', 1),
   ('SmtpPort', null, 2525, '', 1),
-  ('FromAddress', null, 0, 'helpdesk@localhost', 1),
+  ('FromAddress', null, 0, 'helpdesk@helpdesk.local', 1),
   ('FromName', null, 0, 'Helpdesk', 1);
 
 -- a customer and an e-mail received from it, as the mail reader leaves it in TEmail (EMAIL_FLAGS 1:
@@ -180,7 +193,7 @@ insert into TCustomer (CUSTOMER_NAME, CUSTOMER_DESCRIPTION, CUSTOMER_EMAIL1, CUS
 insert into TEmail (EMAIL_DATE, EMAIL_SUBJECT, EMAIL_FROMNAME, EMAIL_FROMEMAIL, EMAIL_TO, EMAIL_CC, EMAIL_BODY, EMAIL_CRC,
   EMAIL_CUSTOMER_ID, EMAIL_USER_ID, EMAIL_ADMIN_ID, EMAIL_TICKET_ID, EMAIL_ORGUNIT_ID, EMAIL_FLAGS)
 select timestamp '2026-01-05 09:30', 'Printer on the second floor jams', 'Jane Roe', 'jane.roe@example.com',
-  'helpdesk@localhost', '', convert_to('The printer on the second floor jams on every page.', 'UTF8'), 'CRC',
+  'helpdesk@helpdesk.local', '', convert_to('The printer on the second floor jams on every page.', 'UTF8'), 'CRC',
   CUSTOMER_ID, 0, 0, 0, 1, 1
 from TCustomer where CUSTOMER_NAME = 'Roe Printing';
 

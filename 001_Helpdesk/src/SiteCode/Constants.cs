@@ -172,7 +172,7 @@ public static class Certificates { public const int IPPhone = GLOBAL.ASSETTYPE_T
 // TAsset.ASSET_STATUS of an ordered asset
 public static class Asset_Statuses { public const int Ordered = GLOBAL.ASSET_STATUS_ORDER; }
 // TAttributeType NATIVEIDs of the IP phone's attributes (seed: shared with the TalroDor device type)
-public static class Attribute_Types { public const int MAC_Address = 48, Server_WWW = 49, VoiceMail_Number = 50; }
+public static class Attribute_Types { public const int MAC_Address = 51, Server_WWW = 49, VoiceMail_Number = 50; }
 // TEntityLink entity type of a ticket
 public static class Entities { public const int TICKET_ENTITY = GLOBAL.ET_Ticket; }
 // TEntityLink entity type of the device (asset) linked to a ticket

@@ -1,7 +1,7 @@
 // Test helper for the web sites (stands in for a browser): asks a site served by
 // stubs/WebHost/start-site.sh for its pages on 127.0.0.1, keeps the cookies, and posts WebForms
 // forms back with their hidden fields (__VIEWSTATE, __EVENTVALIDATION ...) as a browser does.
-// A site test project compiles this file in: <Compile Include="../../stubs/WebHost/SiteClient.cs" />
+// A site test project compiles this file in: <Compile Include="../Shared/SiteClient.cs" />
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;

@@ -119,19 +119,17 @@ insert into TItem (ITEM_TABLE, ITEM_NUMBER, ITEM_LABEL) values
 -- assets: types that can be ordered (ASSETTYPE_FLAGS bit 1) and the attribute types the code
 -- uses by id (16 model, 17 name, native 35 share types with their values); the order (native 22) that
 -- OrderPage makes with its stock as children, and the order's attributes by native id (42 supplier,
--- 46 number, 1 price, 47 quantity on OrderPage and order date on OrderList's stock, 45 order date,
--- 48 delivery date), shared with the order and, with the model, with the types that can be ordered;
--- one asset with a model of the first three types (the models CddService.GetModels offers)
+-- 46 number, 1 price, 47 quantity, 45 order date, 48 delivery date) shared with it; the model shared with
+-- the types that can be ordered, and one asset with a model of the first three (CddService.GetModels offers them)
 insert into TAssetType (ASSETTYPE_ID, ASSETTYPE_NAME, ASSETTYPE_NATIVEID, ASSETTYPE_FLAGS) values
   (1, 'Computer', 1, 1), (2, 'Monitor', 2, 1), (3, 'Printer', 3, 1), (4, 'Software licence', 4, 1), (22, 'Order', 22, 0);
 insert into TAttributeType (ATTRIBUTETYPE_ID, ATTRIBUTETYPE_NAME, ATTRIBUTETYPE_NATIVEID) values
   (16, 'Model', 16), (17, 'Name', 17), (35, 'Share type', 35), (1, 'Price', 1), (42, 'Supplier', 42),
-  (46, 'Order number', 46), (47, 'Ordered', 47), (48, 'Delivery date', 48);
+  (46, 'Order number', 46), (47, 'Quantity', 47), (48, 'Delivery date', 48);
 insert into TAttributeEnum (ATTRIBUTEENUM_ATTRIBUTETYPE_ID, ATTRIBUTEENUM_NATIVEID, ATTRIBUTEENUM_VALUE) values
   (35, 1, 'Owner'), (35, 2, 'User'), (35, 3, 'Administrator');
-insert into TAttributeShare (ATTRIBUTESHARE_ASSETTYPE_ID, ATTRIBUTESHARE_ATTRIBUTETYPE_ID)
-  select t, a from unnest(array[1, 2, 3, 4]) t, unnest(array[16, 42, 46, 1, 47, 48]) a
-  union all select 22, a from unnest(array[42, 46, 1, 47, 45, 48]) a;
+insert into TAttributeShare (ATTRIBUTESHARE_ASSETTYPE_ID, ATTRIBUTESHARE_ATTRIBUTETYPE_ID) values
+  (1, 16), (2, 16), (3, 16), (4, 16), (22, 42), (22, 46), (22, 1), (22, 47), (22, 45), (22, 48);
 insert into TAsset (ASSET_ID, ASSET_PARENT_ID, ASSET_ASSETTYPE_ID, ASSET_STATUS) values
   (10, null, 1, 2), (11, null, 2, 2), (12, null, 3, 2);
 insert into TAttribute (ATTRIBUTE_ASSET_ID, ATTRIBUTE_ATTRIBUTETYPE_ID, ATTRIBUTE_STRING) values

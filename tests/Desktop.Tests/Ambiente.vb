@@ -67,7 +67,7 @@ Public Module Ambiente
     ''' <summary>A JPEG image read from a file, as the forms' image buttons load one.</summary>
     Public Function ImagemJpeg() As Drawing.Image
         Dim arquivo As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".jpg")
-        Using bmp As New Drawing.Bitmap(16, 12)
+        Using bmp As New Drawing.Bitmap(64, 48)
             Using g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
                 g.Clear(Drawing.Color.SteelBlue)
             End Using

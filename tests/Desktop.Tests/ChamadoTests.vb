@@ -38,7 +38,16 @@ Public Class ChamadoTests
         Assert.StartsWith(Format(idSolicitante, "00000"), outro.cmbSolicitante.Text)
         outro.btAnexo.PerformClick()
         Dim anexo As frmImgAnexo = Application.OpenForms.OfType(Of frmImgAnexo)().Single()
-        Assert.Equal(16, anexo.pbImagem.Image.Width)
+        Assert.Equal(64, anexo.pbImagem.Image.Width)
+        ' What the window shows on screen, not only what it holds.
+        For i As Integer = 1 To 40
+            Application.DoEvents()
+            Threading.Thread.Sleep(25)
+        Next
+        Using tela As New Drawing.Bitmap(16, 12), g As Drawing.Graphics = Drawing.Graphics.FromImage(tela)
+            g.CopyFromScreen(anexo.pbImagem.PointToScreen(Drawing.Point.Empty), Drawing.Point.Empty, tela.Size)
+            Assert.Equal(DirectCast(anexo.pbImagem.Image, Drawing.Bitmap).GetPixel(8, 6).ToArgb(), tela.GetPixel(8, 6).ToArgb())
+        End Using
         anexo.Close()
 
         ' Changed and saved again: the same protocol, now altered, with its history.

@@ -61,12 +61,25 @@ Public Class TecnicoBugTests
     End Sub
 
     <Fact>
-    Public Sub Captura_de_tela_do_bug_mostra_a_tela_inteira()
+    Public Sub Captura_de_tela_do_bug_mostra_a_tela_inteira_e_envia_o_bug()
+        Dim descricao As String = Ambiente.Unico("Erro ao imprimir")
         Dim frm As New frmBugReport
         frm.Show()
         Assert.NotNull(frm.PicPrintScreen.Image)
         Assert.Equal(Screen.PrimaryScreen.Bounds.Width, frm.PicPrintScreen.Image.Width)
-        frm.Close()
+        Assert.Equal(New String() {"Favor selecionar onde você está tendo problemas!"}, Ambiente.ComDialogos(Sub() frm.btNovo.PerformClick(), "OK").ToArray())
+
+        frm.cmbProblema.SelectedIndex = frm.cmbProblema.FindString("00002")
+        frm.txtDescricao.Text = descricao
+        Assert.Empty(Ambiente.ComDialogos(Sub() frm.btNovo.PerformClick()))
+        Assert.True(frm.IsDisposed)
+
+        ' In the main window's bug list, as its own similar (what Resolver Bug Selecionado closes by).
+        Dim principal As New frmPrincipal
+        principal.CarregarListas()
+        Dim item As ListViewItem = principal.lvBugs.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(6).Text = descricao)
+        Assert.Equal(New String() {"SUPORTE", "Contabilidade", item.Text, "Incluído"}, New String() {item.SubItems(2).Text, item.SubItems(3).Text, item.SubItems(4).Text, item.SubItems(5).Text})
+        principal.Dispose()
     End Sub
 
 End Class

@@ -52,6 +52,8 @@ Public Class UsuarioPermissaoTests
         Assert.Equal(CStr(idUsuario), cadastro.txtId.Text)
         Assert.Equal("segredo", cadastro.txtSenha.Text)
         Assert.False(cadastro.txtLogin.Enabled)
+        ' Saved again as found: the profile below still applies.
+        Assert.Empty(Ambiente.ComDialogos(Sub() cadastro.btSalvar.PerformClick()))
         cadastro.Close()
 
         ' The profile in use cannot be deleted.

@@ -176,8 +176,8 @@ Public Class frmCadastroUsuarios
             strSQL = "UPDATE `" & tabelaConfig & "`.`usuarios` SET "
             strSQL = strSQL & "`nome` = '" & EscaparSQL(txtNomeCompleto.Text) & "', "
             strSQL = strSQL & "`senha` = '" & modPrincipal.Crypt(txtSenha.Text) & "', "
-            strSQL = strSQL & "`perfil_menu` = " & Microsoft.VisualBasic.Left(cbPerfilMenu.Text, 2) & ", "
-            strSQL = strSQL & "`administrador` = TRUE "
+            ' O cadastro não tem campo de administrador: a alteração mantém o que está gravado.
+            strSQL = strSQL & "`perfil_menu` = " & Microsoft.VisualBasic.Left(cbPerfilMenu.Text, 2) & " "
             strSQL = strSQL & "WHERE `id` = " & txtId.Text & " "
             Executar(strSQL)
 

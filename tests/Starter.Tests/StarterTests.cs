@@ -21,14 +21,17 @@ namespace Starter.Tests
             }
         }
 
-        // Job: with current versions the client starts and no updater is fetched.
+        // Job: with current versions the client starts and no updater is fetched, also while another installation's client runs.
         [Fact]
         public void CurrentVersionsStartTheClient()
         {
+            using (var other = new StarterRun(waitSeconds: 30))
+            using (var otherClient = other.StartClient())
             using (var run = new StarterRun())
             {
                 run.Serve("22.0.2+9", "2.1.1");
                 run.Run("-x");
+                otherClient.Kill();
                 Assert.Equal(new[] { "javaw.exe|" + Path.Combine(run.BasePath, "app") + "|-jar Helpdesk.jar -x" }, run.Calls);
                 Assert.False(File.Exists(Path.Combine(run.Temp, "helpdesk_updater.exe")));
             }
@@ -162,15 +165,8 @@ namespace Starter.Tests
             using (var run = new StarterRun(waitSeconds: 5))
             {
                 run.Serve("22.0.2+9", "2.2.0");
-                var psi = new ProcessStartInfo("mono", "\"" + Path.Combine(run.BasePath, "java", "bin", "javaw.exe") + "\" -jar Helpdesk.jar")
+                using (var client = run.StartClient())
                 {
-                    UseShellExecute = false,
-                    WorkingDirectory = Path.Combine(run.BasePath, "app")
-                };
-                psi.EnvironmentVariables["STARTER_CLIENT_LOG"] = Path.Combine(run.Root, "running.log");
-                using (var client = Process.Start(psi))
-                {
-                    while (!File.Exists(Path.Combine(run.Root, "running.log"))) Thread.Sleep(100);
                     run.Run("-x");
                     client.WaitForExit();
                 }

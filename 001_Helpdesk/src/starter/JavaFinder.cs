@@ -28,9 +28,10 @@ namespace helpdesk_updater.Helper
                         {
                             continue;
                         }
-                        // Unter Mono nennt FileName den Laufzeit-Host statt der geladenen Datei, dann zählt der Modulname
-                        if (!module.FileName.EndsWith("javaw.exe", StringComparison.OrdinalIgnoreCase)
-                            || string.Equals(Path.GetFullPath(module.FileName), javawPath, StringComparison.OrdinalIgnoreCase))
+                        // Unter Mono nennt FileName den Laufzeit-Host statt der geladenen Datei; deren Pfad steht dann in /proc/<id>/maps
+                        if (module.FileName.EndsWith("javaw.exe", StringComparison.OrdinalIgnoreCase)
+                            ? string.Equals(Path.GetFullPath(module.FileName), javawPath, StringComparison.OrdinalIgnoreCase)
+                            : File.ReadAllText("/proc/" + process.Id + "/maps").Contains(" " + javawPath + "\n"))
                         {
                             return true;
                         }

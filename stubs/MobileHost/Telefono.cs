@@ -37,6 +37,8 @@ namespace MobileHost
             // Animations tick on this phone's main thread (a ticker made for an earlier one is dropped).
             Ticker.SetDefault(null);
             Device.SetIdiom(TargetIdiom.Phone);
+            // The app's local data folder always exists on a phone.
+            Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData));
             DependencyService.Register<ISystemResourcesProvider, RecursosSistema>();
             DependencyService.Register<HelpDesk.WS.XClsMaestros, HelpDesk.Droid.ClsMaestros>();
             HelpDesk.App.ScreenWidth = ancho;

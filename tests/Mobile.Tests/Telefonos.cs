@@ -11,7 +11,7 @@ namespace Mobile.Tests
 {
     /// <summary>
     /// Starts the AppMovil stand-in once (in this process, on the port of Mobile.Tests.dll.config) and
-    /// opens the app on the host platform as a phone would, with an empty local data folder.
+    /// opens the app on the host platform as a phone would, on a fresh user profile.
     /// </summary>
     public static class Telefonos
     {
@@ -41,9 +41,7 @@ namespace Mobile.Tests
         public static Telefono Abrir()
         {
             Servidor();
-            var datos = Path.Combine(Path.GetTempPath(), "mobile-tests-home-" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(datos);
-            Environment.SetEnvironmentVariable("XDG_DATA_HOME", datos);
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Path.GetTempPath(), "mobile-tests-home-" + Guid.NewGuid().ToString("N")));
             return Telefono.Iniciar();
         }
 

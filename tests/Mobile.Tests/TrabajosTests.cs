@@ -60,6 +60,26 @@ namespace Mobile.Tests
             Assert.Equal("L", n.Status);
             Hacer(t, "tap CmdRegresar");
             Assert.DoesNotContain("FrmMisCasos", t.Pantalla());
+
+            // Once the case is acted on, the page shows the case list: its menu icon returns home.
+            var c = Servicio.Datos.Casos.First(x => x.Num_Caso == "1001");
+            try
+            {
+                Hacer(t, "tap " + Item(t, "LblCaso", "1001"));
+                Assert.True(t.Esperar("DetCaso.TxtNumCaso [Label]: 1001"), t.Pantalla());
+                Hacer(t, "tap CmdOpciones");
+                Hacer(t, "tap CmdConfirmarCaso");
+                Assert.True(t.Esperar("Desea confirmar el caso"), t.Pantalla());
+                Hacer(t, "ok");
+                Assert.True(t.Esperar("PanCasos.0"), t.Pantalla());
+                Assert.Equal("CO", c.Status);
+                Hacer(t, "tap Menu");
+                Assert.True(t.Esperar("=== MainPage > NavigationPage > FrmPrincipal ==="), t.Pantalla());
+            }
+            finally
+            {
+                c.Status = "AB";
+            }
         }
 
         [Fact]

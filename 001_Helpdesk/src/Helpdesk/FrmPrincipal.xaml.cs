@@ -199,6 +199,8 @@ namespace HelpDesk
                 Frm.PanOrigen = 100;
                 Frm.UltimoCaso = Caso;
                 Frm.EscribirDetalle(Caso);
+                // The side menu is behind the modal page: its menu icon closes it and returns home.
+                Frm.ClickMenu += (s, a) => Navigation.PopModalAsync();
                 Navigation.PushModalAsync(Frm);
             }
             else

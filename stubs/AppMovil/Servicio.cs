@@ -35,6 +35,10 @@ namespace AppMovil
             CarpetaArchivos = carpetaArchivos;
             UrlBase = urlBase.TrimEnd('/');
             Directory.CreateDirectory(CarpetaArchivos);
+            // The seed's art (the ads) lies in the folder archivos beside the seed file.
+            var arte = Path.Combine(Path.GetDirectoryName(Path.GetFullPath(archivoDatos)), "archivos");
+            if (Directory.Exists(arte))
+                foreach (var f in Directory.GetFiles(arte)) File.Copy(f, Path.Combine(CarpetaArchivos, Path.GetFileName(f)), true);
             foreach (var r in Datos.Reglas) r.Texto = r.Texto.Replace("{base}", UrlBase);
             foreach (var p in Datos.Publicidad) p.URL = p.URL.Replace("{base}", UrlBase);
             foreach (var e in Datos.Empresas) if (e.Imagen != null) e.Imagen = e.Imagen.Replace("{base}", UrlBase);

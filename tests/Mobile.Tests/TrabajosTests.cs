@@ -44,6 +44,9 @@ namespace Mobile.Tests
             int noLeidas = Servicio.Datos.Notificaciones.Count(n => n.Id_Usuario == "jperez" && n.Status != "L");
             Assert.Contains("LblCantImg [Label]: " + noLeidas, p);
             Assert.Contains("PanPublicidad.0 [ObjCarousel]", p);
+            // Each ad the page shows loads on the phone.
+            foreach (var l in p.Split('\n').Where(l => l.Contains("PanPublicidad.0.PanC.")))
+                Assert.NotNull(t.Servicios.GetStreamAsync(new System.Uri(l.Substring(l.IndexOf("imagen ") + 7).Trim()), default).Result);
         }
 
         [Fact]

@@ -6,7 +6,8 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Helpdesk.slnx -c Debug -nologo -v q || exit 1
 if [ -z "${DISPLAY:-}" ]; then
-  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  # -noreset: a server that resets when its last client leaves refuses a program that opens the display meanwhile
+  Xvfb :97 -screen 0 1280x1024x24 -noreset >/dev/null 2>&1 &
   export DISPLAY=:97
   sleep 1
 fi

@@ -109,7 +109,7 @@ namespace CnWeb.Tests
             Assert.Contains(title, admin.Html);
             admin.Get("/helpdesk/Dashboard.aspx");
             Assert.Matches("指派给我的问题 [1-9]", Site.Text(admin));
-            admin.Get("/helpdesk/Dashboard_main.aspx");   // 工作台: my unsolved tickets
+            admin.Get("/helpdesk/Dashboard_main.aspx");   // my unsolved tickets (a frame's list that no link reaches)
             Assert.Contains("ticket_view.aspx?id=" + id + "\">" + title + "<", admin.Html);
         }
 

@@ -152,6 +152,8 @@ http {
     location ~* \.(css|js|png|gif|jpg|jpeg|ico|svg|htm|html|txt|swf|woff|woff2|ttf|eot|xml)$ { try_files \$uri @mono; }
     location / { try_files /nonexistent @mono; }
     location @mono {
+      # IIS names the site's utf-8 in Content-Type; Mono's fastcgi server names no charset
+      charset utf-8;
       include /etc/nginx/fastcgi_params;
       fastcgi_param PATH_INFO "";
       fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;

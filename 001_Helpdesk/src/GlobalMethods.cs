@@ -572,7 +572,7 @@ public partial class GLOBAL
                 }
             case 32:
                 {
-                    sLink = "EmailEmailPage.aspx?ID=";
+                    sLink = "EmailPage.aspx?ID=";
                     break;
                 }
             case 64:

@@ -10,7 +10,7 @@ using Xunit;
 namespace ClassicWeb.Tests
 {
     // The jobs of the e-mail pages: a received e-mail (the seed's, from the customer Roe Printing) is
-    // listed, opened and answered through the SMTP sink, and turned into a ticket and into a job.
+    // listed, opened and answered through the SMTP sink, turned into a ticket and into a job, and found by the search.
     public class EmailPageTests
     {
         const string Received = "Printer on the second floor jams";
@@ -94,6 +94,19 @@ namespace ClassicWeb.Tests
             s.Get("JobPage.aspx?ID=" + nJobID);
             Assert.Equal(Received, s.Field("Name"));
             Assert.Equal("Roe Printing", s.Field("CustomerName"));
+        }
+
+        [Fact]
+        public void ReceivedEmail_IsFoundBySearch_AndItsLinkOpensIt()
+        {
+            SiteClient s = Site.LogIn("admin", "admin");
+            s.Get("Settings.aspx");
+            s.Submit(null, "Button_CreateSearchIndex");   // the index is built from Settings
+            s.Submit(new Dictionary<string, string> { { "SearchText", "jams" }, { "ctl00$CheckBox_Emails", "on" } }, "Button_Search");
+            Match m = Regex.Match(s.Html, "href=\"([^\"]+)\">Email</a>.*?<td>" + Regex.Escape(Received) + "</td>");
+            Assert.True(m.Success, "the received e-mail is among the results");
+            s.Get(m.Groups[1].Value);
+            Assert.Equal(Received, s.Field("Subject"));
         }
     }
 }

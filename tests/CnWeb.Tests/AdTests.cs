@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Text.RegularExpressions;
 using WebHost;
 using Xunit;
 
@@ -28,6 +29,9 @@ namespace CnWeb.Tests
             Assert.Contains("Users(4)", users);
             Assert.Contains("IT(2)", users);
             Assert.Contains("Sales(2)", users);
+            s.Get("/admin/" + Regex.Match(s.Html, "href=\"([^\"]+)\"[^>]*>Users\\(4\\)<").Groups[1].Value);   // the OU's link lists them
+            Assert.Contains("jdoe John Doe", Site.Text(s));   // OU Users/IT
+            Assert.Contains("msmith Mary Smith", Site.Text(s));   // OU Users/Sales
 
             s.Get("/admin/Ad_O2U.aspx");
             Assert.Contains("Computers(3)", Site.Text(s));

@@ -114,6 +114,20 @@ namespace CnWeb.Tests
         }
 
         [Fact]
+        public void A_change_of_user_on_the_phone_is_logged_with_the_address_of_the_assets_log()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string code = Unique("U-");
+            string id = SaveAsset(admin, Unique("PC-"), code);
+            admin.Get("/m/pcinfo.aspx?assettag=" + code);
+            admin.PostBack("s", "", new Dictionary<string, string> { { "enduser", "jdoe" }, { "displayname", "John Doe" } });
+
+            admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + id);
+            admin.Get(Regex.Match(admin.Html, "详细请点击 (http[^<\\s]+)").Groups[1].Value);
+            Assert.Contains("变更为 ITJohn Doejdoe", admin.Html);
+        }
+
+        [Fact]
         public void Parts_imported_from_an_xlsx_are_exported_again_with_their_rows()
         {
             SiteClient admin = Site.LogIn("admin", "admin");

@@ -67,6 +67,9 @@ namespace CnWeb.Tests
             Assert.Matches("IT\\(\\d+\\)", text);
             Assert.Matches("财务部\\(\\d+\\)", text);
             Assert.Contains("Dingtalk_Dept_Users.aspx?root=公司/财务部", WebUtility.HtmlDecode(s.Html));
+            Assert.Contains("href=\"Dingtalk_Dept_Users.aspx\"", s.Html);   // the root's link: the users of every department
+            s.Get("/admin/Dingtalk_Dept_Users.aspx");
+            Assert.Contains("admin Administrator IT", Site.Text(s));
         }
 
         [Fact]

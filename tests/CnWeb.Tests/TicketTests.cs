@@ -114,6 +114,39 @@ namespace CnWeb.Tests
         }
 
         [Fact]
+        public void The_ticket_management_list_opens_a_ticket_from_its_id_its_title_and_its_process_link()
+        {
+            string user;
+            string word = "Keyboard" + Guid.NewGuid().ToString("N").Substring(0, 8);
+            SiteClient owner = Site.Register("mgt", out user);
+            int id = NewTicket(owner, word + " A");
+            NewTicket(owner, word + " B");
+
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/helpdesk/Dashboard_.aspx");
+            admin.Submit(new Dictionary<string, string> { { "ddl_processstatus", "" }, { "txt_key", word } }, "Button1");
+            // newest first: ticket A is the second row, which also has 处理
+            MatchCollection links = Regex.Matches(admin.Html, "href='([^']+)'>\\s*(" + id + "|" + word + " A|处理)\\s*<");
+            Assert.Equal(3, links.Count);
+            foreach (Match link in links)
+            {
+                admin.Get("/helpdesk/" + link.Groups[1].Value);
+                Assert.Contains("lbl_title\">" + word + " A<", admin.Html);
+            }
+        }
+
+        [Fact]
+        public void The_ticket_page_links_its_user_to_the_users_page()
+        {
+            string user;
+            int id = NewTicket(Site.Register("usr", out user), "Monitor of " + user);
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/helpdesk/ticket_view.aspx?id=" + id);
+            admin.Get("/helpdesk/" + Regex.Match(admin.Html, "hl_username\" href=\"([^\"]+)\"").Groups[1].Value);
+            Assert.Equal(user, admin.Field("username"));
+        }
+
+        [Fact]
         public void A_handled_ticket_shows_on_the_answer_calendar_of_its_month()
         {
             string user;

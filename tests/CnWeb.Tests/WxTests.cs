@@ -102,6 +102,8 @@ namespace CnWeb.Tests
             Assert.Matches("IT\\(\\d+\\)", text);
             Assert.Matches("财务部\\(\\d+\\)", text);
             Assert.Contains("Qywx_Dept_Users.aspx?root=公司/IT", WebUtility.HtmlDecode(s.Html));
+            s.Get("/admin/Qywx_Dept_Users.aspx?root=公司/IT");   // the department's users: the seed's administrator
+            Assert.Contains("admin Administrator IT", Site.Text(s));
         }
 
         [Fact]

@@ -3,8 +3,8 @@
 -- The administrator logs in as admin / admin (stored as the upper-case MD5 hex that
 -- UsersHelper.Login compares with).
 
-INSERT INTO users_users (username, password, displayname, department, email, tel, title, isenable)
-VALUES ('admin', '21232F297A57A5A743894A0E4A801FC3', 'Administrator', 'IT', 'admin@localhost', '', 'IT', 1);
+INSERT INTO users_users (username, password, displayname, department, oudept, email, tel, title, isenable)
+VALUES ('admin', '21232F297A57A5A743894A0E4A801FC3', 'Administrator', 'IT', '公司/IT', 'admin@localhost', '', 'IT', 1);
 
 INSERT INTO users_roles (rolename, issystem, intro) VALUES
     ('administrators', 1, '系统管理员'),

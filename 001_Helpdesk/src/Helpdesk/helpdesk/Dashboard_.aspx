@@ -222,12 +222,12 @@
                      
                 
                    <td align="left">
-                     <a id="url" target="_top" href='ticket_processtask.aspx?ticketid=<%# Eval("id") %>'> <%# Eval("id") %> </a>
+                     <a id="url" target="_top" href='ticket_view.aspx?id=<%# Eval("id") %>'> <%# Eval("id") %> </a>
                    </td>
                    
                     <td align="left">
                      
-                     <a id="url" target="_top" href='ticket_processtask.aspx?ticketid=<%# Eval("id") %>'><%# Eval("title")%></a>
+                     <a id="url" target="_top" href='ticket_view.aspx?id=<%# Eval("id") %>'><%# Eval("title")%></a>
                    </td>
                   
                     <td align="left">
@@ -264,12 +264,12 @@
                    
                   
                    <td >
-                    <a id="url" target="_top" href='ticket_processtask.aspx?ticketid=<%#Eval("id") %>'> <%#Eval("id")%> </a>
+                    <a id="url" target="_top" href='ticket_view.aspx?id=<%#Eval("id") %>'> <%#Eval("id")%> </a>
                     </td>
                     
                     <td  align="left">
                      
-                     <a id="url" target="_top" href='ticket_processtask.aspx?ticketid=<%#Eval("id") %>'><%#Eval("title")%></a>
+                     <a id="url" target="_top" href='ticket_view.aspx?id=<%#Eval("id") %>'><%#Eval("title")%></a>
                     </td>
                   
                     <td align="left">
@@ -296,7 +296,7 @@
                      <asp:Image ImageUrl="images/caution-ani.gif" AlternateText="The lowest,do not need to edit the button" ID="img_cat_down" runat="server" />
                     </td>
                     <td class="menuback">
-                             <a target="_top" href="<%# "javascript:openprocess('" + @Eval("id") + "','" +DateTime.Now  +"')"%>">处理</a>
+                             <a target="_top" href='ticket_view.aspx?id=<%#Eval("id") %>'>处理</a>
 
                     </td>
                     

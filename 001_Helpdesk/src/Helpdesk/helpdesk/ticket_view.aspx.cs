@@ -386,7 +386,7 @@ namespace Helpdesk.Helpdesk
                 lbl_createdate.Text = HttpUtility.HtmlEncode(r["createdate"].ToString());
                 hl_username.Text = HttpUtility.HtmlEncode(r["username"].ToString());
                 hl_username.Target = "_blank";
-                hl_username.NavigateUrl = "../admin/edituser.aspx?id=" + r["uid"].ToString();
+                hl_username.NavigateUrl = "../Book/Admin/UsersEdit.aspx?id=" + r["uid"].ToString();
                 lbl_id.Text = id.ToString();
                 txt_spenthours.Text = r["hour"].ToString();
                 lb_lastreply.Text = HttpUtility.HtmlEncode(r["handledate"].ToString() + " by. " + r["handleby"].ToString());

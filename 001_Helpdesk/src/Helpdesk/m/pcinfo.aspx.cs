@@ -61,7 +61,7 @@ namespace helpdesk.m
 
 
           
-            string actualurl =  Helper.GetFullUrl("helpdesk/asset_New_Change.aspx?id="+ViewState["pcid"] ?.ToString());
+            string actualurl =  Helper.GetFullUrl("helpdesk/Asset_New_Log.aspx?id="+ViewState["pcid"] ?.ToString());
             string contents = pcname.Text + "资产 使用者从 " + ViewState["dept"]?.ToString() + ViewState["displayname"]?.ToString() + ViewState["enduser"]?.ToString()
                                    + " 变更为 " + dept.Text + displayname.Text + enduser.Text +", 备注为"+note.Text+ " 详细请点击 " + actualurl;
 

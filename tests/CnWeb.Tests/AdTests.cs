@@ -29,10 +29,11 @@ namespace CnWeb.Tests
             Assert.Contains("IT(2)", users);
             Assert.Contains("Sales(2)", users);
 
-            s.Get("/admin/Ad_O2U.aspx");
+            s.Get("/admin/_default.aspx");
+            Site.Follow(s, "域计算机");   // Ad_O2U: computers counted by OU
             Assert.Contains("Computers(3)", Site.Text(s));
 
-            s.Get("/admin/Ad_OU_PC.aspx?root=Computers");
+            Site.Follow(s, "Computers(3)");   // Ad_OU_PC.aspx?root=Computers
             string pcs = Site.Text(s);
             Assert.Contains("PC-001 Windows 10 Pro", pcs);
             Assert.Contains("SRV-01 Windows Server 2019", pcs);

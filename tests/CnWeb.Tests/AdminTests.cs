@@ -100,7 +100,8 @@ namespace CnWeb.Tests
             SiteClient s = Site.LogIn(user, "pw1");   // the password the administrator gave, kept by the update
             Assert.Contains("您好, New " + user, Site.Text(s));
 
-            admin.Get("/Book/Book/Popup.aspx");
+            admin.Get("/Book/Admin/UsersEdit.aspx");
+            Site.Follow(admin, "选择");   // the add form's picker (Book/Book/Popup)
             admin.Submit(new Dictionary<string, string> { { "txtAD", user } }, "Search");
             Assert.Matches("<option value=\"0\" title=\"New " + user + "\\$" + user + "@example.com\">\\s*" + user + "\\s*</option>", admin.Html);
             admin.Submit(new Dictionary<string, string> { { "BhMover1$left", "0" } }, "BhMover1$add");

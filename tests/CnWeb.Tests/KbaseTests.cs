@@ -11,10 +11,18 @@ namespace CnWeb.Tests
     /// </summary>
     public class KbaseTests
     {
-        /// <summary>The id of a seeded article, as the knowledge base list links it.</summary>
+        /// <summary>The knowledge base's page (kbase_), as the menu's 知识库 links it.</summary>
+        static void Kbase(SiteClient s)
+        {
+            s.Get("/helpdesk/Default.aspx");
+            Site.Follow(s, "知识库");
+        }
+
+        /// <summary>The id of a seeded article, as the knowledge base list in the frame of its page links it.</summary>
         static string ArticleId(SiteClient s, string title)
         {
-            s.Get("/helpdesk/Kbase_list.aspx");
+            Kbase(s);
+            Site.Follow(s, null);
             Match m = Regex.Match(s.Html, "viewkbase\\.aspx\\?id=(\\d+)\">" + Regex.Escape(title) + "<");
             Assert.True(m.Success, title + " listed");
             return m.Groups[1].Value;
@@ -22,7 +30,7 @@ namespace CnWeb.Tests
 
         static string KcatId(SiteClient s, string category)
         {
-            s.Get("/helpdesk/kbase_.aspx");
+            Kbase(s);
             Match m = Regex.Match(s.Html, "kbase_list\\.aspx\\?kcatid=(\\d+)\"[^>]*>" + Regex.Escape(category) + "<", RegexOptions.IgnoreCase);
             Assert.True(m.Success, "category " + category + " in the tree");
             return m.Groups[1].Value;
@@ -46,7 +54,8 @@ namespace CnWeb.Tests
             Assert.Contains("searchresult.aspx", s.Url.ToString());
             Assert.Contains("viewkbase.aspx?id=" + id + "\"", s.Html);
             Assert.Contains("<span class='red'>VPN</span>", s.Html);
-            s.Get("/helpdesk/searchlist.aspx");
+            Kbase(s);
+            Site.Follow(s, "搜索统计");
             Assert.Matches(">远程</a> \\(\\d+\\)", s.Html);
 
             s.Get("/m/kb.aspx?id=" + kcatid);
@@ -80,7 +89,7 @@ namespace CnWeb.Tests
             string id = ArticleId(s, word);
             string inner = KcatId(s, "内部知识");
 
-            s.Get("/helpdesk/kbasemgr.aspx");
+            Site.Follow(s, "知识管理");   // the support panel of the page KcatId opened
             s.Submit(new Dictionary<string, string> { { "txt_key", word } }, "btn_search");
             Match box = Regex.Match(s.Html, "name=\"([^\"]+\\$CheckBox1)\"");
             Assert.Single(Regex.Matches(s.Html, "CheckBox1\" type=\"checkbox\"|type=\"checkbox\" name=\"[^\"]+CheckBox1\""));

@@ -57,6 +57,15 @@ namespace CnWeb.Tests
             return Regex.Replace(Regex.Replace(s.Html, "<[^>]+>", " "), "\\s+", " ");
         }
 
+        /// <summary>Opens what the last page's link with this text leads to (null: its frame "themain").</summary>
+        public static string Follow(SiteClient s, string text)
+        {
+            Match m = text == null ? Regex.Match(s.Html, "<iframe name=\"themain\" src=\"([^\"]+)\"")
+                : Regex.Match(s.Html, "<a [^>]*href=\"([^\"]+)\"[^>]*>" + Regex.Escape(text) + "</a>");
+            if (!m.Success) throw new Exception("no link " + (text ?? "to the frame") + " on " + s.Url);
+            return s.Get(System.Net.WebUtility.HtmlDecode(m.Groups[1].Value));
+        }
+
         /// <summary>The HTML body of the mail the SMTP sink received for the address.</summary>
         public static string MailTo(string address)
         {

@@ -9,14 +9,16 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 13: surveys (helpdesk/survery_my, Survery/Pages, helpdesk/Voteresult, Survery/admin/step2).
+    /// Issue 13: surveys (helpdesk/surverys_ and Survery, Survery/Pages, helpdesk/Voteresult, Survery/admin/step2).
     /// </summary>
     public class SurveyTests
     {
-        /// <summary>The seeded open survey, as the survey list links it.</summary>
+        /// <summary>The seeded open survey, as the survey list links it (in the frame of surverys_, the menu's 调查).</summary>
         static string SurveyId(SiteClient s)
         {
-            s.Get("/helpdesk/survery_my.aspx");
+            s.Get("/helpdesk/Default.aspx");
+            Site.Follow(s, "调查");
+            Site.Follow(s, null);
             Match m = Regex.Match(s.Html, "Pages\\.aspx\\?activeid=(\\d+)\"[^>]*>IT 服务满意度调查<");
             Assert.True(m.Success, "the open survey is listed");
             return m.Groups[1].Value;

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Text.RegularExpressions;
 using WebHost;
 using Xunit;
@@ -139,6 +140,40 @@ namespace CnWeb.Tests
             Assert.EndsWith("/helpdesk/deny.aspx", s.Url.AbsolutePath);
             Assert.Contains("拒绝访问", Site.Text(s));
             Assert.DoesNotContain("Secret of " + owner, s.Html);
+        }
+
+        /// <summary>Opens the picker that the new-ticket page's 选择 link names, moves the entry shown as `entry` from its list across and
+        /// gives back what the page's SetOpValue puts into each field that the link names.</summary>
+        static Dictionary<string, string> Pick(SiteClient s, string picker, string entry)
+        {
+            s.Get("/helpdesk/ticket_new.aspx");
+            Match link = Regex.Match(s.Html, "<a href=\"" + picker + "\" onclick=\"return pop\\(this.href, \\[(.*?)\\]\\)\">选择</a>");
+            Assert.True(link.Success, picker + " linked");
+            string[] fields = Regex.Matches(link.Groups[1].Value, "ContentPlaceHolder1_(\\w+)'").Cast<Match>().Select(m => m.Groups[1].Value).ToArray();
+            s.Get(picker);
+            s.Submit(new Dictionary<string, string> { { "BhMover1$left", Regex.Match(s.Html, "<option value=\"(\\d+)\"[^>]*>\\s*" + Regex.Escape(entry) + "\\s*<").Groups[1].Value } }, "BhMover1$add");
+            s.Submit(null, "Close");
+            string[] parts = Regex.Match(s.Html, "window\\.opener\\.SetOpValue\\('([^']*)'\\)").Groups[1].Value.Split('$');
+            return fields.Zip(parts, (f, v) => new { f, v }).ToDictionary(x => x.f, x => x.v);
+        }
+
+        [Fact]
+        public void The_new_tickets_pickers_fill_its_contact_and_pc_fields()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/helpdesk/pc_login_scan_hardware.aspx");   // a seeded scan imported into the PC list
+            admin.Get("/helpdesk/" + Regex.Match(admin.Html, "formaction=\"([^\"]+)\"").Groups[1].Value + "?ids="
+                + Regex.Match(admin.Html, "name=\"ids\" value=\"(\\d+)\" /></td><td>FIN-PC-002<").Groups[1].Value);
+
+            Dictionary<string, string> contact = Pick(admin, "popuseranddept.aspx", "admin (IT)");
+            Assert.Equal("admin", contact["txt_contactname"]);
+            Assert.Equal("IT", contact["txt_contactdept"]);
+            Assert.Equal("admin@localhost", contact["txt_contactemail"]);
+
+            Dictionary<string, string> pc = Pick(admin, "PopPc.aspx", "(FIN-PC-002)");
+            Assert.Equal("FIN-PC-002", pc["pcname"]);
+            Assert.Equal("Windows 11 Pro", pc["os"]);
+            Assert.Equal("Lenovo", pc["txt_mainboardmanufacturer"]);
         }
     }
 }

@@ -5,6 +5,10 @@
     <meta charset="utf-8" />
     <title>用户资料</title>
     <link rel="stylesheet" href="../../css/site.css" />
+    <script type="text/javascript">
+        // ../Book/Popup.aspx hands back the chosen user as name$display name$mail
+        function SetValue(v) { if (v == '') return; var a = v.split('$'); document.getElementById('username').value = a[0]; document.getElementById('txt_displayname').value = a[1]; document.getElementById('email').value = a[2]; }
+    </script>
 </head>
 <body>
     <form id="form1" runat="server">
@@ -12,6 +16,7 @@
         <h3>用户资料</h3>
         <table class="form">
             <tr><td>用户名</td><td><asp:TextBox ID="username" runat="server" />
+                <% if (!username.ReadOnly) { %><a href="../Book/Popup.aspx" onclick="window.open(this.href, 'pop', 'width=760,height=520'); return false;">选择</a><% } %>
                 <asp:RequiredFieldValidator ID="RequiredFieldValidator2" runat="server" ControlToValidate="username" ErrorMessage="请输入用户名" Display="Dynamic" /></td></tr>
             <tr><td>密码</td><td><asp:TextBox ID="password" runat="server" TextMode="Password" /> (不改密码请留空)</td></tr>
             <tr><td>确认密码</td><td><asp:TextBox ID="confirmpassword" runat="server" TextMode="Password" />

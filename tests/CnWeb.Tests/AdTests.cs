@@ -33,10 +33,11 @@ namespace CnWeb.Tests
             Assert.Contains("jdoe John Doe", Site.Text(s));   // OU Users/IT
             Assert.Contains("msmith Mary Smith", Site.Text(s));   // OU Users/Sales
 
-            s.Get("/admin/Ad_O2U.aspx");
+            s.Get("/admin/_default.aspx");
+            Site.Follow(s, "域计算机");   // Ad_O2U: computers counted by OU
             Assert.Contains("Computers(3)", Site.Text(s));
 
-            s.Get("/admin/Ad_OU_PC.aspx?root=Computers");
+            Site.Follow(s, "Computers(3)");   // Ad_OU_PC.aspx?root=Computers
             string pcs = Site.Text(s);
             Assert.Contains("PC-001 Windows 10 Pro", pcs);
             Assert.Contains("SRV-01 Windows Server 2019", pcs);

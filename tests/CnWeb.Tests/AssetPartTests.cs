@@ -41,8 +41,10 @@ namespace CnWeb.Tests
 
             admin.Get("/helpdesk/Asset_New_PjList.aspx?id=" + pcid);
             Assert.Contains(tag, admin.Html);
-            Match unbind = Regex.Match(admin.Html, "href=\"(Asset_New_PjList\\.aspx\\?t=unbind[^\"]*)\"");
+            // its script calls the unbind link, then shows the parts page again
+            Match unbind = Regex.Match(admin.Html, "href=\"(Asset_New_PjList\\.aspx\\?t=unbind[^\"]*)\" onclick=\"return unbind\\(this.href\\)\"");
             Assert.True(unbind.Success);
+            Assert.Contains("location.href = \"Asset_New_PjList.aspx?id=" + pcid + "\"", admin.Html);
             admin.Get("/helpdesk/" + WebUtility.HtmlDecode(unbind.Groups[1].Value));
             Assert.Equal(200, admin.Status);
 

@@ -35,6 +35,17 @@ namespace CnWeb.Tests
             }
         }
 
+        /// <summary>What a page's save button does: its script posts the form to the form's page (a handler that answers no page), then opens that page again.</summary>
+        static void SaveByScript(SiteClient s, Dictionary<string, string> values)
+        {
+            Assert.Contains("onclick=\"return save(this.form)\"", s.Html);
+            Assert.Contains("xhr.send(new URLSearchParams(new FormData(form)));", s.Html);
+            Assert.Contains("location.href = form.action;", s.Html);
+            string page = WebUtility.HtmlDecode(Regex.Match(s.Html, "<form[^>]* action=\"([^\"]+)\"").Groups[1].Value);
+            s.Submit(values, null);
+            s.Get(page);
+        }
+
         static string GetText(SiteClient s, string path)
         {
             using (CookieWebClient wc = new CookieWebClient(s.Cookies))
@@ -72,8 +83,7 @@ namespace CnWeb.Tests
 
             // its purchase record keeps each saved entry
             admin.Get("/helpdesk/Asset_New_Purchase.aspx?id=" + id);
-            admin.Submit(new Dictionary<string, string> { { "supplyname", "Dell" }, { "amount", "5000" } }, null);
-            admin.Get("/helpdesk/Asset_New_Purchase.aspx?id=" + id);
+            SaveByScript(admin, new Dictionary<string, string> { { "supplyname", "Dell" }, { "amount", "5000" } });
             Assert.Contains("供应商 Dell", admin.Field("purchaselogs"));
 
             admin.Get("/helpdesk/Asset_Intro.aspx");
@@ -88,8 +98,7 @@ namespace CnWeb.Tests
             string id = SaveAsset(admin, name, code);
 
             admin.Get("/helpdesk/Asset_New_Pd.aspx?id=" + id);
-            admin.Submit(new Dictionary<string, string> { { "lastpddate", "2026-11-30" }, { "lastpdusername", "admin" }, { "lastpdresult", "不相符" }, { "lastpdnote", "wrong room" } }, null);
-            admin.Get("/helpdesk/Asset_New_Pd.aspx?id=" + id);
+            SaveByScript(admin, new Dictionary<string, string> { { "lastpddate", "2026-11-30" }, { "lastpdusername", "admin" }, { "lastpdresult", "不相符" }, { "lastpdnote", "wrong room" } });
             Assert.Equal("wrong room", admin.Field("lastpdnote"));
             Assert.Contains("<option selected=\"selected\" value=\"不相符\">", admin.Html);
 
@@ -104,7 +113,8 @@ namespace CnWeb.Tests
 
             admin.Get("/m/pcpd.aspx?code=" + code);
             Assert.Contains(name, admin.Html);
-            admin.Submit(new Dictionary<string, string> { { "lastpddate", "2026-12-01" }, { "lastpdusername", "phone" }, { "lastpdresult", "相符" }, { "lastpdnote", "found it" } }, null);
+            SaveByScript(admin, new Dictionary<string, string> { { "lastpddate", "2026-12-01" }, { "lastpdusername", "phone" }, { "lastpdresult", "相符" }, { "lastpdnote", "found it" } });
+            Assert.Contains(name, admin.Html);
             string[] after = Post(admin, "/helpdesk/ajax_asset/pd_action.aspx", "t=total&sid=" + sid).Split('$');
             Assert.Equal(int.Parse(before[0]) + 1, int.Parse(after[0]));
             Assert.Equal(int.Parse(before[1]) + 1, int.Parse(after[1]));
@@ -151,7 +161,13 @@ namespace CnWeb.Tests
             admin.Get("/helpdesk/" + Regex.Match(admin.Html, "href=\"(Pop_Asset2\\.aspx)\"").Groups[1].Value);
             Assert.Contains("\"Pop_Asset2.aspx?t=getdata&limit=20&page=\"", admin.Html);
             Assert.Contains("opener.document.getElementById(\"pcassettag\").value = rows[i].code", admin.Html);
-            Assert.Contains("\"id\":" + pcid + ",\"name\":\"" + pcName + "\",\"code\":\"" + pcCode + "\"", GetText(admin, "/helpdesk/Pop_Asset2.aspx?t=getdata&limit=20&page=1&key=" + pcCode + "&usestatus="));
+            // each answer is the JSON alone, which the picker's JSON.parse takes
+            for (int i = 0; i < 50; i++)
+            {
+                string data = GetText(admin, "/helpdesk/Pop_Asset2.aspx?t=getdata&limit=20&page=1&key=" + pcCode + "&usestatus=");
+                Assert.Contains("\"id\":" + pcid + ",\"name\":\"" + pcName + "\",\"code\":\"" + pcCode + "\"", data);
+                Assert.EndsWith("]}", data);
+            }
 
             string pj = Post(admin, "/helpdesk/PC/asset_pj_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString(
                 "{\"assetname\":\"SSD " + tag + "\",\"assettag\":\"" + tag + "\",\"usestatus\":\"在用\",\"pcid\":\"" + pcid + "\",\"pcassettag\":\"" + pcCode + "\"}"));

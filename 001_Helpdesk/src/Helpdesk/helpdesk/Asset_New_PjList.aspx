@@ -9,7 +9,7 @@
         <LayoutTemplate><table class="list"><tr><th>名称</th><th>编号</th><th>序列号</th><th>状态</th><th></th></tr><tr id="itemPlaceholder" runat="server" /></table></LayoutTemplate>
         <ItemTemplate><tr><td><a href="Asset_PJ_New.aspx?id=<%# Eval("id") %>"><%# HttpUtility.HtmlEncode(Eval("assetname").ToString()) %></a></td><td><%# HttpUtility.HtmlEncode(Eval("assettag").ToString()) %></td>
             <td><%# HttpUtility.HtmlEncode(Eval("serial").ToString()) %></td><td><%# Eval("usestatus") %></td>
-            <td><a href="Asset_New_PjList.aspx?t=unbind&amp;id=<%# Eval("id") %>&amp;pcid=<%# Eval("pcid") %>">解除绑定</a></td></tr></ItemTemplate>
+            <td><a href="Asset_New_PjList.aspx?t=unbind&amp;id=<%# Eval("id") %>&amp;pcid=<%# Eval("pcid") %>" onclick="return unbind(this.href)">解除绑定</a></td></tr></ItemTemplate>
         <EmptyDataTemplate><p>没有配件</p></EmptyDataTemplate>
     </asp:ListView>
     <asp:SqlDataSource ID="sds" runat="server" ConnectionString="<%$ ConnectionStrings:helpdesk_enterpriseConnectionString %>" ProviderName="System.Data.SqlClient"
@@ -17,6 +17,16 @@
         <SelectParameters><asp:QueryStringParameter Name="id" QueryStringField="id" Type="Int32" DefaultValue="0" /></SelectParameters>
     </asp:SqlDataSource>
     <p><a href="Pop_SelectPj.aspx?pcid=<%= HttpUtility.UrlEncode(Request.QueryString["id"]) %>">绑定配件</a> | <a href="Asset_PJ_New.aspx?pcid=<%= HttpUtility.UrlEncode(Request.QueryString["id"]) %>">新配件</a></p>
+    <script>
+        // t=unbind frees the part and ends without a page (an answer for a script); then the parts list again
+        function unbind(url) {
+            var xhr = new XMLHttpRequest();
+            xhr.open("GET", url);
+            xhr.onload = function () { location.href = "Asset_New_PjList.aspx?id=<%= id %>"; };
+            xhr.send();
+            return false;
+        }
+    </script>
     </form>
 </body>
 </html>

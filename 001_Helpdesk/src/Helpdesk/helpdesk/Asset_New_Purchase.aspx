@@ -16,9 +16,19 @@
             <tr><td>联系电话</td><td><asp:TextBox ID="contacttel" runat="server" /></td></tr>
             <tr><td>备注</td><td><asp:TextBox ID="note" runat="server" /></td></tr>
             <tr><td>记录</td><td><asp:TextBox ID="purchaselogs" runat="server" TextMode="MultiLine" Rows="6" Columns="60" ReadOnly="true" /></td></tr>
-            <tr><td></td><td><input type="submit" value="保存" /></td></tr>
+            <tr><td></td><td><input type="submit" value="保存" onclick="return save(this.form)" /></td></tr>
         </table>
     </asp:Panel>
+    <script>
+        // t=addpurchase stores the record and ends without a page (an answer for a script); then the page again with its purchase log
+        function save(form) {
+            var xhr = new XMLHttpRequest();
+            xhr.open("POST", form.action);
+            xhr.onload = function () { location.href = form.action; };
+            xhr.send(new URLSearchParams(new FormData(form)));
+            return false;
+        }
+    </script>
     </form>
 </body>
 </html>

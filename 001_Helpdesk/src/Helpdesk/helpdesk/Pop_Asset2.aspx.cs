@@ -24,6 +24,7 @@ namespace helpdesk.helpdesk
                     catch
                     {
                         Bind();
+                        Response.End();
 
                     }
 

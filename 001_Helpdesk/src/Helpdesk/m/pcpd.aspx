@@ -18,7 +18,17 @@
     <p>结果 <select name="lastpdresult"><option value="相符">相符</option><option value="不相符">不相符</option></select></p>
     <p>备注 <asp:TextBox ID="lastpdnote" runat="server" /></p>
     <p><label><input type="checkbox" name="isnotice" value="1" /> 通知支持人员</label></p>
-    <p><input type="submit" value="提交盘点" /></p>
+    <p><input type="submit" value="提交盘点" onclick="return save(this.form)" /></p>
+    <script>
+        // t=pd stores the check and ends without a page (an answer for a script); then its result, and the page again
+        function save(form) {
+            var xhr = new XMLHttpRequest();
+            xhr.open("POST", form.action);
+            xhr.onload = function () { alert(xhr.status == 200 ? "已提交盘点，结果为" + form.lastpdresult.value : "盘点未保存"); location.href = form.action; };
+            xhr.send(new URLSearchParams(new FormData(form)));
+            return false;
+        }
+    </script>
     </form>
 </body>
 </html>

@@ -62,9 +62,10 @@ namespace CnWeb.Tests
             string menuItem = "menuItem id=dept\\d+>" + dept + "<";   // the page's department menu, from users_dept
             Assert.DoesNotMatch(menuItem, s.Html);
 
-            SiteClient exe = Site.Open();
-            exe.Get("/admin/UserTb_Ad.aspx?from=exe");
-            Assert.Contains("操作成功", exe.Html);
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/admin/_default.aspx");
+            Site.Follow(admin, "域同步");   // UserTb_Ad.aspx?from=exe
+            Assert.Contains("操作成功", admin.Html);
 
             s.Get("/helpdesk/ticket_new.aspx");
             Assert.Matches(menuItem, s.Html);

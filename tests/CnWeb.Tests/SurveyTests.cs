@@ -9,7 +9,8 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 13: surveys (helpdesk/surverys_ and Survery, Survery/Pages, helpdesk/Voteresult, Survery/admin/step2).
+    /// Issue 13: surveys (helpdesk/surverys_ and Survery, Survery/Pages, helpdesk/Voteresult, Survery/admin/step2);
+    /// issue 28: surverys_'s 新建问卷调查 (survery_help) and 调查审批与管理 (survery_mgr).
     /// </summary>
     public class SurveyTests
     {
@@ -91,6 +92,30 @@ namespace CnWeb.Tests
                 admin.PostBack(row.Groups[1].Value, row.Groups[2].Value, null);
                 Assert.DoesNotContain(q, admin.Html);
             }
+        }
+
+        [Fact]
+        public void A_new_survey_goes_on_to_its_questions_and_is_open_to_users_once_approved()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string title = "Canteen survey " + Guid.NewGuid().ToString("N").Substring(0, 6);
+            admin.Get("/helpdesk/Default.aspx");
+            Site.Follow(admin, "调查");
+            Site.Follow(admin, "新建问卷调查");
+            admin.Submit(new Dictionary<string, string> { { "title", title } }, "btn_save");
+            string step2 = admin.Url.PathAndQuery;
+            Assert.StartsWith("/Survery/admin/step2.aspx?activeid=", step2);
+            Assert.Contains("设定问卷题目", admin.Html);
+            Assert.DoesNotContain(title, admin.Get("/helpdesk/survery_my.aspx"));
+
+            admin.Get("/helpdesk/Default.aspx");
+            Site.Follow(admin, "调查");
+            Site.Follow(admin, "调查审批与管理");
+            Assert.Contains("href=\".." + step2 + "\"", admin.Html);
+            Match approve = Regex.Match(admin.Html, Regex.Escape(title) + "</a>(?:(?!</tr>).)*__doPostBack\\(&#39;([^&]+)&#39;", RegexOptions.Singleline);
+            Assert.True(approve.Success, "the new survey waits for approval");
+            admin.PostBack(approve.Groups[1].Value, "", null);
+            Assert.Contains(title, admin.Get("/helpdesk/survery_my.aspx"));
         }
     }
 }

@@ -698,7 +698,7 @@ CREATE TABLE survery_defineactive (
     intro           text,
     begintime       timestamp,
     endtime         timestamp,
-    ispublic        integer DEFAULT 1,
+    ispublic        integer DEFAULT 0,      -- 1 once 调查审批与管理 (survery_mgr) approves it
     allowmultivote  integer DEFAULT 0,
     createdate      timestamp DEFAULT now()
 );

@@ -6,7 +6,7 @@ using System.Web.UI.WebControls;
 namespace helpdesk.admin
 {
     /// <summary>
-    /// 钉钉部门 (root, 全路径) 及其下级部门的用户 (users_users.oudept), 同 DingTalk_Dept 树的计数
+    /// 钉钉或企业微信部门 (root, 全路径) 及其下级部门的用户 (users_users.oudept), 同 DingTalk_Dept / Wx_Dept 树的计数; Qywx_Dept_Users.aspx 也用此类
     /// </summary>
     public partial class Dingtalk_Dept_Users : Page
     {

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" AutoEventWireup="true" Inherits="helpdesk.admin.Qywx_Dept_Users" %>
+<%@ Page Language="C#" AutoEventWireup="true" Inherits="helpdesk.admin.Dingtalk_Dept_Users" %>
 <!DOCTYPE html>
 <html>
 <head runat="server">

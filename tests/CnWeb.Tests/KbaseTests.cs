@@ -104,5 +104,37 @@ namespace CnWeb.Tests
             s.Get("/helpdesk/Kbase_list.aspx");
             Assert.DoesNotContain("viewkbase.aspx?id=" + id + "\"", s.Html);
         }
+    
+
+        /// <summary>Opens a category from the tree of 维护 → 知识分类 and saves its name and roles (Kbase_category).</summary>
+        static void EditCategory(SiteClient s, string node, string name, string roles)
+        {
+            Kbase(s);
+            Site.Follow(s, "知识分类");
+            Site.Follow(s, node);
+            s.Submit(new Dictionary<string, string> { { "catname", name }, { "note", roles } }, "btn_save");
+        }
+
+        [Fact]
+        public void A_power_user_edits_a_category_from_the_tree_and_a_plain_users_list_follows_its_roles()
+        {
+            SiteClient admin = Site.LogIn("admin", "admin");
+            string open = ArticleId(admin, "VPN 连接指南");
+            string user;
+            SiteClient s = Site.Register("kbc", out user);
+
+            EditCategory(admin, "使用指南 【all roles;】", "", "supporter;");
+            Assert.Contains("请输入名称", Site.Alerts(admin));
+            EditCategory(admin, "使用指南 【all roles;】", "内部指南", "supporter;");
+            Assert.Contains("操作成功", Site.Alerts(admin));
+            admin.Get("/helpdesk/kbase_catlist.aspx");
+            Assert.Contains("内部指南 【supporter;】", admin.Html);
+            s.Get("/helpdesk/Kbase_list.aspx");
+            Assert.DoesNotContain("viewkbase.aspx?id=" + open + "\"", s.Html);
+
+            EditCategory(admin, "内部指南 【supporter;】", "使用指南", "all roles;");
+            s.Get("/helpdesk/Kbase_list.aspx");
+            Assert.Contains("viewkbase.aspx?id=" + open + "\"", s.Html);
+        }
     }
 }

@@ -7,11 +7,13 @@ using System.IO;
 using System.Text;
 using DNHelper;
 using System.Data.SqlClient;
+using System.Xml;
 
 namespace helpdesk.fm.ajax
 {
     public class save : System.Web.UI.Page
     {
+        private static readonly string[] blockedExts = { "aspx", "asp", "ashx", "asmx", "axd", "asa", "asax", "ascx", "cdx", "cer", "config", "cshtml", "vbhtml", "master", "svc", "soap", "rem", "shtml", "shtm", "stm", "xamlx", "htr", "idc", "php", "jsp", "cs", "vb", "resx", "licx", "browser" };
         protected void Page_Load(object sender, EventArgs e)
         {
             String imgdata = Request["base64"] ?? "";
@@ -50,7 +52,12 @@ namespace helpdesk.fm.ajax
                 }
 
                 string localfilename = file.FileName;//  获取文件名有路径   
-                fext = Path.GetExtension(localfilename);
+                string cleanExt = new string(Path.GetExtension(localfilename).Where(char.IsLetterOrDigit).ToArray());
+                if (blockedExts.Contains(cleanExt.ToLowerInvariant()))
+                {
+                    return;
+                }
+                fext = cleanExt.Length > 0 ? "." + cleanExt : "";
 
                 string filename = Guid.NewGuid().ToString().Substring(0, 6) + fext; // Give the file a new filename.
 
@@ -118,9 +125,11 @@ namespace helpdesk.fm.ajax
             {
                 Directory.CreateDirectory(filepath);
             }
-            String _imgdata = imgdata;
-
-
+            String _imgdata = SanitizeSvg(imgdata);
+            if (_imgdata == null)
+            {
+                return "";
+            }
 
             string filename = Guid.NewGuid().ToString().Substring(0, 6) + ".svg";
 
@@ -130,6 +139,48 @@ namespace helpdesk.fm.ajax
 
 
             return fileUrl;
+        }
+
+        private static string SanitizeSvg(string svg)
+        {
+            XmlDocument doc = new XmlDocument();
+            doc.XmlResolver = null;
+            XmlReaderSettings settings = new XmlReaderSettings();
+            settings.DtdProcessing = DtdProcessing.Ignore;
+            settings.XmlResolver = null;
+            try
+            {
+                using (XmlReader reader = XmlReader.Create(new StringReader(svg), settings))
+                {
+                    doc.Load(reader);
+                }
+            }
+            catch (XmlException)
+            {
+                return null;
+            }
+            foreach (XmlNode pi in doc.SelectNodes("//processing-instruction()").Cast<XmlNode>().ToList())
+            {
+                pi.ParentNode.RemoveChild(pi);
+            }
+            string[] badTags = { "script", "foreignobject", "iframe", "embed", "object", "handler", "listener" };
+            foreach (XmlElement el in doc.SelectNodes("//*").Cast<XmlElement>().ToList())
+            {
+                if (badTags.Contains(el.LocalName.ToLowerInvariant()))
+                {
+                    if (el.ParentNode != null) el.ParentNode.RemoveChild(el);
+                    continue;
+                }
+                foreach (XmlAttribute at in el.Attributes.Cast<XmlAttribute>().ToList())
+                {
+                    string av = new string(at.Value.Where(c => !char.IsWhiteSpace(c) && !char.IsControl(c)).ToArray()).ToLowerInvariant();
+                    if (at.LocalName.ToLowerInvariant().StartsWith("on") || av.Contains("script:") || av.Contains("data:text") || av.Contains("data:application") || av.Contains("data:image/svg"))
+                    {
+                        el.Attributes.Remove(at);
+                    }
+                }
+            }
+            return doc.OuterXml;
         }
     }
 }

@@ -38,7 +38,7 @@ namespace CnWeb.Tests
         }
 
         [Fact]
-        public void A_supporter_handles_a_ticket_on_the_phone_and_a_plain_user_may_not_open_the_supporters_list()
+        public void A_supporter_handles_a_ticket_on_the_phone_and_a_plain_user_may_not_open_the_supporters_list_nor_close_it()
         {
             string user;
             SiteClient owner = Site.Register("mph", out user);
@@ -57,6 +57,9 @@ namespace CnWeb.Tests
             admin.Submit(new Dictionary<string, string> { { "txt_reply", "cleaned the disk" } }, "btn_reply");
             admin.Get("/m/ChangeProp.aspx?id=" + id);
             admin.Submit(new Dictionary<string, string> { { "txt_hour", "2" }, { "ddl_method", "现场" }, { "ddl_status", "pending" } }, "btn_reply");
+
+            owner.Get("/m/SolveAndClose.aspx?id=" + id);
+            Assert.EndsWith("/deny.aspx", owner.Url.AbsolutePath);
 
             admin.Get("/m/Ticket_View.aspx?id=" + id);
             string text = Site.Text(admin);

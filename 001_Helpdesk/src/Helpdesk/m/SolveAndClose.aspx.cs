@@ -12,6 +12,11 @@ namespace helpdesk.m
     {
         protected void Page_Load(object sender, EventArgs e)
         {
+            if (!UserHelper.IsInAnyRoles(HelpdeskConst.Supporter))
+            {
+                Response.Redirect("../deny.aspx");
+                return;
+            }
             string id = Request.QueryString["id"];
             string sql = "  update helpdesk_lists set  handleid=@replyuserid, handleby=@replyuser,   ";
                    sql += "  isclose=1 , closedate=getdate(), closeby=@replyuser, ";

@@ -17,7 +17,7 @@ namespace CnWeb.Tests
     public class UploadTests
     {
         [Fact]
-        public void The_editor_upload_stores_the_file_under_uploads_of_the_month()
+        public void The_editor_upload_stores_the_file_under_uploads_of_the_month_and_refuses_a_server_page()
         {
             SiteClient s = Site.LogIn("admin", "admin");
             byte[] body = Encoding.UTF8.GetBytes("notes " + Guid.NewGuid());
@@ -25,6 +25,8 @@ namespace CnWeb.Tests
 
             Assert.Matches("^/uploads/" + DateTime.Now.ToString("yyyy-MM") + "/[0-9a-f-]{36}\\.txt$", url);
             Assert.Equal(body, HttpExtras.Download(s, url));
+
+            Assert.Equal("", HttpExtras.PostMultipart(s, "/Kbase/admin/Ajax/save_file.aspx", new Dictionary<string, string>(), "myfile", "page.aspx", body).Trim());
         }
 
         [Fact]

@@ -27,6 +27,10 @@ namespace Kbase.admin.Ajax
             string filename = imgFile.FileName;
 
             string extension = System.IO.Path.GetExtension(filename);
+            if (!Helper.ReadConfigValue(Helper.ReadConfigXml("~/app_data/allow_ext.xml"), "allow_ext").ToString().Contains(extension.ToLower()))
+            {
+                return;
+            }
 
             string newfilename = System.Guid.NewGuid().ToString() + extension;
 

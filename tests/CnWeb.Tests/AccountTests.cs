@@ -12,7 +12,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 11: sign in, sign out, register, access denied, my profile, forgotten password, start page, menus by role.
+    /// Sign in, sign out, register, access denied, my profile, forgotten password, start page, menus by role.
     /// </summary>
     public class AccountTests
     {

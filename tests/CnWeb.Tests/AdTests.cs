@@ -7,7 +7,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 15: directory sync from the directory (slapd stand-in, app_data/ad.xml) into ad_ou, ad_users, ad_pcs and
+    /// Directory sync from the directory (slapd stand-in, app_data/ad.xml) into ad_ou, ad_users, ad_pcs and
     /// users_dept, the directory pages, and signing in with the directory password when isusead is on.
     /// </summary>
     public class AdTests

@@ -8,7 +8,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 15: administration (Book/Admin users, roles and user roles, admin/Setright, admin/categories2, the user picker
+    /// Administration (Book/Admin users, roles and user roles, admin/Setright, admin/categories2, the user picker
     /// Book/Book/Popup, Book/Register).
     /// </summary>
     public class AdminTests

@@ -12,7 +12,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 14: assets through the asset module's save handler, list and log; inventory checks; parts import and export; labels.
+    /// Assets through the asset module's save handler, list and log; inventory checks; parts import and export; labels.
     /// </summary>
     public class AssetTests
     {

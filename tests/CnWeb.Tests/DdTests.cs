@@ -7,8 +7,8 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 15: signing in through DingTalk (dd/GetCode_dd, the DingTalk autologin pages) and its department tree;
-    /// issue 12: the DingTalk notice of a ticket reply.
+    /// Signing in through DingTalk (dd/GetCode_dd, the DingTalk autologin pages) and its department tree;
+    /// the DingTalk notice of a ticket reply.
     /// </summary>
     public class DdTests
     {

@@ -8,7 +8,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 13: the JSON endpoints: period dates of a work report (Worklog/Worklog/ajax/weeklyreport_getdt), the
+    /// The JSON endpoints: period dates of a work report (Worklog/Worklog/ajax/weeklyreport_getdt), the
     /// document tree (oa/Doc2/treejson), the knowledge base category's roles (helpdesk/ajax/KbRigh.ashx) and the ticket
     /// figures of the profile charts (profile/profile/ajax_profile_reporting/data).
     /// </summary>

@@ -7,7 +7,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 13: the knowledge base (helpdesk/kbase_*, Kbase_list, viewkbase, searchresult, m/kb*, Helpdesk.BLL.KbaseHelper).
+    /// The knowledge base (helpdesk/kbase_*, Kbase_list, viewkbase, searchresult, m/kb*, Helpdesk.BLL.KbaseHelper).
     /// </summary>
     public class KbaseTests
     {

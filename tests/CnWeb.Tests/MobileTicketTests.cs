@@ -10,7 +10,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 12 (mobile pages): filing a ticket on the phone, a supporter handling it there, image uploads.
+    /// Mobile pages: filing a ticket on the phone, a supporter handling it there, image uploads.
     /// </summary>
     public class MobileTicketTests
     {

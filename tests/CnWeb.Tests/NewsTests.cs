@@ -6,7 +6,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 13: news on the start page (helpdesk/Default), its page (viewnews) and the portal list (news_list, an
+    /// News on the start page (helpdesk/Default), its page (viewnews) and the portal list (news_list, an
     /// asp:SqlDataSource over the SQL Server stand-in). News rows are entered in the database: the site has no news editor.
     /// </summary>
     public class NewsTests

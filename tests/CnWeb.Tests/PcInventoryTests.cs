@@ -7,7 +7,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 14, PC inventory: resources and repairs kept with their forms and lists.
+    /// PC inventory: resources and repairs kept with their forms and lists.
     /// </summary>
     public class PcInventoryTests
     {

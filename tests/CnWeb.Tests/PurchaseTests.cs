@@ -7,7 +7,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 14, purchase: a user files requests, an auditor approves one and rejects one, the user cancels one; the search shows each state.
+    /// Purchase: a user files requests, an auditor approves one and rejects one, the user cancels one; the search shows each state.
     /// </summary>
     public class PurchaseTests
     {

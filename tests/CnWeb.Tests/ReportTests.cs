@@ -8,7 +8,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 15: the report pages (helpdesk/Reporting_*, chart_time, Report_Export, Reportng_Data, the report data endpoints,
+    /// The report pages (helpdesk/Reporting_*, chart_time, Report_Export, Reportng_Data, the report data endpoints,
     /// m/reporting) over tickets filed and handled through the site.
     /// </summary>
     public class ReportTests

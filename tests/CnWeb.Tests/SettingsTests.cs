@@ -11,7 +11,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 15: the settings pages (Book/Admin/AdConfig, Book/Admin/DingTalk_Setting_1, Appform/Admin/Config_Email_EWS). They
+    /// The settings pages (Book/Admin/AdConfig, Book/Admin/DingTalk_Setting_1, Appform/Admin/Config_Email_EWS). They
     /// write web.config and app_data/*.xml, so they run on a second instance of the site on 127.0.0.1:8087 whose web.config and
     /// app_data are copies (the other files links), serving the same database.
     /// </summary>

@@ -8,7 +8,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 28: the supporters' menu spans 工作台 and 资产管理 lead to the screens they name, and on to the screens behind them.
+    /// The supporters' menu spans 工作台 and 资产管理 lead to the screens they name, and on to the screens behind them.
     /// </summary>
     public class StaffMenuTests
     {

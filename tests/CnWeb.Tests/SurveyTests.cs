@@ -9,8 +9,8 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 13: surveys (helpdesk/surverys_ and Survery, Survery/Pages, helpdesk/Voteresult, Survery/admin/step2);
-    /// issue 28: surverys_'s 新建问卷调查 (survery_help) and 调查审批与管理 (survery_mgr).
+    /// Surveys (helpdesk/surverys_ and Survery, Survery/Pages, helpdesk/Voteresult, Survery/admin/step2);
+    /// surverys_'s 新建问卷调查 (survery_help) and 调查审批与管理 (survery_mgr).
     /// </summary>
     public class SurveyTests
     {

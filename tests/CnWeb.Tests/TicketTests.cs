@@ -8,7 +8,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 12 (desktop pages): a user files a ticket and follows it; a supporter handles it.
+    /// Desktop pages: a user files a ticket and follows it; a supporter handles it.
     /// </summary>
     public class TicketTests
     {

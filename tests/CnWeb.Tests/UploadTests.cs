@@ -11,7 +11,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 13: files uploaded for the knowledge base editor (Kbase/admin/Ajax/save_file) and through the simple
+    /// Files uploaded for the knowledge base editor (Kbase/admin/Ajax/save_file) and through the simple
     /// upload dialog (BRARITOR/HelpDesk/SimlpeUploadFile, extensions checked against app_data/allow_ext.xml).
     /// </summary>
     public class UploadTests

@@ -12,7 +12,7 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 13: weekly reports (Worklog/Export to xlsx with NPOI, Worklog/Worklog/ajax_delete). The site has no page
+    /// Weekly reports (Worklog/Export to xlsx with NPOI, Worklog/Worklog/ajax_delete). The site has no page
     /// that writes reports, so the tests enter them in the database.
     /// </summary>
     public class WorklogTests

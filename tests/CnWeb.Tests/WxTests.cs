@@ -14,8 +14,8 @@ using Xunit;
 namespace CnWeb.Tests
 {
     /// <summary>
-    /// Issue 15: signing in through WeChat Work, its callback URL check and department tree;
-    /// issue 12: the WeChat Work notice of a ticket reply.
+    /// Signing in through WeChat Work, its callback URL check and department tree;
+    /// the WeChat Work notice of a ticket reply.
     /// </summary>
     public class WxTests
     {

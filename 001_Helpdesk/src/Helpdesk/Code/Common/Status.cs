@@ -126,8 +126,8 @@ namespace Helpdesk.BLL
         {
             lc.Items.Clear();
             lc.Items.Add(new ListItem("待审核", ((int)AuditStatus.Wait).ToString()));
-            lc.Items.Add(new ListItem("通过", "1"));
-            lc.Items.Add(new ListItem("拒绝", "-1"));
+            lc.Items.Add(new ListItem("通过", ((int)AuditStatus.Pass).ToString()));
+            lc.Items.Add(new ListItem("拒绝", ((int)AuditStatus.Deny).ToString()));
         }
     }
 

@@ -18,7 +18,7 @@ namespace Appform.Admin
         {
             if (!Page.IsPostBack)
             {
-                cb_issendmail.Checked = Helper.GetWebconfig("issendmail").ToString() == "1";
+                cb_issendmail.Checked = Helper.GetWebconfig("issendmail") == "1";
                 DataTable dtConfig = Helper.ReadConfigXml(xmlpath);
                 txt_smtpserver.Text = Helper.ReadConfigValue(dtConfig, "smtpserver").ToString();
                 txt_smtpport.Text = Helper.ReadConfigValue(dtConfig, "smtpport").ToString();

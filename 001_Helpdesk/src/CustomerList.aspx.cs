@@ -19,7 +19,7 @@ public partial class CustomerList : BasePage
             Response.Redirect("LoginPage.aspx");
         }
 
-        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, 35, 0, (byte)CRoles.access_type.READ))
+        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.SITEMAP_Customers, 0, GLOBAL.ACCESS_SELECT))
         {
             Response.Redirect("Default.aspx");
         }
@@ -36,9 +36,9 @@ public partial class CustomerList : BasePage
 
         if (!IsPostBack)
         {
-            ((Label)ListHeader1.FindControl("Title")).Text = GLOBAL.GetSiteMapLabel(35);
-            Button_Insert.Visible = CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, 35, 0, (byte)CRoles.access_type.INSERT);
-            Button_Delete.Visible = CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, 35, 0, GLOBAL.ACCESS_DELETE);
+            ((Label)ListHeader1.FindControl("Title")).Text = GLOBAL.GetSiteMapLabel(GLOBAL.SITEMAP_Customers);
+            Button_Insert.Visible = CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.SITEMAP_Customers, 0, GLOBAL.ACCESS_INSERT);
+            Button_Delete.Visible = CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.SITEMAP_Customers, 0, GLOBAL.ACCESS_DELETE);
             Button_Delete.Attributes.Add("onclick", "return confirmmsg();");
             GridView1.Columns[0].Visible = Button_Delete.Visible;
             GridView1.PageSize = CSettings.GetNumber("PageSize");

@@ -12,22 +12,20 @@ using System.Web.UI.WebControls;
 // ?CreateFromEmailID=), and the arguments of its procedures (functions of App_Data/schema.pgsql).
 public partial class JobPage
 {
-    private const int JOB_ENTITY = 4;   // TJob's entity type bit of the look-up lists
-
     protected bool ValidateViewTicket()
     {
         int nUserID = GLOBAL.SqlGetNumber("select JOB_USER_ID from TJob where JOB_ID = " + CurrentJobNumber.ToString());
         return CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.SITEMAP_Jobs, 0, GLOBAL.ACCESS_SELECT)
-            && GLOBAL.ValidateSelf(nUserID, GLOBAL.SITEMAP_Jobs, 0, JOB_ENTITY, CurrentJobNumber);
+            && GLOBAL.ValidateSelf(nUserID, GLOBAL.SITEMAP_Jobs, 0, GLOBAL.ET_Job, CurrentJobNumber);
     }
 
     protected void BuildLists()
     {
         ((Label)ListHeader1.FindControl("Title")).Text = GLOBAL.GetSiteMapLabel(GLOBAL.SITEMAP_Jobs);
-        FillList(TypeList, GLOBAL.GetTypeList(JOB_ENTITY), "ITEMTYPE_ID", "ITEMTYPE_NAME");
-        FillList(PriorityList, GLOBAL.GetPriorityList(JOB_ENTITY), "ITEMPRIORITY_ID", "ITEMPRIORITY_NAME");
-        FillList(CategoryList, GLOBAL.GetCategoryList(JOB_ENTITY), "ITEMCATEGORY_ID", "ITEMCATEGORY_NAME");
-        FillList(StatusList, GLOBAL.GetItemStatusList(JOB_ENTITY), "ITEMSTATUS_ID", "ITEMSTATUS_NAME");
+        FillList(TypeList, GLOBAL.GetTypeList(GLOBAL.ET_Job), "ITEMTYPE_ID", "ITEMTYPE_NAME");
+        FillList(PriorityList, GLOBAL.GetPriorityList(GLOBAL.ET_Job), "ITEMPRIORITY_ID", "ITEMPRIORITY_NAME");
+        FillList(CategoryList, GLOBAL.GetCategoryList(GLOBAL.ET_Job), "ITEMCATEGORY_ID", "ITEMCATEGORY_NAME");
+        FillList(StatusList, GLOBAL.GetItemStatusList(GLOBAL.ET_Job), "ITEMSTATUS_ID", "ITEMSTATUS_NAME");
         FillList(UserList, GLOBAL.GetUserList(false), "USER_ID", "USER_USERNAME");
         FillList(AdminList, GLOBAL.GetUserList(true), "USER_ID", "USER_USERNAME");
         FillList(TeamList, GLOBAL.GetTeams(), "TEAM_ID", "TEAM_NAME");

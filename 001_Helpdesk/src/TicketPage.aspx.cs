@@ -153,15 +153,15 @@ public partial class TicketPage : BasePage
         }
         else
         {
-            if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, ACTION.TICKETS, 0, 1))
+            if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, ACTION.TICKETS, 0, GLOBAL.ACCESS_SELECT))
                 Response.Redirect("Default.aspx");
 
             nID = GLOBAL.GetObjectInt(Request.QueryString["ID"]);
 
             Button_Save.Visible =
-                CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, ACTION.TICKETS, 0, (nID != 0 ? 8 : 2));
+                CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, ACTION.TICKETS, 0, (nID != 0 ? GLOBAL.ACCESS_UPDATE : GLOBAL.ACCESS_INSERT));
             Button_Delete.Visible = nID != 0 &&
-                CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, ACTION.TICKETS, 0, 4);
+                CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, ACTION.TICKETS, 0, GLOBAL.ACCESS_DELETE);
             Button_Delete.OnClientClick = "return confirm('" + Resources.Resource.Delete + "?');";
         }
 
@@ -171,7 +171,7 @@ public partial class TicketPage : BasePage
 
             Number.ReadOnly = (CSettings.GetNumber("AutoNumbering") == 2 ? false : true);
 
-            if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(HttpContext.Current.Session["RoleID"]), 0, GLOBAL.SITEMAP_ConfirmDefs, 0, 1)
+            if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(HttpContext.Current.Session["RoleID"]), 0, GLOBAL.SITEMAP_ConfirmDefs, 0, GLOBAL.ACCESS_SELECT)
                 || !GLOBAL.IsEnabledConfirmation(GLOBAL.ENTITY_TYPE.ENT_TICKET))
             {
                 TabPanelConfirm.Visible = false;
@@ -204,7 +204,7 @@ public partial class TicketPage : BasePage
             UserList.DataBind();
             UserList.Items.Insert(0, "");
             UserList.Items[0].Value = "0";
-            GLOBAL.SetCurrentDropDownListItem2(UserList, Session["UserID"], 128);
+            GLOBAL.SetCurrentDropDownListItem2(UserList, Session["UserID"], GLOBAL.ET_User);
 
             AdminList.DataValueField = "USER_ID";
             AdminList.DataTextField = "USER_USERNAME";
@@ -312,8 +312,8 @@ public partial class TicketPage : BasePage
                 GLOBAL.SetCurrentDropDownListItem(ChannelList, GLOBAL.GetObjectInt(objDataReader["TICKET_CHANNEL_ID"]));
                 GLOBAL.SetCurrentDropDownListItem(StatusList, GLOBAL.GetObjectInt(objDataReader["TICKET_STATUS_ID"]));
                 GLOBAL.SetCurrentDropDownListItem(TeamList, GLOBAL.GetObjectInt(objDataReader["TICKET_TEAM_ID"]));
-                GLOBAL.SetCurrentDropDownListItem2(UserList, nUserIDForRead, 128);
-                GLOBAL.SetCurrentDropDownListItem2(AdminList, GLOBAL.GetObjectInt(objDataReader["TICKET_ADMIN_ID"]), 128);
+                GLOBAL.SetCurrentDropDownListItem2(UserList, nUserIDForRead, GLOBAL.ET_User);
+                GLOBAL.SetCurrentDropDownListItem2(AdminList, GLOBAL.GetObjectInt(objDataReader["TICKET_ADMIN_ID"]), GLOBAL.ET_User);
 
                 int nCustomerID = GLOBAL.GetObjectInt(objDataReader["TICKET_CUSTOMER_ID"]);
                 ViewState["CustomerID"] = nCustomerID;
@@ -378,7 +378,7 @@ public partial class TicketPage : BasePage
                     CustomerName.Text = GLOBAL.SqlGetString("select CUSTOMER_NAME from TCustomer where CUSTOMER_ID = " + nCustomerID);
                 int nFromUserID = GLOBAL.SqlGetNumber("select USER_ID from TUser where USER_EMAIL = '" + Convert.ToString(objDataReader["EMAIL_FROMEMAIL"]).Replace("'", "''") + "'");
                 if (nFromUserID > 0)
-                    GLOBAL.SetCurrentDropDownListItem2(UserList, nFromUserID, 128);
+                    GLOBAL.SetCurrentDropDownListItem2(UserList, nFromUserID, GLOBAL.ET_User);
             }
             objDataReader.Close();
             ViewState["CreateFromEmailID"] = nEmailID;
@@ -638,7 +638,7 @@ public partial class TicketPage : BasePage
         objCommand.Parameters.Add("EMAIL_ADMIN_ID", OleDbType.Integer).Value = GLOBAL.GetObjectInt(Session["UserID"]);
         objCommand.Parameters.Add("EMAIL_TICKET_ID", OleDbType.Integer).Value = nID;
         objCommand.Parameters.Add("EMAIL_ORGUNIT_ID", OleDbType.Integer).Value = GLOBAL.GetCurrentOrgUnit();
-        objCommand.Parameters.Add("EMAIL_FLAGS", OleDbType.Integer).Value = 2;
+        objCommand.Parameters.Add("EMAIL_FLAGS", OleDbType.Integer).Value = APConsts.EMAILFLAGS.EMAILFLAGS_SEND;
         objCommand.ExecuteNonQuery();
         return true;
     }

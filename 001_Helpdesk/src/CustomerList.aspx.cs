@@ -24,10 +24,10 @@ public partial class CustomerList : BasePage
             Response.Redirect("Default.aspx");
         }
 
-        ListFilter.AddColumn(Resources.Resource.Name, "CUSTOMER_NAME", (int)FColType.ColType_Text);
-        ListFilter.AddColumn(Resources.Resource.Description, "CUSTOMER_DESCRIPTION", (int)FColType.ColType_Text);
-        ListFilter.AddColumn(Resources.Resource.Email, "CUSTOMER_EMAIL1", (int)FColType.ColType_Text);
-        ListFilter.AddColumn(Resources.Resource.OrgUnit, "CUSTOMER_ORGUNIT_ID", (int)FColType.ColType_OrgUnit);
+        ListFilter.AddColumn(Resources.Resource.Name, "CUSTOMER_NAME", FColType.ColType_Text);
+        ListFilter.AddColumn(Resources.Resource.Description, "CUSTOMER_DESCRIPTION", FColType.ColType_Text);
+        ListFilter.AddColumn(Resources.Resource.Email, "CUSTOMER_EMAIL1", FColType.ColType_Text);
+        ListFilter.AddColumn(Resources.Resource.OrgUnit, "CUSTOMER_ORGUNIT_ID", FColType.ColType_OrgUnit);
         ListFilter.CreateControls(Master, this, "FilterCustomer", 8);
         ListFilter.m_buttonFilter.Click += new EventHandler(ButtonFilter_Click);
 

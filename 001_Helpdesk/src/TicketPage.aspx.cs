@@ -349,7 +349,7 @@ public partial class TicketPage : BasePage
         catch (Exception objException)
         {
             Label1.Visible = true;
-            Label1.Text = Resources.Resource.Error + ": " + objException.Message.ToString();
+            Label1.Text = Resources.Resource.Error + ": " + objException.Message;
             GLOBAL.LogMsg(Label1.Text);
             Button_Save.Visible = false;
         }
@@ -386,7 +386,7 @@ public partial class TicketPage : BasePage
         catch (Exception objException)
         {
             Label1.Visible = true;
-            Label1.Text = Resources.Resource.Error + ": " + objException.Message.ToString();
+            Label1.Text = Resources.Resource.Error + ": " + objException.Message;
             GLOBAL.LogMsg(Label1.Text);
         }
         if (objConnection.State == ConnectionState.Open)
@@ -528,7 +528,7 @@ public partial class TicketPage : BasePage
         catch (Exception objException)
         {
             Label1.Visible = true;
-            Label1.Text = Resources.Resource.Error + ": " + objException.Message.ToString();
+            Label1.Text = Resources.Resource.Error + ": " + objException.Message;
             GLOBAL.LogMsg(Label1.Text);
         }
         finally

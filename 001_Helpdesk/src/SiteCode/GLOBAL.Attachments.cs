@@ -58,7 +58,7 @@ public partial class GLOBAL
                 Label1.Visible = true;
                 Label1.Text = Resource.Error + ": " + ex.Message;
             }
-            LogMsg(Resource.Error + ": " + ex.Message.ToString());
+            LogMsg(Resource.Error + ": " + ex.Message);
         }
 
         if (Conn.State == System.Data.ConnectionState.Open)

@@ -19,15 +19,15 @@ public partial class CustomerList : BasePage
             Response.Redirect("LoginPage.aspx");
         }
 
-        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, 35, 0, (byte)CRoles.access_type.READ))
+        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.SITEMAP_Customers, 0, GLOBAL.ACCESS_SELECT))
         {
             Response.Redirect("Default.aspx");
         }
 
-        ListFilter.AddColumn(Resources.Resource.Name, "CUSTOMER_NAME", (int)FColType.ColType_Text);
-        ListFilter.AddColumn(Resources.Resource.Description, "CUSTOMER_DESCRIPTION", (int)FColType.ColType_Text);
-        ListFilter.AddColumn(Resources.Resource.Email, "CUSTOMER_EMAIL1", (int)FColType.ColType_Text);
-        ListFilter.AddColumn(Resources.Resource.OrgUnit, "CUSTOMER_ORGUNIT_ID", (int)FColType.ColType_OrgUnit);
+        ListFilter.AddColumn(Resources.Resource.Name, "CUSTOMER_NAME", FColType.ColType_Text);
+        ListFilter.AddColumn(Resources.Resource.Description, "CUSTOMER_DESCRIPTION", FColType.ColType_Text);
+        ListFilter.AddColumn(Resources.Resource.Email, "CUSTOMER_EMAIL1", FColType.ColType_Text);
+        ListFilter.AddColumn(Resources.Resource.OrgUnit, "CUSTOMER_ORGUNIT_ID", FColType.ColType_OrgUnit);
         ListFilter.CreateControls(Master, this, "FilterCustomer", 8);
         ListFilter.m_buttonFilter.Click += new EventHandler(ButtonFilter_Click);
 
@@ -36,9 +36,9 @@ public partial class CustomerList : BasePage
 
         if (!IsPostBack)
         {
-            ((Label)ListHeader1.FindControl("Title")).Text = GLOBAL.GetSiteMapLabel(35);
-            Button_Insert.Visible = CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, 35, 0, (byte)CRoles.access_type.INSERT);
-            Button_Delete.Visible = CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, 35, 0, GLOBAL.ACCESS_DELETE);
+            ((Label)ListHeader1.FindControl("Title")).Text = GLOBAL.GetSiteMapLabel(GLOBAL.SITEMAP_Customers);
+            Button_Insert.Visible = CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.SITEMAP_Customers, 0, GLOBAL.ACCESS_INSERT);
+            Button_Delete.Visible = CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.SITEMAP_Customers, 0, GLOBAL.ACCESS_DELETE);
             Button_Delete.Attributes.Add("onclick", "return confirmmsg();");
             GridView1.Columns[0].Visible = Button_Delete.Visible;
             GridView1.PageSize = CSettings.GetNumber("PageSize");

@@ -1,4 +1,4 @@
-// Controls of FaqPage that its compiled page class (ASP/faqpage.aspx.cs.cs) builds.
+// Controls of FaqPage that its compiled page class (ASP/faqpage_aspx.cs) builds.
 public partial class FaqPage
 {
     protected global::ASP.listheader_ascx ListHeader1;

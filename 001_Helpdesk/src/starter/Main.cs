@@ -141,9 +141,9 @@ namespace starter
             string normalizedTargetEmbedded = Path.GetFullPath(targetEmbedded).TrimEnd(Path.DirectorySeparatorChar);
 
             // Prüfen, ob aktuelles Verzeichnis im Ziel liegt
-            bool isInTargetEmbedded = !(normalizedAppPath + Path.DirectorySeparatorChar).StartsWith(normalizedTargetEmbedded + Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase);
+            bool isOutsideTargetEmbedded = !(normalizedAppPath + Path.DirectorySeparatorChar).StartsWith(normalizedTargetEmbedded + Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase);
 
-            return isInTargetEmbedded;
+            return isOutsideTargetEmbedded;
         }
     }
 

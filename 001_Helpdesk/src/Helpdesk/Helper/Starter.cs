@@ -74,7 +74,6 @@ namespace helpdesk.Helper
             // Concatenating null with a string gives the string, so without onlyUpdate the
             // arguments are just JavaArgs, e.g. "--update -x" versus "-x".
             string javaArgs = (onlyUpdate ? "--update " : null) + JavaArgs;
-            var fileName = Path.GetFileName(srcFile);
             
             ProcessStartInfo psi = new ProcessStartInfo
             {

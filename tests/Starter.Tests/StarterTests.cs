@@ -9,7 +9,7 @@ namespace Starter.Tests
 {
     public class StarterTests
     {
-        // Job: --start launches the client with the leftover arguments and logs its exit code.
+        // --start launches the client with the leftover arguments and logs its exit code.
         [Fact]
         public void StartFlagLaunchesClientAndLogsExitCode()
         {
@@ -21,7 +21,7 @@ namespace Starter.Tests
             }
         }
 
-        // Job: with current versions the client starts and no updater is fetched, also while another installation's client runs.
+        // With current versions the client starts and no updater is fetched, also while another installation's client runs.
         [Fact]
         public void CurrentVersionsStartTheClient()
         {
@@ -37,7 +37,7 @@ namespace Starter.Tests
             }
         }
 
-        // Job: a newer remote version downloads the updater, checks its hash and starts it instead of the client.
+        // A newer remote version downloads the updater, checks its hash and starts it instead of the client.
         [Fact]
         public void NewerVersionDownloadsAndStartsUpdater()
         {
@@ -50,7 +50,7 @@ namespace Starter.Tests
             }
         }
 
-        // Job: a download whose hash does not match shows the error box and starts nothing.
+        // A download whose hash does not match shows the error box and starts nothing.
         [Fact]
         public void WrongHashShowsErrorAndStartsNothing()
         {
@@ -69,7 +69,7 @@ namespace Starter.Tests
             }
         }
 
-        // Job: a second starter while the first one runs shows the warning and starts nothing.
+        // A second starter while the first one runs shows the warning and starts nothing.
         [Fact]
         public void SecondStarterShowsWarning()
         {

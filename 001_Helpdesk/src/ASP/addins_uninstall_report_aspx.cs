@@ -488,7 +488,7 @@ namespace ASP {
             global::System.Web.UI.IDataItemContainer Container = ((global::System.Web.UI.IDataItemContainer)(@__ctrl.BindingContainer));
             // UNINSTALL_WHY is a bit set of reasons; this box shows bit 1. For a value of 5 (1 +
             // 4) reasons 1 and 3 are checked and reason 2 is not.
-            @__ctrl.Checked = global::System.Convert.ToBoolean(((global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY") != System.DBNull.Value) ? ((global::System.Convert.ToInt32(global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY")) & 1)) : (1)));
+            @__ctrl.Checked = global::System.Convert.ToBoolean(((global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY") != System.DBNull.Value) ? ((global::System.Convert.ToInt32(global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY")) & 1)) : (0)));
         }
         
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
@@ -528,7 +528,7 @@ namespace ASP {
             global::System.Web.UI.IDataItemContainer Container = ((global::System.Web.UI.IDataItemContainer)(@__ctrl.BindingContainer));
             // Same bit set as the first reason box; this one tests bit 2. For a value of 6 (2 + 4)
             // it is checked.
-            @__ctrl.Checked = global::System.Convert.ToBoolean(((global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY") != System.DBNull.Value) ? ((global::System.Convert.ToInt32(global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY")) & 2)) : (1)));
+            @__ctrl.Checked = global::System.Convert.ToBoolean(((global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY") != System.DBNull.Value) ? ((global::System.Convert.ToInt32(global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY")) & 2)) : (0)));
         }
         
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
@@ -565,7 +565,7 @@ namespace ASP {
             global::System.Web.UI.WebControls.CheckBox @__ctrl = ((global::System.Web.UI.WebControls.CheckBox)(sender));
             global::System.Web.UI.IDataItemContainer Container = ((global::System.Web.UI.IDataItemContainer)(@__ctrl.BindingContainer));
             // Tests bit 4, the third reason. For a value of 3 (1 + 2) it stays unchecked.
-            @__ctrl.Checked = global::System.Convert.ToBoolean(((global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY") != System.DBNull.Value) ? ((global::System.Convert.ToInt32(global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY")) & 4)) : (1)));
+            @__ctrl.Checked = global::System.Convert.ToBoolean(((global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY") != System.DBNull.Value) ? ((global::System.Convert.ToInt32(global::System.Web.UI.DataBinder.Eval(Container.DataItem, "UNINSTALL_WHY")) & 4)) : (0)));
         }
         
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]

@@ -104,7 +104,7 @@ public partial class AnnouncementList : System.Web.UI.Page
 
         ResultSet = db.p09_ANNOUNCEMENTLIST(dateFromFilter, dateToFilter, itemTypeFilter, requesterIDFilter, orgUnitIDFilter, orgUnitParentIDFilter, ReleaseFilter, minimumRating, orgSysOfficerRoleID).AsEnumerable();
 
-        minMax = ResultSet.ToList()[0];
+        minMax = ResultSet.FirstOrDefault() ?? minMax;
         LabelTotal.Visible = true;
         LabelTotal.Text = Resources.Resource.Total + ": " + minMax.TOTAL_COUNT;        
         GridView1.PageSize = Convert.ToInt32(Session["PAGING"]);

@@ -61,7 +61,7 @@ select distinct
             if (uids != "")
             {
                 sql = " select email from users_users where uid in (" + uids + ")";
-                SqlDataReader dr = DBHelper.Instance.ExeDataReader(sql);
+                using (SqlDataReader dr = DBHelper.Instance.ExeDataReader(sql))
                 while (dr.Read())
                 {
                     if (dr["email"].ToString() != "")
@@ -90,7 +90,7 @@ select distinct
             if (uids != "")
             {
                 sql = " select username from users_users where uid in (" + uids + ")";
-                SqlDataReader dr = DBHelper.Instance.ExeDataReader(sql);
+                using (SqlDataReader dr = DBHelper.Instance.ExeDataReader(sql))
                 while (dr.Read())
                 {
                     if (dr["username"].ToString() != "")

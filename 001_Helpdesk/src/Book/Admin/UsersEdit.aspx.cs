@@ -55,8 +55,8 @@ namespace Book.Admin
                 int icount = 0;
                 foreach (DataRow dr in ds.Tables[0].Rows)
                 {
-                    // Department names are written into the markup without encoding.
-                    lb_dept.Text += @"     <DIV class=menuItem id=dept" + icount + ">" + dr["catname"] + "</DIV>";
+                    // Department names are HTML-encoded before being written into the markup.
+                    lb_dept.Text += @"     <DIV class=menuItem id=dept" + icount + ">" + HttpUtility.HtmlEncode(dr["catname"].ToString()) + "</DIV>";
                     icount++;
 
                 }

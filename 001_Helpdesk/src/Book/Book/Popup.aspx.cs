@@ -30,7 +30,7 @@ namespace Book.Book
             {
                 tovalue = item.Text + "$" + item.Value;
             }
-            string script = "<script language=javascript>window.opener.SetValue('" + tovalue + "');window.close();</script>";
+            string script = "<script language=javascript>window.opener.SetValue('" + HttpUtility.JavaScriptStringEncode(tovalue) + "');window.close();</script>";
             this.Page.RegisterStartupScript("returnvalue", script);
         }
 

@@ -52,7 +52,7 @@ namespace Book
             if (result > 0)
             {
 
-                Response.Redirect(FormsAuthentication.GetRedirectUrl(result.ToString(), true));
+                Response.Redirect(FormsAuthentication.GetRedirectUrl(result.ToString(), true), false);
                 Helper.Refresh("users_users_");
                 Helper.Result(this, "注册成功", "default.aspx");
 

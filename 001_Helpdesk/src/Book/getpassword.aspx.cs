@@ -50,6 +50,7 @@ namespace Book
                 string uid = ddr["uid"].ToString();
                 string displayname = ddr["displayname"].ToString();
                 string username = ddr["username"].ToString();
+                ddr.Close();
                 string  displayid = Helper.GetRand(6);  //当登陆时候，以这组数查找，相等密码，从而保证只能使用一次
 
                 string appPath = AppHelper.GetAppPath();
@@ -99,6 +100,7 @@ namespace Book
             }
             else
             {
+                ddr.Close();
                 return false;
             }
         }

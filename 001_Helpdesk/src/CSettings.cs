@@ -20,6 +20,7 @@ public class CSettings
     public static Dictionary<string, int> m_mapDefaultNumbers = new Dictionary<string, int>();
     public static Dictionary<int, Dictionary<string, string>> m_mapStrings = new Dictionary<int, Dictionary<string, string>>();
     public static Dictionary<int, Dictionary<string, int>> m_mapNumbers = new Dictionary<int, Dictionary<string, int>>();
+    private static readonly object m_lock = new object();
 
     public CSettings()
 	{
@@ -27,8 +28,11 @@ public class CSettings
 
     public static void Refresh()
     {
-        Init(true);
-        Load();
+        lock (m_lock)
+        {
+            Init(true);
+            Load();
+        }
     }
 
     public static void Init(bool bReload)
@@ -161,31 +165,40 @@ public class CSettings
     public static string GetString(string sName)
     {
         int nOrgUnitID = GLOBAL.GetCurrentOrgUnit();
-        if (!m_mapNumbers.ContainsKey(nOrgUnitID))
+        lock (m_lock)
         {
-            Refresh();
+            if (!m_mapNumbers.ContainsKey(nOrgUnitID))
+            {
+                Refresh();
+            }
+            return m_mapStrings[nOrgUnitID][sName];
         }
-        return m_mapStrings[nOrgUnitID][sName];
     }
 
     public static int GetNumber(string sName)
     {
         int nOrgUnitID = GLOBAL.GetCurrentOrgUnit();
-        if (!m_mapNumbers.ContainsKey(nOrgUnitID))
+        lock (m_lock)
         {
-            Refresh();
+            if (!m_mapNumbers.ContainsKey(nOrgUnitID))
+            {
+                Refresh();
+            }
+            return m_mapNumbers[nOrgUnitID][sName];
         }
-        return m_mapNumbers[nOrgUnitID][sName];
     }
 
     public static int GetNumber2(string sName, int nOrgUnitID)
     {
         int n = nOrgUnitID;
-        if (!m_mapNumbers.ContainsKey(n))
+        lock (m_lock)
         {
-            Refresh();
+            if (!m_mapNumbers.ContainsKey(n))
+            {
+                Refresh();
+            }
+            return m_mapNumbers[n][sName];
         }
-        return m_mapNumbers[n][sName];
     }
 
     public static void Save()
@@ -209,10 +222,13 @@ public class CSettings
                 SaveItem(conn, pair.Key, "", pair.Value, nOrgUnitID);
             }
         }
-        catch (Exception e) { string sException = e.Message; }
-        if (conn.State == ConnectionState.Open)
+        catch (Exception e) { string sException = e.Message; throw; }
+        finally
         {
-            conn.Close();
+            if (conn.State == ConnectionState.Open)
+            {
+                conn.Close();
+            }
         }
     }
 
@@ -262,7 +278,7 @@ public class CSettings
                 cmdInsert.ExecuteNonQuery();
             }
         }
-        catch (Exception e) { string sException = e.Message; }
+        catch (Exception e) { string sException = e.Message; throw; }
         try
         {
             System.Data.OleDb.OleDbCommand cmd = new System.Data.OleDb.OleDbCommand("update T2Settings set SETTINGS_STRING=?, SETTINGS_NUMBER=?, SETTINGS_ORGUNIT_ID=? where SETTINGS_NAME=? and SETTINGS_ORGUNIT_ID=?", conn);
@@ -273,6 +289,6 @@ public class CSettings
             cmd.Parameters.Add("SETTINGS_ORGUNIT_ID", System.Data.OleDb.OleDbType.Integer).Value = nOrgUnitID;
             cmd.ExecuteNonQuery();
         }
-        catch (Exception e) { string sException = e.Message; }
+        catch (Exception e) { string sException = e.Message; throw; }
     }
 }

@@ -121,7 +121,7 @@ public class CddService : System.Web.Services.WebService {
                         GLOBAL.m_nDefiniceAktiv.ToString() + " AND ASSET_ID = ATTRIBUTE_ASSET_ID AND ATTRIBUTE_ATTRIBUTETYPE_ID = 17 ORDER BY ATTRIBUTE_STRING";
                 }
 
-                if (GLOBAL.m_bEvlelix) {
+                if (GLOBAL.m_bEvlelix && nType == 1) {
                     sql = "select A1.ATTRIBUTE_STRING as ID, A1.ATTRIBUTE_STRING as NAME from TAttribute A1 inner join TAsset on ASSET_ID = ATTRIBUTE_ASSET_ID inner join TAssetType on ASSETTYPE_ID = ASSET_ASSETTYPE_ID left join TAttribute A2 on A2.ATTRIBUTE_ATTRIBUTETYPE_ID = 32 and A2.ATTRIBUTE_ASSET_ID = A1.ATTRIBUTE_ASSET_ID where A1.ATTRIBUTE_ATTRIBUTETYPE_ID = 16 and ASSET_PARENT_ID in (select ASSET_ID from TAsset, TAttribute where ASSET_ID = ATTRIBUTE_ASSET_ID and ATTRIBUTE_STRING = 'Standardy' and ATTRIBUTE_ATTRIBUTETYPE_ID = 17) and ASSETTYPE_ID = ? and A1.ATTRIBUTE_STRING is not null";
                     bool bShowAll = true;
                     if (nUserID > 0) {

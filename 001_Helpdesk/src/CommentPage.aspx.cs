@@ -78,7 +78,7 @@ public partial class CommentPage : BasePage
             }
             else
             {
-                cmd = new OleDbCommand("update TComment set COMMENT_PARENT_ID=?, COMMENT_DATE=?, COMMENT_TEXT=?, COMMENT_USER_ID=?, COMMENT_FLAGS=? where COMMENT_ID = " + nID, oCon);
+                cmd = new OleDbCommand("update TComment set COMMENT_PARENT_ID=?, COMMENT_DATE=?, COMMENT_TEXT=?, COMMENT_USER_ID=?, COMMENT_FLAGS=? where COMMENT_ID = " + nID + " and COMMENT_USER_ID = " + GLOBAL.GetObjectInt(Session["UserID"]), oCon);
             }
             cmd.Parameters.Add("COMMENT_PARENT_ID", OleDbType.Integer).Value = DBNull.Value;
             if (nID == 0)

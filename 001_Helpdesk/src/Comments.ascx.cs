@@ -126,6 +126,8 @@ public partial class Comments : System.Web.UI.UserControl
             Label1.Visible = true;
             Label1.Text = Resources.Resource.Error + ": " + ex.Message.ToString();
             GLOBAL.LogMsg(Label1.Text);
+            if (oConn.State == ConnectionState.Open) oConn.Close();
+            return;
         }
         if (oConn.State == ConnectionState.Open) oConn.Close();
 

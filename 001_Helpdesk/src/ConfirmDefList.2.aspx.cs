@@ -61,10 +61,10 @@ public partial class ConfirmDefList : System.Web.UI.Page
                         Label1.Visible = true;
                         Label1.Text = Resources.Resource.CanNotDelete;
                     }
-                    GridView1.DataBind();
 
                 }
             }
+            GridView1.DataBind();
             // Reset chkSelectAll
             ((CheckBox)GridView1.HeaderRow.FindControl("chkSelectAll")).Checked = false;
 
@@ -76,7 +76,7 @@ public partial class ConfirmDefList : System.Web.UI.Page
         {
             int iRow = e.Row.RowIndex;
             // The ID attribute carries the row's CONFIRMDEF_ID, for example confirmdef_ID_42.
-            string sItemType = ((CheckBox)GridView1.Rows[iRow].FindControl("chkSelect")).Attributes["ID"] = "confirmdef_ID_" + GridView1.DataKeys[iRow].Value;
+            string sItemType = ((CheckBox)e.Row.FindControl("chkSelect")).Attributes["ID"] = "confirmdef_ID_" + GridView1.DataKeys[iRow].Value;
             
         }
     }

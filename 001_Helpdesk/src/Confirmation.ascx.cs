@@ -49,6 +49,8 @@ public partial class Confirmation : System.Web.UI.UserControl
         if (nEntityTypeID == (int)GLOBAL.ENTITY_TYPE.ENT_ORDER)
         {
             OleDbConnection oConnection = new OleDbConnection(ConfigurationManager.ConnectionStrings["Helpdesk"].ConnectionString);
+            ApplicationClass oWordApp = null;
+            Microsoft.Office.Interop.Word.Document oWordDoc = null;
 
             try
             {
@@ -57,10 +59,10 @@ public partial class Confirmation : System.Web.UI.UserControl
                 object oTrue = true;
                 object oMissing = System.Reflection.Missing.Value;
 
-                ApplicationClass oWordApp = new ApplicationClass();
+                oWordApp = new ApplicationClass();
                 // The third argument opens the template writable (ReadOnly false). The twelfth
                 // makes the document visible; every other option keeps Word's default.
-                Microsoft.Office.Interop.Word.Document oWordDoc = oWordApp.Documents.Open(
+                oWordDoc = oWordApp.Documents.Open(
                     ref sDocPath,
                     ref oMissing,
                     ref oFalse,
@@ -189,7 +191,9 @@ public partial class Confirmation : System.Web.UI.UserControl
                                 ref oMissing, ref oMissing, ref oMissing, ref oMissing);
 
                 oWordDoc.Close(ref oSaveOption, ref oMissing, ref oMissing);
+                oWordDoc = null;
                 ((Microsoft.Office.Interop.Word._Application)oWordApp).Quit(ref oMissing, ref oMissing, ref oMissing);
+                oWordApp = null;
 
                 LabelSavedFile.Visible = true;
                 LabelSavedFile.Text = "Byl vygenerován a uložen dokument: " + sSavePath.ToString();
@@ -201,6 +205,27 @@ public partial class Confirmation : System.Web.UI.UserControl
                 LabelSavedFile.Text = Resources.Resource.Error + ": " + ex.Message.ToString();
                 GLOBAL.LogMsg(LabelSavedFile.Text);
             }                       
+            finally
+            {
+                object oNoSave = WdSaveOptions.wdDoNotSaveChanges;
+                object oNone = System.Reflection.Missing.Value;
+                try
+                {
+                    if (oWordDoc != null) oWordDoc.Close(ref oNoSave, ref oNone, ref oNone);
+                }
+                catch (Exception exClose)
+                {
+                    GLOBAL.LogMsg(exClose.Message);
+                }
+                try
+                {
+                    if (oWordApp != null) ((Microsoft.Office.Interop.Word._Application)oWordApp).Quit(ref oNoSave, ref oNone, ref oNone);
+                }
+                catch (Exception exQuit)
+                {
+                    GLOBAL.LogMsg(exQuit.Message);
+                }
+            }
 
             // This sits outside the try so the connection is closed after a failure too. The state
             // check covers a failure that happened before Open ran.

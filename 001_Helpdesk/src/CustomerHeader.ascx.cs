@@ -19,7 +19,7 @@ public partial class CustomerHeader : System.Web.UI.UserControl
         int n = Convert.ToInt32(sID);
         // Convert.ToInt32 returns 0 for a missing ID, so links stay bare then; a non-numeric ID
         // throws instead.
-        if (n != 0)
+        if (n != 0 && !IsPostBack)
         {
             CustomerPageLink.HRef = CustomerPageLink.HRef + "?ID=" + sID;
             CustomersTicketsLink.HRef = CustomersTicketsLink.HRef + "?CustomerID=" + sID;

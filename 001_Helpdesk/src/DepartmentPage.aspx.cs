@@ -107,7 +107,9 @@ public partial class DepartmentPage : System.Web.UI.Page
                     for (int j=0;j<drop.Items.Count;j++)
                     {
                         item=drop.Items[j];
-                        int nOrgUnit_ID2=int.Parse((string)item.Value);
+                        int nOrgUnit_ID2;
+                        if (!int.TryParse((string)item.Value,out nOrgUnit_ID2))
+                            continue;
                         if (nOrgUnit_ID==nOrgUnit_ID2)
                         {
                             drop.SelectedIndex=j;
@@ -198,7 +200,7 @@ public partial class DepartmentPage : System.Web.UI.Page
             {
                 cmd.CommandType=System.Data.CommandType.StoredProcedure;
                 cmd.Connection.Open();
-                SqlDataReader ds=cmd.ExecuteReader();
+                SqlDataReader ds=cmd.ExecuteReader(CommandBehavior.CloseConnection);
                 drop.DataSource=ds;
                 drop.DataTextField=GLOBAL.Database+"ORGUNIT_NAME";
                 drop.DataValueField=GLOBAL.Database+"ORGUNIT_ID";
@@ -207,6 +209,7 @@ public partial class DepartmentPage : System.Web.UI.Page
                 item.Selected=true;
                 drop.Items.Add(item);
                 drop.DataBind();
+                ds.Close();
             }
         }
     } // GridView_Members_RowDataBound()
@@ -223,7 +226,7 @@ public partial class DepartmentPage : System.Web.UI.Page
             {
                 cmd.CommandType=System.Data.CommandType.StoredProcedure;
                 cmd.Connection.Open();
-                SqlDataReader ds=cmd.ExecuteReader();
+                SqlDataReader ds=cmd.ExecuteReader(CommandBehavior.CloseConnection);
                 drop.DataSource=ds;
                 drop.DataTextField=GLOBAL.Database+"ORGUNIT_NAME";
                 drop.DataValueField=GLOBAL.Database+"ORGUNIT_ID";
@@ -232,6 +235,7 @@ public partial class DepartmentPage : System.Web.UI.Page
                 item.Selected=true;
                 drop.Items.Add(item);
                 drop.DataBind();
+                ds.Close();
             }
         }
     } // GridView_NonMembers_RowDataBound()

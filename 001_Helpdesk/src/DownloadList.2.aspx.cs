@@ -73,7 +73,7 @@ public partial class DownloadList : System.Web.UI.Page
         DownloadList myThis = (DownloadList)this.Page;
 
         string cellValue = e.Row.Cells[4].Text;
-        if (cellValue != "&nbsp;")
+        if (e.Row.RowType == DataControlRowType.DataRow && cellValue != "&nbsp;")
             e.Row.Cells[4].Text = GLOBAL.GetObjectDateTime(cellValue).ToString();
 
         if (e.Row.RowIndex > -1)

@@ -149,10 +149,17 @@ public partial class EmailPage : BasePage
                                 }
 
                                 //convert from native encoding
+                                strCharSet = strCharSet.Split(';')[0].Trim();
                                 if (strCharSet.Length > 0)
                                 {
-                                    Encoding myNativeEncoding = System.Text.Encoding.GetEncoding(strCharSet);
-                                    Body.Value = myNativeEncoding.GetString((byte[])oBody);
+                                    try
+                                    {
+                                        Encoding myNativeEncoding = System.Text.Encoding.GetEncoding(strCharSet);
+                                        Body.Value = myNativeEncoding.GetString((byte[])oBody);
+                                    }
+                                    catch (ArgumentException)
+                                    {
+                                    }
                                 }
                             }
                         }
@@ -209,6 +216,7 @@ public partial class EmailPage : BasePage
                             strBody = strBody.Replace("%BODY%", sTicketBody);
                             ReplyText.Text += strBody;
                         }
+                        oReader.Close();
                     }
 
                     //get header and signature
@@ -296,6 +304,7 @@ public partial class EmailPage : BasePage
 
                     if (oConn.State == ConnectionState.Open) oConn.Close();
                 }
+                if (oConn.State == ConnectionState.Open) oConn.Close();
             }
 
             if (nReplyID > 0)
@@ -436,7 +445,7 @@ public partial class EmailPage : BasePage
             string sSql;
             sSql = "update TEmail set EMAIL_FLAGS = EMAIL_FLAGS | 2 where EMAIL_ID = " + nID.ToString();
             if (GLOBAL.m_bOracle)
-                sSql = sSql.Replace("EMAIL_FLAGS | 2", "bitops2.bitor(EMAIL_FLAGS, 1)");
+                sSql = sSql.Replace("EMAIL_FLAGS | 2", "bitops2.bitor(EMAIL_FLAGS, 2)");
             GLOBAL.SqlExecute(sSql);
 
             bSuccess = true;

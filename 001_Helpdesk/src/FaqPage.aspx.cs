@@ -214,7 +214,7 @@ public partial class FaqPage : BasePage
       GLOBAL.LogMsg(Label1.Text);
     }
 
-    if (bInsert)
+    if (bInsert && bOk)
     {
       nID = GLOBAL.GetLastInsertedItemID(myConnection, "TFaq");
 

@@ -261,6 +261,7 @@ public class FulltextSearch
             CSearchResult result = new CSearchResult();
             result.EntityID = Convert.ToInt32(LuceneDocument.Get("EntityID"));
             result.EntityType = Convert.ToInt32(LuceneDocument.Get("EntityType"));
+            result.ParentEntityType = Convert.ToInt32(LuceneDocument.Get("ParentEntityType"));
             if (result.EntityType <= 0 ||  CRoles.ValidateAccess(GLOBAL.GetObjectInt(HttpContext.Current.Session["RoleID"]), 0, result.EntityType, 0, 1) == true)
             {
                 if (result.ParentEntityType <= 0 || CRoles.ValidateAccess(GLOBAL.GetObjectInt(HttpContext.Current.Session["RoleID"]), 0, result.ParentEntityType, 0, 1) == true)

@@ -437,7 +437,7 @@ public partial class GLOBAL
     public static void SetCurrentDropDownListItem2(DropDownList pList, object objCurSel, int nEntityType)
     {
         bool bSel = SetCurrentDropDownListItem(pList, objCurSel);
-        int nID = Convert.ToInt32(objCurSel);
+        int nID = (objCurSel == DBNull.Value) ? 0 : Convert.ToInt32(objCurSel);
         if (!bSel && nID > 0)
         {
             string sCmd = "";
@@ -507,7 +507,7 @@ public partial class GLOBAL
 
         if (m_bOracle)
         {
-            sCmd = "select to_number(EMAIL_DATE, 'yy') || '/' || to_number(EMAIL_DATE, 'mm') as MONTH1, count(*) as COUNT1 from TEmail where EMAIL_ADMIN_ID = " + nUserID + " group by to_number(EMAIL_DATE, 'yy') || '/' || to_number(EMAIL_DATE, 'mm')";
+            sCmd = "select to_char(EMAIL_DATE, 'yyyy') || '/' || to_number(to_char(EMAIL_DATE, 'mm')) as MONTH1, count(*) as COUNT1 from TEmail where EMAIL_ADMIN_ID = " + nUserID + " group by to_char(EMAIL_DATE, 'yyyy') || '/' || to_number(to_char(EMAIL_DATE, 'mm'))";
         }
         else
         {

@@ -313,6 +313,8 @@ public partial class GLOBAL
             string err_txt = Resources.Resource.Error + ": " + err.Message.ToString();
             LogMsg(err_txt);
         }
+        if (conn.State == ConnectionState.Open)
+            conn.Close();
     }
 
     public static int AddAsset(int nAssetTypeID, int nAssetTypeNativeID, int nParentAssetID, int nStatus)
@@ -349,6 +351,8 @@ public partial class GLOBAL
             string sExMsg = err.Message;
             LogMsg(Resources.Resource.Error + ": " + err.Message.ToString());
         }
+        if (conn.State == ConnectionState.Open)
+            conn.Close();
 
         //Create attributes for each attribute type
         ArrayList alAttributeTypeIDs = new ArrayList();
@@ -388,6 +392,8 @@ public partial class GLOBAL
             string sExMsg = err.Message;
             LogMsg(Resources.Resource.Error + ": " + err.Message.ToString());
         }
+        if (conn.State == ConnectionState.Open)
+            conn.Close();
     }
 
     public static void AddAssetProcess(int nNativeAssetProcessTypeID, int nAssetID)
@@ -410,6 +416,8 @@ public partial class GLOBAL
             string sExMsg = err.Message;
             LogMsg(Resources.Resource.Error + ": " + err.Message.ToString());
         }
+        if (conn.State == ConnectionState.Open)
+            conn.Close();
     }
 
     public static void AddAttribute(int nAssetID, int nAssetTypeID, int nAttributeTypeID)
@@ -431,6 +439,8 @@ public partial class GLOBAL
             string sExMsg = err.Message;
             LogMsg(Resources.Resource.Error + ": " + err.Message.ToString());
         }
+        if (conn.State == ConnectionState.Open)
+            conn.Close();
 
     }
 
@@ -568,7 +578,7 @@ public partial class GLOBAL
         {
             // Look for the next occurrence of the pattern, either based on ordinal or current
             // culture match.
-            idx = original.IndexOf(pattern, idx + 1, comparisonType);
+            idx = original.IndexOf(pattern, start, comparisonType);
             if (idx < 0)
             {
                 // Not found, we are done, Append rest of the original String, and bail.

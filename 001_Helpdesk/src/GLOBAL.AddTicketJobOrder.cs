@@ -72,9 +72,9 @@ public partial class GLOBAL
             cmd.Parameters.Add("TICKET_CUSTOMER_ID", OleDbType.Integer).Value = nCustomerID;
             cmd.Parameters.Add("TICKET_SUBJECT", OleDbType.VarChar, 256).Value = sSubject;
 
-            // The parameter size is the character count, while the value is the bytes in the
+            // The parameter size is the byte count of the value, which is the bytes in the
             // system default encoding.
-            OleDbParameter par = new OleDbParameter("@TICKET_BODY", OleDbType.VarBinary, sBody.Length);
+            OleDbParameter par = new OleDbParameter("@TICKET_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(sBody));
             par.Value = System.Text.Encoding.Default.GetBytes(sBody);
             cmd.Parameters.Add(par);
 
@@ -416,7 +416,7 @@ public partial class GLOBAL
         {
             Char c = normalizedString[i];
 
-            if(c > 255)
+            if(c > 255 && System.Globalization.CharUnicodeInfo.GetUnicodeCategory(c) != System.Globalization.UnicodeCategory.NonSpacingMark)
                 c = '_';
 
             if (System.Globalization.CharUnicodeInfo.GetUnicodeCategory(c) != System.Globalization.UnicodeCategory.NonSpacingMark)

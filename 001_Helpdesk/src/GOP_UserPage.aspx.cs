@@ -140,9 +140,9 @@ public partial class UserPage : BasePage
 						// definitely just one image
 						Photo.ImageUrl = "DownloadFile.aspx?Type=Image&ID=" + objID.ToString();
 						
+						Button_PhotoDelete.Visible = Button_PhotoInsert.Visible;
+						Button_PhotoEdit.Visible = Button_PhotoInsert.Visible;
 						Button_PhotoInsert.Visible = false;
-						Button_PhotoDelete.Visible = true;
-						Button_PhotoEdit.Visible = true;
 					}
 					else
 					{
@@ -298,6 +298,9 @@ public partial class UserPage : BasePage
 					GLOBAL.mDatasetUsers_User_Email + ", " +
 					GLOBAL.mDatasetUsers_User_Item1 + ", " +
 					GLOBAL.mDatasetUsers_User_Item2 + ", " +
+					GLOBAL.mDatasetUsers_User_Item3 + ", " +
+					GLOBAL.mDatasetUsers_User_Item4 + ", " +
+					GLOBAL.mDatasetUsers_User_Profession + ", " +
 					GLOBAL.mDatasetUsers_User_Note + ", " +
 					GLOBAL.mDatasetUsers_User_Phone + ", " +
 					GLOBAL.mDatasetUsers_User_Password + ", " +
@@ -309,7 +312,7 @@ public partial class UserPage : BasePage
 					GLOBAL.mDatasetUsers_User_AwayUntil_Date + ", " +
 					GLOBAL.mDatasetUsers_User_Flags + 
 					") values(" +
-					"?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,2" +
+					"?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,2" +
 					")", myConnection);
 			}
 			else
@@ -323,6 +326,9 @@ public partial class UserPage : BasePage
 					GLOBAL.mDatasetUsers_User_Email + " = ?, " +
 					GLOBAL.mDatasetUsers_User_Item1 + " = ?, " +
 					GLOBAL.mDatasetUsers_User_Item2 + " = ?, " +
+					GLOBAL.mDatasetUsers_User_Item3 + " = ?, " +
+					GLOBAL.mDatasetUsers_User_Item4 + " = ?, " +
+					GLOBAL.mDatasetUsers_User_Profession + " = ?, " +
 					GLOBAL.mDatasetUsers_User_Note + " = ?, " +
 					GLOBAL.mDatasetUsers_User_Phone + " = ?, " +
 					GLOBAL.mDatasetUsers_User_Password + " = ?, " +
@@ -343,6 +349,9 @@ public partial class UserPage : BasePage
 			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Email, OleDbType.VarChar, 256).Value = Email.Text;
 			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Item1, OleDbType.VarChar, 256).Value = Item1.Text;
 			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Item2, OleDbType.VarChar, 256).Value = Item2.Text;
+			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Item3, OleDbType.VarChar, 256).Value = Item3.Text;
+			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Item4, OleDbType.VarChar, 256).Value = Item4.Text;
+			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Profession, OleDbType.VarChar, 256).Value = Profession.Text;
 			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Note, OleDbType.VarChar, 256).Value = Note.Text;
 			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Phone, OleDbType.VarChar, 256).Value = Phone.Text;
 			cmd.Parameters.Add(GLOBAL.mDatasetUsers_User_Password, OleDbType.VarChar, 256).Value = strEncryptedPassword;
@@ -398,7 +407,11 @@ public partial class UserPage : BasePage
 				if (nID == 0)
 				{
 					// save before adding the attachment
-					Save();
+					if (false == Save())
+					{
+						myConnection.Close();
+						return;
+					}
 				}
 				
 				// delete
@@ -521,15 +534,16 @@ public partial class UserPage : BasePage
     }
     protected void UsernameValidator_ServerValidate(object source, ServerValidateEventArgs args)
 	{
-		// no validation if this is an update (username cant change so we wont get the same username again)
+		// on update the user itself is excluded from the check
+		string strExclude = "";
 		if (nID > 0)
 		{
-			return;
+			strExclude = " and " + GLOBAL.mDatasetUsers_User_ID + " <> " + nID.ToString();
 		}
 
 		// check to see if this username already exists
 		string strUsername = (args.Value ?? "").Replace("'", "''");
-		int nCount = GLOBAL.SqlGetNumber("select count(*) from " + GLOBAL.mTableUsers + " where " + GLOBAL.mDatasetUsers_User_Username + " = '" + strUsername + "'");
+		int nCount = GLOBAL.SqlGetNumber("select count(*) from " + GLOBAL.mTableUsers + " where " + GLOBAL.mDatasetUsers_User_Username + " = '" + strUsername + "'" + strExclude);
 		if (nCount > 0)
 		{
 			// error

@@ -391,11 +391,17 @@ public DataSet GetEmails(int nTicketID, int nCustomerID, string sType, int nArch
         if (m_bOracle )
         {
             Sql2 = Sql2.Replace("top 1 (CONFIRM_FLAGS & " + ((int)CFF.Rejected).ToString() + ")", "CONFIRM_FLAGS");
+            Sql2 = Sql2.Replace("top 1 (CONFIRM_FLAGS & " + ((int)CFF.Rejected | (int)CFF.Accepted).ToString() + ")", "CONFIRM_FLAGS");
             Sql2 = Sql2.Replace("order by CONFIRMDEF_LEVEL desc", "");
             Sql2 = Sql2.Replace("order by (CONFIRM_FLAGS & " + ((int)CFF.Rejected).ToString() + ") desc", "");
         }
 
         string Sql3 = "(select top 1 COMMENT_ID from TComment where COMMENT_ENTITY_ID = A.TICKET_ID and COMMENT_ENTITYTYPE_FLAG = " + ((int)ENTITYTYPE_FLAGS.ENTITYTYPE_TICKET).ToString() + ")";
+
+        if (m_bOracle)
+        {
+            Sql3 = "(select COMMENT_ID from TComment where COMMENT_ENTITY_ID = A.TICKET_ID and COMMENT_ENTITYTYPE_FLAG = " + ((int)ENTITYTYPE_FLAGS.ENTITYTYPE_TICKET).ToString() + " and ROWNUM <= 1)";
+        }
 
         string Sql = "select " + RtrimSql + " A.TICKET_ID, A.TICKET_DATE, A.TICKET_NUMBER, "+
             "A.TICKET_SUBJECT, A.TICKET_DATEDUE, A.TICKET_DATECLOSED, A.TICKET_ORGUNIT_ID, "+
@@ -464,7 +470,7 @@ public DataSet GetEmails(int nTicketID, int nCustomerID, string sType, int nArch
 
                 if (bViewTeamJobs || bViewDepartmentJobs)
                 {
-                    sFilter += " " + sColumn1 + " in (";
+                    sFilter += " (" + sColumn1 + " in (";
                     if (bViewTeamJobs)
                     {
                         sFilter += "select TEAMMEMBER_USER_ID from TTeamMember where TEAMMEMBER_TEAM_ID in (select TEAMMEMBER_TEAM_ID from TTeamMember where TEAMMEMBER_FLAGS = " + ((int)TMM.Leader).ToString() + " and TEAMMEMBER_USER_ID = " + nUserID.ToString() + ")";
@@ -483,6 +489,7 @@ public DataSet GetEmails(int nTicketID, int nCustomerID, string sType, int nArch
                     {
                         GLOBAL.AddTeamUsersQuery(ref sFilter, nUserID, nEntityType, "or", true);
                     }
+                    sFilter += ")";
                 }
 
                 if (bView)

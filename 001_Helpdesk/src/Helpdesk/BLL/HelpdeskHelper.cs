@@ -265,13 +265,13 @@ namespace Helpdesk.BLL
         public static string  GetFullUrl(string url)
         {
 
-            if (System.Web.HttpContext.Current.Request.Url.Port == 80)
+            if (System.Web.HttpContext.Current.Request.Url.IsDefaultPort)
             {
-                return "http://" + System.Web.HttpContext.Current.Request.Url.Host + AppHelper.GetAppPath() + url;
+                return System.Web.HttpContext.Current.Request.Url.Scheme + "://" + System.Web.HttpContext.Current.Request.Url.Host + AppHelper.GetAppPath() + url;
             }
             else
             {
-                return "http://" + System.Web.HttpContext.Current.Request.Url.Host + ":" + System.Web.HttpContext.Current.Request.Url.Port + AppHelper.GetAppPath() + url;
+                return System.Web.HttpContext.Current.Request.Url.Scheme + "://" + System.Web.HttpContext.Current.Request.Url.Host + ":" + System.Web.HttpContext.Current.Request.Url.Port + AppHelper.GetAppPath() + url;
 
 
             }

@@ -18,8 +18,8 @@ namespace HelpDesk
 
         void Handle_Clicked(object sender, System.EventArgs e)
         {
-            // Only the four job entries are checked for emptiness. The bonus entry is read later
-            // and starts with the text "0".
+            // Only the four job entries are checked for emptiness. The bonus entry is read later,
+            // as zero when empty, and starts with the text "0".
             if (string.IsNullOrEmpty(j2Hours.Text) || string.IsNullOrEmpty(j2PayRate.Text) || string.IsNullOrEmpty(hoursJ1.Text) || string.IsNullOrEmpty(payRateJ1.Text))
             {
                 DisplayAlert("Alert!", "Please fill all boxes.", "OK");
@@ -69,7 +69,7 @@ namespace HelpDesk
                 //GROSS
                 straightTPay = BOTCalculation.GrossPay(hour1PayRate, hour2PayRate, totOT).ToString("C");
                 grsPay.Text = straightTPay;
-                double n = Convert.ToDouble(nonDisBon.Text);
+                double n = string.IsNullOrEmpty(nonDisBon.Text) ? 0 : Convert.ToDouble(nonDisBon.Text);
                 noDis.Text = n.ToString("C");
 
                 // The page shows this as the bonus / 40 = the new hourly rate, which is then

@@ -19,9 +19,10 @@ namespace HelpDesk.Calculators
         void Handle_Clicked(object sender, System.EventArgs e)
         {
 
-            // Only these five fields are null-checked before parsing; the bonus entry is read
-            // below without a check of its own.
-            if (j2Hours.Text == null || j2PayRate.Text == null || hoursJ1.Text == null || payRateJ1.Text == null || flsanonDisBonus.Text == null)
+            // These fields are checked before parsing; the bonus entry may be left empty, which
+            // reads as zero below.
+            if (!double.TryParse(j2Hours.Text, out _) || !double.TryParse(j2PayRate.Text, out _) || !double.TryParse(hoursJ1.Text, out _) || !double.TryParse(payRateJ1.Text, out _) || flsanonDisBonus.Text == null
+                || (!string.IsNullOrEmpty(nonDisBon.Text) && !double.TryParse(nonDisBon.Text, out _)))
             {
                 DisplayAlert("Alert!", "Please fill all boxes.", "OK");
             }
@@ -45,7 +46,7 @@ namespace HelpDesk.Calculators
 
                 // The bonus entry starts with "0" in the XAML, so leaving it untouched adds no
                 // bonus.
-                var dNonDisText = Convert.ToDouble(nonDisBon.Text);
+                var dNonDisText = string.IsNullOrEmpty(nonDisBon.Text) ? 0 : Convert.ToDouble(nonDisBon.Text);
                 var sum = FLSACalcualtions.Add(kReturnHoursTimePayOne, kReturnHoursTimePayTwo, dNonDisText);
                 // The bonus is echoed into its result label so the "Job 1 + Job 2 + Bonus" row
                 // adds up visually.

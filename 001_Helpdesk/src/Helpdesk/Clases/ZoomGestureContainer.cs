@@ -85,6 +85,8 @@ namespace HelpDesk.Clases
                 // Store the current scale factor applied to the wrapped user interface element,
                 // and zero the components for the center point of the translate transform.
                 startScale = Content.Scale;
+                xOffset = Content.TranslationX;
+                yOffset = Content.TranslationY;
                 Content.AnchorX = 0;
                 Content.AnchorY = 0;
             }
@@ -125,6 +127,8 @@ namespace HelpDesk.Clases
                 // Store the translation delta's of the wrapped user interface element.
                 xOffset = Content.TranslationX;
                 yOffset = Content.TranslationY;
+                posx = xOffset;
+                posy = yOffset;
             }
         }
     }

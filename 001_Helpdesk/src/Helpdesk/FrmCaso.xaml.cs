@@ -262,6 +262,8 @@ namespace HelpDesk
 
             string Mensaje = "";
             string Adjuntos = "";
+            string NumeroCaso = null;
+            bool ErrorFotos = false;
 
             if (ValidarGrabar())
             {
@@ -273,6 +275,7 @@ namespace HelpDesk
 
                     if ((bool)retorno[0])
                     {
+                        NumeroCaso = (string)retorno[1];
                         // Every row child is cast to ObjFoto, which holds because the grid
                         // contains only ObjFoto tiles, the add tile included. Tiles without
                         // FotoArray are skipped.
@@ -289,15 +292,17 @@ namespace HelpDesk
                                     byte[] Attachement = foto.FotoArray ?? new byte[0];
 
                                     // retorno[1] is the new case number; each photo is attached to
-                                    // it. The per-photo result is not used to stop the loop.
+                                    // it. A failed photo does not stop the loop; it is told with the
+                                    // number below.
                                     bool resp = (bool)(await App.MaestrosManager.AgregarImgCaso(Globales.GblUsuario, Globales.GblPassword, (string)retorno[1], Attachement, ".jpg", Mensaje))[0];
+                                    ErrorFotos = ErrorFotos || !resp;
 
                                 }
                             }
                         }
 
                         // The number is shown only after all uploads have been attempted.
-                        await DisplayAlert("Nuevo Caso", "Se ha registrado su caso con el número " +(string)retorno[1], "Aceptar");
+                        await DisplayAlert("Nuevo Caso", "Se ha registrado su caso con el número " +(string)retorno[1] + (ErrorFotos ? ", pero ocurrio un error al adjuntar las fotografías" : ""), "Aceptar");
 
                         LimpiarDatos();
                     }
@@ -310,6 +315,15 @@ namespace HelpDesk
                 catch
                 {
                     ShowActivityIndicator(false);
+                    if (NumeroCaso != null)
+                    {
+                        await DisplayAlert("Nuevo Caso", "Se ha registrado su caso con el número " + NumeroCaso + ", pero ocurrio un error al adjuntar las fotografías", "Aceptar");
+                        LimpiarDatos();
+                    }
+                    else
+                    {
+                        await DisplayAlert("Nuevo Caso", "Ocurrio un error al momento de guardar, intente de nuevo", "Aceptar");
+                    }
                 }
             }
             else

@@ -183,6 +183,10 @@ namespace HelpDesk
                     ShowActivityIndicator(false);
                 }
             }
+            else
+            {
+                ShowActivityIndicator(false);
+            }
         }
 
         private void VerificarSesion()

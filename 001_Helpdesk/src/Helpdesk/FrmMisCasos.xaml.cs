@@ -695,6 +695,10 @@ namespace HelpDesk
                     CmdEnviar.IsEnabled = false;
                     CmdEnviar.BackgroundColor = Color.FromHex("#CCCCCC");
                 }
+                else
+                {
+                    VEnviandoMensaje = false;
+                }
             }
             catch
             {
@@ -862,9 +866,9 @@ namespace HelpDesk
 
         private void FnClickGaleria(object sender, EventArgs e)
         {
-            // This needs a detail to have been loaded with a non-null ImgCaso. An empty list
-            // leaves the gallery closed.
-            if (DetalleCaso.ImgCaso.Count > 0)
+            // This needs a detail to have been loaded. A missing or empty image list leaves the
+            // gallery closed.
+            if (DetalleCaso.ImgCaso != null && DetalleCaso.ImgCaso.Count > 0)
             {
                 this.PanCarouselGaleria.Children.Clear();
                 ObjCarouselZoom Caro = new ObjCarouselZoom();

@@ -20,7 +20,7 @@ namespace HelpDesk.Objetos
         /// <summary>
         /// Id del Cuadro de texto
         /// </summary>
-        private int VIndex = 0;
+        private int VIndex = -1;
 
         #region CHeigth
         /// <summary>

@@ -198,12 +198,20 @@ namespace HelpDesk.Objetos
         }
         private async void LanzarCamara()
         {
-            var file = await CrossMedia.Current.TakePhotoAsync(new StoreCameraMediaOptions
+            MediaFile file;
+            try
             {
-                PhotoSize = PhotoSize.Medium,
-                CompressionQuality = 70,
-                SaveToAlbum = true
-            });
+                file = await CrossMedia.Current.TakePhotoAsync(new StoreCameraMediaOptions
+                {
+                    PhotoSize = PhotoSize.Medium,
+                    CompressionQuality = 70,
+                    SaveToAlbum = true
+                });
+            }
+            catch (Exception)
+            {
+                return;
+            }
             var image = file;
             // A null file means the user cancelled, so the current photo and FotoArray are kept.
             if (image == null)
@@ -227,12 +235,20 @@ namespace HelpDesk.Objetos
         }
         private async void LanzarGaleria()
         {
-            var file = await CrossMedia.Current.PickPhotoAsync(new PickMediaOptions
+            MediaFile file;
+            try
             {
-                PhotoSize = PhotoSize.Medium,
-                CompressionQuality = 70,
-                SaveMetaData = true
-            });
+                file = await CrossMedia.Current.PickPhotoAsync(new PickMediaOptions
+                {
+                    PhotoSize = PhotoSize.Medium,
+                    CompressionQuality = 70,
+                    SaveMetaData = true
+                });
+            }
+            catch (Exception)
+            {
+                return;
+            }
             var image = file;
             if (image == null)
                 return;

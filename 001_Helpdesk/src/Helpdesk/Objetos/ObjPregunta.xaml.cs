@@ -181,17 +181,17 @@ namespace HelpDesk.Objetos
 
         /// <summary>
         /// Multiple-choice handler. It rebuilds the answer from scratch on every press, reading
-        /// PanRespuesta only, so buttons placed in PanRespuesta2 are never counted.
+        /// PanRespuesta and then PanRespuesta2.
         /// </summary>
         private void onSelectedRespV(object sender, System.EventArgs e)
         {
             VRespuesta = "";
             ObjImageButton send = ((ObjImageButton)sender);
-            for (int x = 0; x <= PanRespuesta.Children.Count - 1; x += 1)
+            for (int x = 0; x <= PanRespuesta.Children.Count + PanRespuesta2.Children.Count - 1; x += 1)
             {
                 try
                 {
-                    ObjImageButton control = ((ObjImageButton)PanRespuesta.Children[x]);
+                    ObjImageButton control = ((ObjImageButton)(x < PanRespuesta.Children.Count ? PanRespuesta.Children[x] : PanRespuesta2.Children[x - PanRespuesta.Children.Count]));
 
                     if (control.Selected)
                     {

@@ -59,7 +59,7 @@ namespace helpdesk.helpdesk
                 new SqlParameter("@pcname",hf_name.Value),
                  new SqlParameter("@optype","增加日志"),
                 new SqlParameter("@contents",txt_contents.Text) ,
-                new SqlParameter("@opuser",hf_opuser.Value) ,
+                new SqlParameter("@opuser",UserHelper.GetUserName) ,
                 new SqlParameter("@code",hf_code.Value) 
                                   };
             DBHelper.Instance.ExeNonquery(s, parms);

@@ -31,11 +31,6 @@ namespace helpdesk.helpdesk
                 }
                 filename = "../temp/" + DateTime.Now.ToString("yyyyMMddHHmmss") + ext;
                 FileUpload1.SaveAs(Server.MapPath(filename));
-                
-                if (cb_del.Checked)
-                {
-                    DBHelper.Instance.ExeNonquery(" truncate table  helpdesk_asset_pj ");
-                }
             }
             System.Data.DataTable exceltbl = ExcelHelper.ExcelToTable(filename);
 
@@ -63,55 +58,72 @@ namespace helpdesk.helpdesk
             System.Data.SqlClient.SqlCommand cmd = new System.Data.SqlClient.SqlCommand();
             cmd.Connection = con;
             con.Open();
+            System.Data.SqlClient.SqlTransaction tran = con.BeginTransaction();
+            cmd.Transaction = tran;
             string sql = "";
             string _tag = "";
             string zijiao = "";
-            foreach (System.Data.DataRow dr in dtSource.Rows)
+            try
             {
-                string pcid = "";
-                sql = "";
-                _tag = dr["配件资产编号"].ToString();
-                zijiao = dr["归属主设备编号"].ToString();
-                if (zijiao != "")
+                if (cb_del.Checked)
                 {
-                    System.Data.DataRow[] pcfind = adstemp.Tables[0].Select("code='" + zijiao + "'");
-                    if (pcfind.Length > 0)
+                    cmd.CommandText = " truncate table  helpdesk_asset_pj ";
+                    cmd.ExecuteNonQuery();
+                }
+                foreach (System.Data.DataRow dr in dtSource.Rows)
+                {
+                    string pcid = "";
+                    sql = "";
+                    _tag = dr["配件资产编号"].ToString();
+                    zijiao = dr["归属主设备编号"].ToString();
+                    if (zijiao != "")
                     {
-                        pcid = pcfind[0]["id"].ToString();
+                        System.Data.DataRow[] pcfind = adstemp.Tables[0].Select("code='" + zijiao + "'");
+                        if (pcfind.Length > 0)
+                        {
+                            pcid = pcfind[0]["id"].ToString();
+                        }
                     }
-                }
-                cmd.Parameters.Clear();
-                cmd.Parameters.AddWithValue("@assettag", _tag);
-                cmd.Parameters.AddWithValue("@pcid", pcid);
-                cmd.Parameters.AddWithValue("@opdate", opdate);
-                sql = "if ( not exists ( select * from helpdesk_asset_pj where assettag=@assettag ))  begin insert into helpdesk_asset_pj (assettag, pcid , ";
-                foreach (KeyValuePair<string, string> _item in dic)
-                {
-                    sql += _item.Value + ",";
-                }
+                    cmd.Parameters.Clear();
+                    cmd.Parameters.AddWithValue("@assettag", _tag);
+                    cmd.Parameters.AddWithValue("@pcid", pcid);
+                    cmd.Parameters.AddWithValue("@opdate", opdate);
+                    sql = "if ( not exists ( select * from helpdesk_asset_pj where assettag=@assettag ))  begin insert into helpdesk_asset_pj (assettag, pcid , ";
+                    foreach (KeyValuePair<string, string> _item in dic)
+                    {
+                        sql += _item.Value + ",";
+                    }
 
-                sql += " opdate ) values (@assettag, @pcid, ";
-                int index = 0;
-                foreach (KeyValuePair<string, string> _item in dic)
-                {
-                    string paramName = "@p" + index;
-                    sql += paramName + ",";
-                    cmd.Parameters.AddWithValue(paramName, Convert.ToString(dr[_item.Key]));
-                    index++;
-                }
-                sql += " @opdate)  end ";
-                sql += " else  begin  update helpdesk_asset_pj set  ";
-                index = 0;
-                foreach (KeyValuePair<string, string> _item in dic)
-                {
-                    sql += _item.Value + "=@p" + index + ", ";
-                    index++;
-                }
-                sql += " opdate=@opdate , pcid=@pcid where assettag=@assettag ";
+                    sql += " opdate ) values (@assettag, @pcid, ";
+                    int index = 0;
+                    foreach (KeyValuePair<string, string> _item in dic)
+                    {
+                        string paramName = "@p" + index;
+                        sql += paramName + ",";
+                        cmd.Parameters.AddWithValue(paramName, Convert.ToString(dr[_item.Key]));
+                        index++;
+                    }
+                    sql += " @opdate)  end ";
+                    sql += " else  begin  update helpdesk_asset_pj set  ";
+                    index = 0;
+                    foreach (KeyValuePair<string, string> _item in dic)
+                    {
+                        sql += _item.Value + "=@p" + index + ", ";
+                        index++;
+                    }
+                    sql += " opdate=@opdate , pcid=@pcid where assettag=@assettag ";
 
-                sql += " end ";
-                cmd.CommandText = sql;
-                cmd.ExecuteNonQuery();
+                    sql += " end ";
+                    cmd.CommandText = sql;
+                    cmd.ExecuteNonQuery();
+                }
+                tran.Commit();
+            }
+            catch
+            {
+                tran.Rollback();
+                con.Close();
+                throw;
             }
             con.Close();
         }

@@ -41,10 +41,6 @@ namespace helpdesk.helpdesk
                 var f1 = DateTime.Now.ToString("yyyyMMddHHmmss");
                 fullname = "../temp/" + f1 + ext;
                 this.f.SaveAs(Server.MapPath(fullname));
-                if (cb_del.Checked == true)
-                {
-                    DBHelper.Instance.ExeNonquery(" truncate table  helpdesk_asset_software  ");
-                }
             }
             //2      读取temp文件
             DataTable dtsource = ExcelHelper.ExcelToTable(fullname);
@@ -91,6 +87,15 @@ namespace helpdesk.helpdesk
 
 
             conn.Open();
+            SqlTransaction tran = conn.BeginTransaction();
+            cmd.Transaction = tran;
+            try
+            {
+            if (this.f.HasFile == true && cb_del.Checked == true)
+            {
+                cmd.CommandText = " truncate table  helpdesk_asset_software  ";
+                cmd.ExecuteNonQuery();
+            }
             string uid = UserHelper.GetUserId.ToString();
             string uname = UserHelper.GetUserName;
             string strsql = "";
@@ -126,7 +131,12 @@ namespace helpdesk.helpdesk
 
             }
 
-            conn.Close();
+            tran.Commit();
+            }
+            finally
+            {
+                conn.Close();
+            }
         }
 
         public string GetColByText(DataTable all, string Value)

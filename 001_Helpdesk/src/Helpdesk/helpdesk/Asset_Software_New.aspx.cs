@@ -34,12 +34,28 @@ namespace helpdesk.helpdesk
         protected Label lbl_attachments;
 
         public int id = 0;
+
+        private static bool IsRemovalOf(string old, string val)
+        {
+            if (val.Length > old.Length) return false;
+            int n = 0;
+            while (n < val.Length && val[n] == old[n]) n++;
+            return old.EndsWith(val.Substring(n), StringComparison.Ordinal);
+        }
+
         protected void Page_Load(object sender, EventArgs e)
         {
             if (Request["t"] == "remove_attach")
             {
-                SqlParameter[] p = new SqlParameter[] { new SqlParameter("@attach", Request["attach"] ?? "") };
-                DBHelper.Instance.ExeNonquery("update helpdesk_asset_software set attachments=@attach where id=" + int.Parse(Request["id"]), p);
+                string attach = Request["attach"] ?? "";
+                int rid = int.Parse(Request["id"]);
+                DataTable cur = DBHelper.Instance.ExeDataSet("select attachments from helpdesk_asset_software where id=" + rid).Tables[0];
+                string old = cur.Rows.Count > 0 ? cur.Rows[0]["attachments"].ToString() : "";
+                if (IsRemovalOf(old, attach))
+                {
+                    SqlParameter[] p = new SqlParameter[] { new SqlParameter("@attach", attach) };
+                    DBHelper.Instance.ExeNonquery("update helpdesk_asset_software set attachments=@attach where id=" + rid, p);
+                }
 
                 Response.End();
             }

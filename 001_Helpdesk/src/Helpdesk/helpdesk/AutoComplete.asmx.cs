@@ -21,11 +21,13 @@ namespace Helpdesk.Helpdesk
             }
             string sql;
             sql = " select top " + count + " assettag from helpdesk_pc where assettag like '" + HelpdeskHelper.EscapeSql(prefixText) + "%'";
-            System.Data.SqlClient.SqlDataReader reader = DBHelper.Instance.ExeDataReader(sql);
             System.Collections.Generic.List<string> items = new System.Collections.Generic.List<string>();
-            while (reader.Read())
+            using (System.Data.SqlClient.SqlDataReader reader = DBHelper.Instance.ExeDataReader(sql))
             {
-                items.Add(reader["assettag"].ToString());
+                while (reader.Read())
+                {
+                    items.Add(reader["assettag"].ToString());
+                }
             }
 
             return items.ToArray();

@@ -133,7 +133,7 @@ public partial class Purchase_search : System.Web.UI.Page
         }
         else
         {
-            strsql =strsql+" and  createdate< '"+ enddate+"'";
+            strsql =strsql+" and  createdate< '"+ enddate.AddDays(1)+"'";
         }
 
 

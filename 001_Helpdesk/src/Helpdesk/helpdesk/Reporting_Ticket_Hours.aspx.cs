@@ -108,7 +108,7 @@ left join   users_usersinroles
 on users_users.uid=users_usersinroles.uid where rolename in ('supporter','supervisor','manager','administrators')
 ) U left join
 (
-  select   SUM(CAST(hour AS decimal(9,0))) count, handleid  from  helpdesk_lists where handledate>'" + today + "' and handledate<='" + ttomorrow + "' group by handleid ) T on U.uid=T.handleid     ";
+  select   SUM(CAST(hour AS float)) count, handleid  from  helpdesk_lists where handledate>'" + today + "' and handledate<='" + ttomorrow + "' group by handleid ) T on U.uid=T.handleid     ";
 
             // Style 111 turns handledate into a yyyy/mm/dd string, so hours are summed per
             // calendar day rather than per timestamp.
@@ -117,7 +117,7 @@ select * from
 ( select distinct users_users.uid, displayname   from  users_users 
 left join   users_usersinroles
 on users_users.uid=users_usersinroles.uid where rolename in ('supporter','supervisor','manager','administrators')
-) U left join (  select    SUM(CAST(hour AS decimal(9,0))) count, handleid, CONVERT(varchar(12) , handledate, 111 ) as handledate  from  helpdesk_lists where handledate>='" + today + "' and handledate<'" + ttomorrow + "' group by  handleid, CONVERT(varchar(12) , handledate, 111 ) ) T on U.uid=T.handleid\r\n";
+) U left join (  select    SUM(CAST(hour AS float)) count, handleid, CONVERT(varchar(12) , handledate, 111 ) as handledate  from  helpdesk_lists where handledate>='" + today + "' and handledate<'" + ttomorrow + "' group by  handleid, CONVERT(varchar(12) , handledate, 111 ) ) T on U.uid=T.handleid\r\n";
 
             // Only rows with a handler are counted. decimal(9,2) keeps two decimal places in this
             // total.

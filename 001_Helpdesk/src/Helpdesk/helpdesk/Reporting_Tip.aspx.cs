@@ -28,9 +28,9 @@ namespace helpdesk.helpdesk
             String sql="";
             // datediff(day, ...) <= 7 counts date boundaries, so tickets created from seven
             // calendar days ago through today are included.
-            sql = " select  top 3  contactname 姓名, COUNT(*)   报修个数   from helpdesk_lists where datediff(day,createdate,GETDATE())<=7   group by contactname ";
-            sql += "   select  top 3   contactdept 姓名, COUNT(*) 报修个数   from helpdesk_lists where datediff(day,createdate,GETDATE())<=7   group by contactdept   ";
-            sql += "  select  top 3   category1name 报修类别, COUNT(*) 报修个数   from helpdesk_lists where datediff(day,createdate,GETDATE())<=7   group by category1name    ";
+            sql = " select  top 3  contactname 姓名, COUNT(*)   报修个数   from helpdesk_lists where datediff(day,createdate,GETDATE())<=7   group by contactname order by COUNT(*) desc ";
+            sql += "   select  top 3   contactdept 姓名, COUNT(*) 报修个数   from helpdesk_lists where datediff(day,createdate,GETDATE())<=7   group by contactdept order by COUNT(*) desc   ";
+            sql += "  select  top 3   category1name 报修类别, COUNT(*) 报修个数   from helpdesk_lists where datediff(day,createdate,GETDATE())<=7   group by category1name order by COUNT(*) desc    ";
             // Casting hour to a number makes the sort numeric rather than textual.
             sql += " select  top 3  title 姓名, hour 花费时间  from helpdesk_lists where datediff(day,createdate,GETDATE())<=7   order by  CAST(hour AS decimal(9,0)) desc  ";
             // The channel is inferred from markers in the title. A title with neither marker

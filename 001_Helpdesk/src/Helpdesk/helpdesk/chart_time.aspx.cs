@@ -83,7 +83,7 @@ namespace Helpdesk.Helpdesk
                     break;
                 case "thisweek":
                     DateTime time2 = DateTime.Now;
-                    txt_startdate.Text = time2.AddDays((double)(1 - Convert.ToInt32(time2.DayOfWeek.ToString("d")))).ToString("yyyy-MM-dd");
+                    txt_startdate.Text = time2.AddDays((double)(-((Convert.ToInt32(time2.DayOfWeek.ToString("d")) + 6) % 7))).ToString("yyyy-MM-dd");
                     txt_todate.Text = time2.ToString("yyyy-MM-dd");
                     break;
                     

@@ -59,7 +59,7 @@ namespace Helpdesk.Helpdesk
                 txt_serialno.Text = reader["serialno"].ToString();
                 try
                 {
-                    this.ddl_types.SelectedItem.Text = reader["types"].ToString();
+                    this.ddl_types.SelectedIndex = this.ddl_types.Items.IndexOf(this.ddl_types.Items.FindByText(reader["types"].ToString()));
                     ddl_types.Enabled = false;
                 }
                 catch { }
@@ -67,7 +67,7 @@ namespace Helpdesk.Helpdesk
 
                 try
                 {
-                    this.ddl_usestatus.SelectedItem.Text = reader["usestatus"].ToString();
+                    this.ddl_usestatus.SelectedIndex = this.ddl_usestatus.Items.IndexOf(this.ddl_usestatus.Items.FindByText(reader["usestatus"].ToString()));
                 }
                 catch { }
                 txt_storein.Text = reader["storein"].ToString();

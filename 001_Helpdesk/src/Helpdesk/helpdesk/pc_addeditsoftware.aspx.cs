@@ -65,7 +65,7 @@ namespace Helpdesk.Helpdesk
 
                 try
                 {
-                    this.ddl_types.SelectedItem.Text = sdr["types"].ToString();
+                    this.ddl_types.SelectedIndex = this.ddl_types.Items.IndexOf(this.ddl_types.Items.FindByText(sdr["types"].ToString()));
                 }
                 catch { }
 

@@ -40,7 +40,7 @@ public partial class popuseranddept : System.Web.UI.Page
         }
 
 
-        string sScript = "<script language=javascript>window.opener.SetOpValue('" + tags + "');window.close();</script>";
+        string sScript = "<script language=javascript>window.opener.SetOpValue('" + HttpUtility.JavaScriptStringEncode(tags) + "');window.close();</script>";
         this.Page.RegisterStartupScript("returnvalue", sScript);
     }
 

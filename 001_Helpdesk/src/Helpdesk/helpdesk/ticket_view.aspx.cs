@@ -84,6 +84,11 @@ namespace Helpdesk.Helpdesk
 
         protected void Button1_Click(object sender, EventArgs e)
         {
+            if (!CanAccessTicket())
+            {
+                Response.Redirect("deny.aspx");
+                return;
+            }
             string userrole = "";
             if (issupport)
             {
@@ -266,7 +271,18 @@ namespace Helpdesk.Helpdesk
 
         protected void btn_spenthour_Click(object sender, EventArgs e)
         {
-            TicketsHelper.SpentHour(id, int.Parse(txt_spenthours.Text));
+            if (!CanAccessTicket())
+            {
+                Response.Redirect("deny.aspx");
+                return;
+            }
+            decimal hours;
+            if (!decimal.TryParse(txt_spenthours.Text, out hours))
+            {
+                Helper.Result(this, "请输入数字");
+                return;
+            }
+            TicketsHelper.SpentHour(id, hours);
             Helper.Result(this, "操作成功");
         }
 
@@ -473,15 +489,28 @@ namespace Helpdesk.Helpdesk
 
         protected void btnsolvedclose_Click(object sender, EventArgs e)
         {
+            if (issupport) uid = -1;
             TicketsHelper.CloseTicket(id, uid);
-            TicketsHelper.ChangeTicketProcessStatus(id, -1, "solved");
+            TicketsHelper.ChangeTicketProcessStatus(id, uid, "solved");
             Helper.ResultRefresh(this, "操作成功");
         }
         protected void ddl_method_SelectedIndexChanged(object sender, EventArgs e)
         {
+            if (!CanAccessTicket())
+            {
+                Response.Redirect("deny.aspx");
+                return;
+            }
             string sql = @" update helpdesk_lists set method=@method where id=" + id;
             DBHelper.Instance.ExeNonquery(sql, new SqlParameter[] { new SqlParameter("@method", ddl_method.SelectedItem.Value) });
 
+        }
+
+        private bool CanAccessTicket()
+        {
+            if (issupport) return true;
+            DataSet ds = TicketsHelper.GetTicketByid(id);
+            return ds.Tables[0].Rows.Count > 0 && int.Parse(ds.Tables[0].Rows[0]["uid"].ToString()) == uid;
         }
     }
 }

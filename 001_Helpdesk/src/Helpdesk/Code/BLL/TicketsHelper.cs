@@ -136,7 +136,7 @@ namespace Helpdesk.BLL
         /// <summary>
         /// 记下处理工时 (合计)
         /// </summary>
-        public static void SpentHour(int id, int hours)
+        public static void SpentHour(int id, decimal hours)
         {
             DBHelper.Instance.ExeNonquery("update helpdesk_lists set hour=@hours where id=@id", new SqlParameter("@hours", hours), new SqlParameter("@id", id));
         }

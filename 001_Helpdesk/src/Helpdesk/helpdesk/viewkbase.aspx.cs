@@ -20,6 +20,12 @@ namespace Helpdesk.Helpdesk
             {
                 int kbaseid = int.Parse(Request.QueryString["id"]);
                 DataSet ds = DBHelper.Instance.ExeDataSet(@" update helpdesk_kbase set click=click+1 where id=" + kbaseid + @"; select helpdesk_kbase.*,note from helpdesk_kbase left join helpdesk_kbcategory on helpdesk_kbase.kcatid=helpdesk_kbcategory.id where helpdesk_kbase.id=" + kbaseid);
+                if (ds.Tables.Count == 0 || ds.Tables[0].Rows.Count == 0)
+                {
+                    Response.StatusCode = 404;
+                    Response.SuppressContent = true;
+                    return;
+                }
                 /// 如果一个id对应的文章存放的类别为adminonly，那么没有权限的用户显示deny页面
                 string roles = ds.Tables[0].Rows[0]["note"].ToString().ToLower();
                 if (roles != "")

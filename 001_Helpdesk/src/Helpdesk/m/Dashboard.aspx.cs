@@ -84,7 +84,7 @@ namespace helpdesk.m
 
             if (rbl_types.SelectedItem.Value == "pending")
             {
-                sql = sql + " and status='status'  ";
+                sql = sql + " and status='pending'  ";
             }
 
             if (txt_key.Text != "")

@@ -76,14 +76,14 @@ namespace helpdesk.m
             this.lbl_priority.Text = "<span>" + row["priority"].ToString() + "</span>";
             this.lbl_status.Text = "<span >" + row["status"].ToString() + "</span>";
             this.lbl_isclose.Text = row["isclose"].ToString() == "1" ? "<font color=green>是</font>" : " <font color=red>否</font>";
-            this.lbl_title.Text = row["title"].ToString();
+            this.lbl_title.Text = Server.HtmlEncode(row["title"].ToString());
             title = Server.UrlEncode(row["title"].ToString());
             contactemail = Server.UrlEncode(row["contactemail"].ToString());
-            this.lbl_contents.Text = row["contents"].ToString();
-            lbl_contactdept.Text = row["contactdept"].ToString();
-            lbl_contactemail.Text = row["contactemail"].ToString();
-            lbl_contacttel.Text = "<a href='tel:"+row["contacttel"].ToString()+"'>"+row["contacttel"].ToString()+"</a>";
-            lbl_contactname.Text = row["contactname"].ToString();
+            this.lbl_contents.Text = Server.HtmlEncode(row["contents"].ToString());
+            lbl_contactdept.Text = Server.HtmlEncode(row["contactdept"].ToString());
+            lbl_contactemail.Text = Server.HtmlEncode(row["contactemail"].ToString());
+            lbl_contacttel.Text = "<a href='tel:"+Server.HtmlEncode(row["contacttel"].ToString())+"'>"+Server.HtmlEncode(row["contacttel"].ToString())+"</a>";
+            lbl_contactname.Text = Server.HtmlEncode(row["contactname"].ToString());
             method.Text = row["method"].ToString();
             if (row["hour"].ToString() == "")
             {
@@ -99,7 +99,7 @@ namespace helpdesk.m
             }
             catch { }
             var replycontent = DBHelper.Instance.ExeScalar("select top 1 contents from  helplist_reply where ticketid=" + id.ToString() + " order by id desc");
-            lbl_replycnt.Text = replycontent?.ToString() ?? "";
+            lbl_replycnt.Text = Server.HtmlEncode(replycontent?.ToString() ?? "");
         }
     }
 }

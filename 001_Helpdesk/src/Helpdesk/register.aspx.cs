@@ -56,7 +56,7 @@ namespace helpdesk
                        , image_small.Text, "", txt_title.Text, txt_staffcode.Text, txt_intro.Text, txt_mobile.Text, "");
             if (temp > 0)
             {
-                Response.Redirect(FormsAuthentication.GetRedirectUrl(temp.ToString(), true));
+                Response.Redirect(FormsAuthentication.GetRedirectUrl(temp.ToString(), true), false);
                 Helper.Refresh("users_users_");
                 Helper.Result(this, "注册成功", "default.aspx");
             }

@@ -11,6 +11,8 @@ using System.Reflection;
 
 public partial class JobPage : PageBase
 {
+    private bool saveCompleted;
+
     protected void Page_Load(object sender, EventArgs e)
     {
         if (!IsPostBack)
@@ -259,6 +261,7 @@ public partial class JobPage : PageBase
             }
 
             BuildJobFillFromJobID();
+            saveCompleted = true;
         }
     }
 
@@ -276,6 +279,15 @@ public partial class JobPage : PageBase
                 ErrorMessageLabel(TranslateSQLErrorMessage(@"PageIsInvalid"), LogType.LOG_DATABASE, @"PageIsInvalid");
                 return;
             }
+
+            if (!saveCompleted)
+            {
+                return;
+            }
+        }
+        else
+        {
+            return;
         }
 
         // set the parent job id 

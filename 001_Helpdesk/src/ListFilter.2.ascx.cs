@@ -139,6 +139,8 @@ public partial class ListFilter : System.Web.UI.UserControl
     /// <returns></returns>
     public object GetOrgunitID()
     {
+        if (AuthorityManage.CheckAuthority(ViewState, "001002") == false)
+            return Session["ID"].ToString();
         if (HiddenOrgunitID.Value == null || HiddenOrgunitID.Value.ToString() == "")
             return "0";
         else
@@ -179,7 +181,8 @@ public partial class ListFilter : System.Web.UI.UserControl
         string ScriptRun;
 
         #region 时间段判断
-        if (string.Compare(GetEndDate().ToString(), GetStartDate().ToString()) < 0)
+        DateTime endDate, startDate;
+        if (DateTime.TryParse(GetEndDate().ToString(), out endDate) && DateTime.TryParse(GetStartDate().ToString(), out startDate) && endDate < startDate)
         {
             ControlFactory.ShowMsgBox(false, Resources.LibResource.Warning.ToString(), Resources.LibResource.TimeError.ToString());
             return "";

@@ -23,7 +23,7 @@ public partial class ListHeader : System.Web.UI.UserControl
 			Response.Redirect("LoginPage.aspx");
 		}
 
-		Title.Text = Request.QueryString["title"];
+		Title.Text = Server.HtmlEncode(Request.QueryString["title"]);
 
 		// update the user login date every 10 minutes
 		if ((DateTime)Session["UpdateLoginDate"] < DateTime.Now) {
@@ -386,7 +386,7 @@ public partial class ListHeader : System.Web.UI.UserControl
 
 	protected void ImageButtonActiveDirectory_Click(object sender, ImageClickEventArgs e)
 	{
-		Response.Redirect("HomePage.aspx?title=" + Server.UrlEncode(Resource.AD_Setting));
+		Response.Redirect("ADSettings.aspx?title=" + Server.UrlEncode(Resource.AD_Setting));
 	}
 
 	protected void ImageButtonCsvTicket_Click(object sender, ImageClickEventArgs e)

@@ -36,7 +36,7 @@ public partial class Navigation : System.Web.UI.MasterPage
             Button_Logout.Text = Button_Logout.Text.ToUpper();
             // Enter in the search box clicks the search button and cancels the default submit, so
             // Enter never posts the form through another button.
-            SearchText.Attributes.Add("onkeydown", "if(event.which || event.keyCode){if ((event.which == 13) || (event.keyCode == 13)) {document.getElementById('" + Button_Search.UniqueID + "').click();return false;}} else {return true}; ");
+            SearchText.Attributes.Add("onkeydown", "if(event.which || event.keyCode){if ((event.which == 13) || (event.keyCode == 13)) {document.getElementById('" + Button_Search.ClientID + "').click();return false;}} else {return true}; ");
 
             OrgUnitList.DataValueField = "ORGUNIT_ID";
             OrgUnitList.DataTextField = "ORGUNIT_NAME";

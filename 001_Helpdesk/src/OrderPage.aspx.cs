@@ -340,7 +340,7 @@ public partial class OrderPage : BasePage
             }
             else
             {
-                sSQL2 = sSQL2.Replace(" ", "=?");
+                sSQL2 = sSQL2.Replace(" ", "=?").Replace(",", ", ");
                 objCommand.CommandText = "update TOrder set ORDER_TYPE_ID=?, ORDER_CATEGORY_ID=?, ORDER_STATUS_ID=?, ORDER_USER_ID=?, ORDER_ADMIN_ID=?, ORDER_CUSTOMER_ID=?, ORDER_SUBJECT_ID=?, ORDER_SUBJECT=?, ORDER_BODY=?, ORDER_ASSETTYPE_ID=?, ORDER_MODEL=?, ORDER_SUPPLIER=?, ORDER_QUANTITY=?, ORDER_PRICE=?, ORDER_UNITPRICE=?, ORDER_DATESHIPPED=?, ORDER_ORGUNIT_ID=?, ORDER_FLAGS=?" + sSQL2 + " where ORDER_ID = " + nID;
             }
 

@@ -85,6 +85,7 @@ public partial class OrgUnitList : BasePage, System.Web.SessionState.IRequiresSe
 
     protected void Button_Insert_Click(object sender, EventArgs e)
     {
+        OrgUnitID.Text = "0";
         Save();
         CSettings.Refresh();
     }

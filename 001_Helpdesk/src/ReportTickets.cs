@@ -37,7 +37,7 @@ public partial class ReportTickets : System.Web.UI.Page
             CHelpdesk o = new CHelpdesk();
             if (!IsPostBack)
             {
-                if (Convert.ToString(Request.QueryString["listtasks"]).Length > 0)
+                if (!string.IsNullOrEmpty(Request.QueryString["listtasks"]))
                 {
                     LabelChart1.Visible = false;
                     Chart1.Visible = false;
@@ -119,9 +119,9 @@ public partial class ReportTickets : System.Web.UI.Page
         // By default, set the sort direction to ascending.
         string sortDirection = GLOBAL.SORT_ASCENDING;
 
-        SortDirection = ViewState["SortDirection"].ToString();
+        SortDirection = Convert.ToString(ViewState["SortDirection"]);
         if (SortDirection.Length <= 0) SortDirection = GLOBAL.SORT_DESCENDING;
-        if (column != SortField)
+        if (column != Convert.ToString(ViewState["SortField"]))
         {
             SortDirection = GLOBAL.SORT_DESCENDING;
         }
@@ -155,7 +155,8 @@ public partial class ReportTickets : System.Web.UI.Page
     {
         try
         {
-            GridView1.Rows[0].Visible = false;
+            if (e.Row.RowType == DataControlRowType.DataRow && e.Row.RowIndex == 0)
+                e.Row.Visible = false;
         }
         catch (Exception ex)
         {

@@ -93,7 +93,7 @@ public partial class ResolutionTime : System.Web.UI.UserControl
             {
                 TypeList.Items.Insert(0, "");
                 TypeList.Items[0].Value = "0"; // empty selection
-                TypeList.SelectedIndex = 3;
+                TypeList.SelectedIndex = 0;
             }
 
             //populate dropdown with categories
@@ -153,6 +153,8 @@ public partial class ResolutionTime : System.Web.UI.UserControl
             Label1.Visible = true;
             Label1.Text = Resources.Resource.Error + ": " + oErr.Message.ToString();
             GLOBAL.LogMsg(Label1.Text);
+            myConnection.Close();
+            return;
         }
         if (myConnection.State == System.Data.ConnectionState.Open)
             myConnection.Close();

@@ -108,6 +108,12 @@ public partial class RolePage : BasePage
             Label1.Visible = true;
             Label1.Text = Resources.Resource.Error + ": " + ex.Message.ToString();
             GLOBAL.LogMsg(Label1.Text);
+
+            if (conn.State == ConnectionState.Open)
+            {
+                conn.Close();
+            }
+            return;
         }
 
         // Get ID of the newly created role.

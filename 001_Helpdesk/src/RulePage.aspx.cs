@@ -176,6 +176,11 @@ public partial class RulePage : BasePage, System.Web.SessionState.IRequiresSessi
     }
     protected void Button_Save_Click(object sender, EventArgs e)
     {
+        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, 52, 0, nID == 0 ? 2 : 8))
+        {
+            Response.Redirect("Default.aspx");
+        }
+
         bool success = false;
 
         // Open database connection
@@ -295,8 +300,11 @@ public partial class RulePage : BasePage, System.Web.SessionState.IRequiresSessi
     }
     protected void Button_Delete_Click(object sender, EventArgs e)
     {
-        // Delete does its own access check neither here nor in Page_Load; the button is only
-        // hidden.
+        // Delete needs access level 4 on object 52, the same level that shows the button.
+        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, 52, 0, 4))
+        {
+            Response.Redirect("Default.aspx");
+        }
         GLOBAL.DeleteRule(nID);
         Response.Redirect("RuleList.aspx");
     }

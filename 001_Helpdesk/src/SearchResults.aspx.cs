@@ -7,6 +7,7 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
 using System.Collections.Generic;
+using System.ComponentModel;
 using System.Data.OleDb;
 
 public partial class SearchResults : BasePage
@@ -135,8 +136,28 @@ public partial class SearchResults : BasePage
 	{
 		GridViewSortExpression = e.SortExpression;
 		int pageIndex = GridView1.PageIndex;
-		GridView1.DataSource = SortDataTable(GridView1.DataSource as DataTable, false);
+		GridView1.DataSource = SortDataTable(ToDataTable(results), false);
 		GridView1.DataBind();
 		GridView1.PageIndex = pageIndex;
+	}
+
+	private static DataTable ToDataTable(List<CSearchResult> list)
+	{
+		DataTable table = new DataTable();
+		PropertyDescriptorCollection props = TypeDescriptor.GetProperties(typeof(CSearchResult));
+		foreach (PropertyDescriptor p in props)
+		{
+			table.Columns.Add(p.Name, Nullable.GetUnderlyingType(p.PropertyType) ?? p.PropertyType);
+		}
+		foreach (CSearchResult item in list)
+		{
+			DataRow row = table.NewRow();
+			foreach (PropertyDescriptor p in props)
+			{
+				row[p.Name] = p.GetValue(item) ?? DBNull.Value;
+			}
+			table.Rows.Add(row);
+		}
+		return table;
 	}
 }

@@ -109,7 +109,7 @@ public class Service : System.Web.Services.WebService
 
         try
         {
-            if (Authentication.Username != "test" || Authentication.Password != "test")
+            if (String.IsNullOrEmpty(ConfigurationManager.AppSettings["UploadPassword"]) || Authentication.Username != ConfigurationManager.AppSettings["UploadUsername"] || Authentication.Password != ConfigurationManager.AppSettings["UploadPassword"])
             {
                 GLOBAL.LogMsg("UploadFile2: Error auth");
                 return "Error auth";
@@ -1212,7 +1212,7 @@ public class Service : System.Web.Services.WebService
                 {
                     int nDueTime = GLOBAL.GetObjectInt(System.Configuration.ConfigurationManager.AppSettings["ConfirmDueTime"]);
 
-                    string sCmd9 = "select *, dbo.fnGetBusinessHoursBetweenDates(DATEADD(HH, " + nDueTime.ToString() + ", CONFIRM_DATE), GETDATE()) as DUEHOURS from TConfirm, TConfirmDef, TEntityType where dbo.fnGetBusinessHoursBetweenDates(DATEADD(HH, 100, CONFIRM_DATE), GETDATE()) > 0 and CONFIRMDEF_ID = CONFIRM_CONFIRMDEF_ID and ENTITYTYPE_FLAG = CONFIRMDEF_ENTITYTYPE_FLAG and " +
+                    string sCmd9 = "select *, dbo.fnGetBusinessHoursBetweenDates(DATEADD(HH, " + nDueTime.ToString() + ", CONFIRM_DATE), GETDATE()) as DUEHOURS from TConfirm, TConfirmDef, TEntityType where dbo.fnGetBusinessHoursBetweenDates(DATEADD(HH, " + nDueTime.ToString() + ", CONFIRM_DATE), GETDATE()) > 0 and CONFIRMDEF_ID = CONFIRM_CONFIRMDEF_ID and ENTITYTYPE_FLAG = CONFIRMDEF_ENTITYTYPE_FLAG and " +
                              GLOBAL.MakeBitand("CONFIRM_FLAGS", 256, 0) + " and " + GLOBAL.MakeBitand("CONFIRMDEF_FLAGS", 256, 256) + " and " + GLOBAL.MakeBitand("CONFIRM_FLAGS", 128, 0);
 
                     OleDbCommand Cmd9 = new OleDbCommand(sCmd9, conn);
@@ -1437,7 +1437,7 @@ public class Service : System.Web.Services.WebService
                     sCmd = "select TICKET_ID from TSla, TTicket where SLA_CATEGORY_ID = TICKET_CATEGORY_ID and TICKET_DATEDUE is NULL and TICKET_ID = " + nTicketID.ToString() +
                         " and TICKET_ID in (select TICKET_ID from TOrder inner join TEntityLink on ENTITYLINK_ENTITYTYPE1_FLAG = " + ((int)GLOBAL.ENTITYTYPE.TICKET).ToString() + " and ENTITYLINK_ENTITYTYPE2_FLAG = " + ((int)GLOBAL.ENTITYTYPE.ORDER).ToString() + 
                         " inner join TTicket t on ENTITYLINK_ENTITY1_ID = TICKET_ID inner join TConfirm on CONFIRM_ENTITY_ID = ORDER_ID inner join TConfirmDef on CONFIRMDEF_ID = CONFIRM_CONFIRMDEF_ID and CONFIRM_ENTITYTYPE_FLAG = " + ((int)GLOBAL.ENTITYTYPE.ORDER).ToString() +
-                        " where ORDER_ID = ENTITYLINK_ENTITY2_ID and (CONFIRM_FLAGS & 7) = 2 or (CONFIRM_FLAGS & 7) = 3 group by TICKET_ID, (CONFIRM_FLAGS & 7) having count(*) - (select count(*) from TConfirm, TConfirmDef, TEntityLink, TOrder where CONFIRM_ENTITY_ID = ORDER_ID and ENTITYLINK_ENTITY1_ID = t.TICKET_ID and ENTITYLINK_ENTITY2_ID = ORDER_ID and ENTITYLINK_ENTITYTYPE1_FLAG = " + ((int)GLOBAL.ENTITYTYPE.TICKET).ToString() +
+                        " where ORDER_ID = ENTITYLINK_ENTITY2_ID and ((CONFIRM_FLAGS & 7) = 2 or (CONFIRM_FLAGS & 7) = 3) group by TICKET_ID, (CONFIRM_FLAGS & 7) having count(*) - (select count(*) from TConfirm, TConfirmDef, TEntityLink, TOrder where CONFIRM_ENTITY_ID = ORDER_ID and ENTITYLINK_ENTITY1_ID = t.TICKET_ID and ENTITYLINK_ENTITY2_ID = ORDER_ID and ENTITYLINK_ENTITYTYPE1_FLAG = " + ((int)GLOBAL.ENTITYTYPE.TICKET).ToString() +
                         " and ENTITYLINK_ENTITYTYPE2_FLAG = " + ((int)GLOBAL.ENTITYTYPE.ORDER).ToString() + " and CONFIRM_ENTITY_ID = ORDER_ID and CONFIRM_ENTITYTYPE_FLAG = " + ((int)GLOBAL.ENTITYTYPE.ORDER).ToString() + ") = 0)";
 
                     int n = GLOBAL.SqlGetNumber(sCmd);

@@ -141,6 +141,9 @@ public class Settings : BasePage, System.Web.SessionState.IRequiresSessionState 
 
     // Save settings
     protected void Button_Save_Click(object sender, EventArgs e) {
+        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, (int)ObjectPage.SettingsDisplay, 0, 8)) {
+            return;
+        }
         if (EmailPassword.Text != EmailPassword2.Text) {
             Label1.Visible = true;
             Label1.Text = Resource.PasswordsDoNotMatch;

@@ -241,14 +241,14 @@ public partial class SlaList : System.Web.UI.Page
             {
                 // A bare column name is the initial default set in Page_InitComplete, so the first
                 // click on that column flips it to descending.
-                if (ViewState["sort"].ToString().Split(' ').Length == 1)
+                if (ViewState["sort"].ToString().Split(' ').Length == 1 || ViewState["sort"].ToString().Split(' ')[1] == "ASC")
                 {
                     ViewState["sort"] = e.SortExpression.ToString() + " DESC";
                 }
                 else
                 {
-                    // Any stored direction on the same column becomes ascending, so repeated
-                    // clicks alternate DESC and ASC only after the first flip.
+                    // A stored DESC on the same column becomes ascending, so repeated
+                    // clicks alternate DESC and ASC.
                     ViewState["sort"] = e.SortExpression.ToString() + " ASC";
                 }
 

@@ -86,6 +86,13 @@ public partial class AddIns_TalroDor_Support : System.Web.UI.Page
         catch (Exception ex)
         {
             GLOBAL.LogMsg("Button_Submit_Click: " + ex.Message.ToString());
+            Label1.Visible = true;
+            Label1.Text = Resources.Resource.Error + ": " + ex.Message.ToString();
+            if (myConnection.State == ConnectionState.Open)
+            {
+                myConnection.Close();
+            }
+            return;
         }
         if (myConnection.State == ConnectionState.Open)
         {

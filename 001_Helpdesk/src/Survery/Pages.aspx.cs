@@ -250,7 +250,7 @@ public partial  class Pages : System.Web.UI.Page
                   {
                       if (item.Selected)
                       {
-                          value += item.Text;
+                          value += (value == "" ? "" : ",") + item.Text;
                       }
                   }
                   break;

@@ -69,7 +69,7 @@ public partial class TemplateList2 : BasePage
 		sSql += ", TEMPLATE_DESCRIPTION = @templateDescription";
 		sSql += ", TEMPLATE_SUBJECT = @templateSubject";
 		sSql += ", TEMPLATE_BODY = @templateBody";
-		sSql += " where TEMPLATE_ESCALATED = @templateId";
+		sSql += " where TEMPLATE_ID = @templateId";
 
 		objCommand = objConnection.CreateCommand();
 		objCommand.CommandText = sSql;

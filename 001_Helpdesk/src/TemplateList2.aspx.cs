@@ -47,6 +47,12 @@ public class TemplateList2 : BasePage, System.Web.SessionState.IRequiresSessionS
 
     protected void Button_Save_Click(object sender, EventArgs e)
     {
+        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.enumGUI.TemplateList, 0, (int)GLOBAL.enumRight.Update))
+        {
+            Response.Redirect("Default.aspx");
+            return;
+        }
+
         bool bSave = false;
 
         for (int i = 0; i < DataListTemplates2.Items.Count; i++)

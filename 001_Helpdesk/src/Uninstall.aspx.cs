@@ -47,12 +47,12 @@ public partial class AddIn_Uninstall : BasePage, IRequiresSessionState
 
             // Any language not listed below keeps en-US.
             string sCurrentCulture = "en-US";
-            // A missing Language parameter leaves sLanguage null, and ToUpper then throws before
-            // any culture is set.
-            if (sLanguage.ToUpper() == "Czech".ToUpper()) sCurrentCulture = "cs-CZ";
-            if (sLanguage.ToUpper() == "Polish".ToUpper()) sCurrentCulture = "pl-PL";
-            if (sLanguage.ToUpper() == "English".ToUpper()) sCurrentCulture = "en-US";
-            if (sLanguage.ToUpper() == "Russian".ToUpper()) sCurrentCulture = "ru-RU";
+            // A missing Language parameter leaves sLanguage null, which is compared as empty and
+            // keeps en-US.
+            if ((sLanguage ?? "").ToUpper() == "Czech".ToUpper()) sCurrentCulture = "cs-CZ";
+            if ((sLanguage ?? "").ToUpper() == "Polish".ToUpper()) sCurrentCulture = "pl-PL";
+            if ((sLanguage ?? "").ToUpper() == "English".ToUpper()) sCurrentCulture = "en-US";
+            if ((sLanguage ?? "").ToUpper() == "Russian".ToUpper()) sCurrentCulture = "ru-RU";
 
             sVersion = Request.QueryString["Version"];
 
@@ -77,11 +77,12 @@ public partial class AddIn_Uninstall : BasePage, IRequiresSessionState
         // title
         this.Page.Title = Resources.Resource.AddIn_Uninstall_Title;
 
-        // Runs on the first GET only; postbacks reuse the view state written in InitializeCulture,
+        // Runs on the first GET only; postbacks reuse the view state stored below,
         // so the logo link and tracking script are not rebuilt from the empty fields.
         if (IsPostBack == false)
         {
             Session["Initialized"] = "1";
+            this.ViewState["Language"] = this.sLanguage;
 
             String strGoogle = "<script src='http://www.google-analytics.com/urchin.js' type='text/javascript'>\r\n" +
                         "                        </script>\r\n" +

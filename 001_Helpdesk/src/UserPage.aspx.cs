@@ -115,11 +115,11 @@ public partial class UserPage : Page
     }
     if((bool)ds.GetDataValue("AWAY") == true)
     {
-      ds.LoadDataSet("GLOBAL", "GetProperty");
-      ds.Command.Parameters["@sPropertyName"].Value = "AWAYUNTILDATE";
-      ds.LoadDataSet();
+      DataService dsProperty = new DataService("GLOBAL", "GetProperty");
+      dsProperty.Command.Parameters["@sPropertyName"].Value = "AWAYUNTILDATE";
+      dsProperty.LoadDataSet();
 
-      DateTime dt = (DateTime)ds.GetDataValue("PROPERTY_VALUE");
+      DateTime dt = Convert.ToDateTime(dsProperty.GetDataValue("PROPERTY_VALUE"));
       AwayUntilDate.Text = dt.ToString(Resources.Resource.DateFormat);
     }
 
@@ -380,12 +380,12 @@ public partial class UserPage : Page
     LabelAwayUntil.Visible = false;
     AwayUntilDate.Text = Resources.Error.Msg008;
 
-    RoleList.SelectedValue = Resources.Error.Msg008;
+    RoleList.ClearSelection();
     RoleList.Enabled = false;
-    TypeList.SelectedValue = Resources.Error.Msg008;
+    TypeList.ClearSelection();
     TypeList.Enabled = false;
-    OrgUnitList.SelectedValue = Resources.Error.Msg008;
-    Language.SelectedValue = Resources.Error.Msg008;
+    OrgUnitList.ClearSelection();
+    Language.ClearSelection();
 
     Department.Text = Resources.Error.Msg008;
     Phone.Text = Resources.Error.Msg008;
@@ -486,7 +486,7 @@ public partial class UserPage : Page
         iLeaders = Convert.ToInt32(e.Row.Cells[4].Text);
         if(iLeaders == 1)
         {
-          e.Row.Cells[6].Text = Convert.ToString(386);
+          e.Row.Cells[6].Controls.Add(new LiteralControl(Convert.ToString(386)));
           ((CheckBox)e.Row.Cells[6].FindControl("chkSelect")).Enabled = false;
         }
         else
@@ -503,7 +503,7 @@ public partial class UserPage : Page
         iLeaders = Convert.ToInt32(e.Row.Cells[4].Text);
         if(iLeaders == 1)
         {
-          e.Row.Cells[6].Text = Convert.ToString(389);
+          e.Row.Cells[6].Controls.Add(new LiteralControl(Convert.ToString(389)));
           ((CheckBox)e.Row.Cells[6].FindControl("chkSelect")).Enabled = false;
         }
         else
@@ -533,7 +533,7 @@ public partial class UserPage : Page
       else if(((int)Session["nMember"] == 1) ||
               ((int)Session["nMember"] == 3))
       {
-        e.Row.Cells[6].Text = Convert.ToString(390);
+        e.Row.Cells[6].Controls.Add(new LiteralControl(Convert.ToString(390)));
         ((CheckBox)e.Row.Cells[6].FindControl("chkSelect")).Enabled = false;
       }
     }
@@ -592,7 +592,7 @@ public partial class UserPage : Page
         iLeaders = Convert.ToInt32(e.Row.Cells[2].Text);
         if(iLeaders == 1)
         {
-          e.Row.Cells[4].Text = Convert.ToString(386);
+          e.Row.Cells[4].Controls.Add(new LiteralControl(Convert.ToString(386)));
           ((CheckBox)e.Row.Cells[4].FindControl("chkSelect")).Enabled = false;
         }
         else
@@ -609,7 +609,7 @@ public partial class UserPage : Page
         iLeaders = Convert.ToInt32(e.Row.Cells[2].Text);
         if(iLeaders == 1)
         {
-          e.Row.Cells[4].Text = Convert.ToString(389);
+          e.Row.Cells[4].Controls.Add(new LiteralControl(Convert.ToString(389)));
           ((CheckBox)e.Row.Cells[4].FindControl("chkSelect")).Enabled = false;
         }
         else

@@ -23,22 +23,27 @@ namespace Worklog
             string password = pwd.Text;
 
 
-            //如果为空则可能有机器进行模拟修改密码
-            if (Session["c"] != null)
+            //按用户计数（不依赖会话），一天内尝试超过5次则暂停修改
+            string key = "c_" + uid;
+            Application.Lock();
+            object tries = Cache[key];
+            if (tries != null)
             {
-                int c = int.Parse(Session["c"].ToString());
+                int c = int.Parse(tries.ToString());
                 if (c > 5)//尝试超过5次则停止修改
                 {
+                    Application.UnLock();
                     Helper.Result(this, "你多次修改失败，系统暂停修改密码");
                     return;                
                 }
                 c++;
-                Session["c"] = c;                                
+                Cache.Insert(key, c, null, DateTime.Now.AddDays(1), System.Web.Caching.Cache.NoSlidingExpiration);
             }
             else
             {
-                Session["c"] = 0;
+                Cache.Insert(key, 0, null, DateTime.Now.AddDays(1), System.Web.Caching.Cache.NoSlidingExpiration);
             }
+            Application.UnLock();
 
 
             if (UsersHelper.GetPwd(int.Parse(uid), code, password))
@@ -47,6 +52,7 @@ namespace Worklog
                 string sql = "delete from users_getpwd where display=" + (int.Parse(Request.QueryString["code"])).ToString() + " and uid=" + (int.Parse(Request.QueryString["uid"])).ToString();
 
                 DBHelper.Instance.ExeNonquery(sql);
+                Cache.Remove(key);
 
 
                 Helper.Result(this, "修改成功", "login.aspx");

@@ -63,11 +63,11 @@ from kb_cat where path like '." + initcatId + ".%' and     isdel=0 order by  ord
                         string t = "";
                         if (item[idCol].ToString() == initcatId.ToString())
                         {
-                            t = "{\"href\":\"#" + item[idCol] + "$" + item["path"] + "\",\"link\":\"false\", \"text\":\"" + item[txtCol] + "\", \"status\":{\"expanded\": true, \"selected\":true}";
+                            t = "{\"href\":\"#" + item[idCol] + "$" + item["path"] + "\",\"link\":\"false\", \"text\":\"" + HttpUtility.JavaScriptStringEncode(item[txtCol].ToString()) + "\", \"status\":{\"expanded\": true, \"selected\":true}";
                         }
                         else
                         {
-                            t = "{\"href\":\"#" + item[idCol] + "$" + item["path"] + "\",\"link\":\"false\", \"text\":\"" + item[txtCol] + "\"";
+                            t = "{\"href\":\"#" + item[idCol] + "$" + item["path"] + "\",\"link\":\"false\", \"text\":\"" + HttpUtility.JavaScriptStringEncode(item[txtCol].ToString()) + "\"";
                         }
 
                         treesb.Append(t);

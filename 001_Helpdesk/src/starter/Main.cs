@@ -51,6 +51,8 @@ namespace starter
             catch (Exception ex)
             {
                 logger.Error("Update/Install fehlgeschlagen: ", ex);
+                // Without version information the installed client is started as it is.
+                StartAndHide(0);
             }
         }
 

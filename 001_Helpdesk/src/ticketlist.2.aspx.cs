@@ -708,7 +708,8 @@ public partial class TicketList : System.Web.UI.Page
                             ButtonExpand.ImageUrl = "~/images/collapse.gif";
                         }
 
-                        GridView MyGridView = (GridView)this.LoadControl("ListColumns.ascx");
+                        Control ListColumns = this.LoadControl("ListColumns.ascx");
+                        GridView MyGridView = FindGridView(ListColumns);
                         MyGridView.ID = "Expanded_Ticket_GridView_1";
 
                         MyGridView.AutoGenerateColumns = false;
@@ -731,7 +732,7 @@ public partial class TicketList : System.Web.UI.Page
 
                         MyGridView.DataBind();
 
-                        Expanded1.Controls.Add(MyGridView);
+                        Expanded1.Controls.Add(ListColumns);
                     }
 
                     MyGridView1.SelectedIndex = Convert.ToInt32(e.CommandArgument);
@@ -748,6 +749,23 @@ public partial class TicketList : System.Web.UI.Page
                     return;
                 }
             }
+    }
+
+    private static GridView FindGridView(Control parent)
+    {
+        foreach (Control child in parent.Controls)
+        {
+            GridView grid = child as GridView;
+            if (grid == null)
+            {
+                grid = FindGridView(child);
+            }
+            if (grid != null)
+            {
+                return grid;
+            }
+        }
+        return null;
     }
 
     void MyGridView_DataBinding(object sender, EventArgs e)

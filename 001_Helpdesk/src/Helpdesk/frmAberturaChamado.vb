@@ -130,9 +130,11 @@ Public Class frmAberturaChamado
         sql = sql & "id_cliente=" & txtCodigo.Text & ","
         sql = sql & "sigla='" & Replace(Replace(txtSigla.Text, "'", "''"), "\", "\\") & "',"
         sql = sql & "data_hora='" & Format(data_, "yyyy-MM-dd HH:mm:ss") & "',"
-        sql = sql & "data_hora_abertura='" & Format(data_, "yyyy-MM-dd HH:mm:ss") & "',"
+        If txtProtocolo.Text.Length = 0 Then
+            sql = sql & "data_hora_abertura='" & Format(data_, "yyyy-MM-dd HH:mm:ss") & "',"
+        End If
         sql = sql & "id_usuario=" & usuario.id & ","
-        sql = sql & "nome_usuario='" & usuario.nome & "',"
+        sql = sql & "nome_usuario='" & EscaparTexto(usuario.nome) & "',"
         sql = sql & "descricao='" & Replace(Replace(txtDescricao.Text, "'", "''"), "\", "\\") & "',"
         sql = sql & "descricao_rtf='" & Replace(Replace(txtDescricao.Rtf, "\", "¢"), "'", "£") & "',"
         If rbManutencao.Checked Then
@@ -159,12 +161,12 @@ Public Class frmAberturaChamado
 
         If cmbSolicitante.SelectedIndex > -1 Then
             sql = sql & "id_solicitante=" & Chr(34) & Mid(cmbSolicitante.Text, 1, 5) & Chr(34) & ","
-            sql = sql & "nome_solicitante=" & Chr(34) & Mid(cmbSolicitante.Text, 9) & Chr(34) & ","
-            sql = sql & "email_solicitante=" & Chr(34) & email_solicitante & Chr(34) & ","
+            sql = sql & "nome_solicitante=" & Chr(34) & EscaparTexto(Mid(cmbSolicitante.Text, 9)) & Chr(34) & ","
+            sql = sql & "email_solicitante=" & Chr(34) & EscaparTexto(email_solicitante) & Chr(34) & ","
         End If
         If cmbSistema.SelectedIndex > -1 Then
             sql = sql & "id_sistema=" & Chr(34) & Mid(cmbSistema.Text, 1, 5) & Chr(34) & ","
-            sql = sql & "nome_sistema=" & Chr(34) & Mid(cmbSistema.Text, 9) & Chr(34) & ","
+            sql = sql & "nome_sistema=" & Chr(34) & EscaparTexto(Mid(cmbSistema.Text, 9)) & Chr(34) & ","
         End If
 
         If chamado_por_email = "S" Then
@@ -194,20 +196,26 @@ Public Class frmAberturaChamado
 
         If Consultar(sql, rs) Then
             If rs.RecordCount > 0 Then
+                Dim arquivo As String = My.Application.Info.DirectoryPath & "\qwerty.tmp"
+                Dim objStream As New ADODB.Stream
                 Try
-                    Dim arquivo As String = My.Application.Info.DirectoryPath & "\qwerty.tmp"
                     pbImagem.Image.Save(arquivo)
-                    Dim objStream As New ADODB.Stream
                     With objStream
                         .Type = StreamTypeEnum.adTypeBinary
                         .Open()
                         .LoadFromFile(arquivo)
                         rs.Fields("imagem_anexo").Value = .Read
+                        .Close()
                         rs.Update()
                     End With
                     File.Delete(arquivo)
 
                 Catch ex As Exception
+                    If pbImagem.Image IsNot Nothing Then
+                        MsgBox("Erro ao gravar a imagem anexa: " & ex.Message, MsgBoxStyle.Critical)
+                    End If
+                Finally
+                    If File.Exists(arquivo) Then File.Delete(arquivo)
                 End Try
             End If
             rs.Close()
@@ -536,6 +544,7 @@ Public Class frmAberturaChamado
             frmAguarde.Close()
             lblStatusEmail.Text = "Email enviado com sucesso."
         Catch ex As Exception
+            frmAguarde.Close()
             MsgBox("Problemas ao enviar email: " & ex.Message, MsgBoxStyle.Critical)
             lblStatusEmail.Text = "Falha ao enviar email."
         End Try
@@ -544,24 +553,24 @@ Public Class frmAberturaChamado
     Private Sub btNegrito_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btNegrito.Click
         Dim fonte As String = txtDescricao.Font.Name
         Dim tamanho As Single = txtDescricao.Font.Size + 2
-        Dim negrito As Boolean = txtDescricao.Font.Bold
+        Dim negrito As Boolean = txtDescricao.SelectionFont IsNot Nothing AndAlso txtDescricao.SelectionFont.Bold
 
         If negrito = False Then
             txtDescricao.SelectionFont = New Font(fonte, tamanho, FontStyle.Bold)
         Else
-            txtDescricao.SelectionFont = New Font(fonte, tamanho, FontStyle.Regular)
+            txtDescricao.SelectionFont = New Font(fonte, txtDescricao.Font.Size, FontStyle.Regular)
         End If
     End Sub
 
     Private Sub btItalico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btItalico.Click
         Dim fonte As String = txtDescricao.Font.Name
         Dim tamanho As Single = txtDescricao.Font.Size
-        Dim italico As Boolean = txtDescricao.Font.Italic
+        Dim italico As Boolean = txtDescricao.SelectionFont IsNot Nothing AndAlso txtDescricao.SelectionFont.Italic
 
         If italico = False Then
             txtDescricao.SelectionFont = New Font(fonte, tamanho, FontStyle.Italic)
         Else
-            txtDescricao.SelectionFont = New Font(fonte, tamanho, FontStyle.Italic)
+            txtDescricao.SelectionFont = New Font(fonte, tamanho, FontStyle.Regular)
         End If
     End Sub
 

@@ -29,6 +29,7 @@ Public Class frmAdmTecnico
 
             End If
         End If
+        If rstAux.State = ADODB.ObjectStateEnum.adStateOpen Then rstAux.Close()
 
     End Sub
     Private Sub PesquisarListaAtendimentoPorTecnico(ByVal id_tecnico As Double)
@@ -59,6 +60,7 @@ Public Class frmAdmTecnico
                 Loop
             End If
         End If
+        If rstAux.State = ADODB.ObjectStateEnum.adStateOpen Then rstAux.Close()
     End Sub
 #End Region
 

@@ -10,18 +10,19 @@ Public Class frmBugReport
         Try
             Dim Srect As New Size(My.Computer.Screen.Bounds.Width, My.Computer.Screen.Bounds.Height)
             Dim NewBitmap As New Bitmap(My.Computer.Screen.Bounds.Width, My.Computer.Screen.Bounds.Height)
-            Dim Graph As Graphics = Graphics.FromImage(NewBitmap)
-            ' Load runs before the form is shown, so this dialog stays out of the capture; only
-            ' the primary screen is copied.
-            Graph.CopyFromScreen(New Point(0, 0), New Point(0, 0), Srect)
-            NewBitmap.Save("c:\tela.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            Using Graph As Graphics = Graphics.FromImage(NewBitmap)
+                ' Load runs before the form is shown, so this dialog stays out of the capture; only
+                ' the primary screen is copied.
+                Graph.CopyFromScreen(New Point(0, 0), New Point(0, 0), Srect)
+            End Using
 
             Me.PicPrintScreen.Image = NewBitmap
             ' Stretching ignores aspect ratio to fit the whole screen.
             Me.PicPrintScreen.SizeMode = PictureBoxSizeMode.StretchImage
+            NewBitmap.Save("c:\tela.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
 
         Catch ex As Exception
-
+            If Me.PicPrintScreen.Image Is Nothing Then MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
         ' Os problemas são os sistemas cadastrados; o item "Todos" serve só aos filtros dos relatórios.

@@ -93,6 +93,7 @@ Public Class frmClienteSistema
                     txtVIP.Text = "SIM"
                 End If
             End If
+            RS.Close()
         End If
 
 
@@ -108,6 +109,7 @@ Public Class frmClienteSistema
                 Loop
 
             End If
+            RS2.Close()
         End If
 
     End Sub
@@ -144,6 +146,7 @@ Public Class frmClienteSistema
                 txtCodSistema.Text = Format(id, "00000")
                 txtDescrSistema.Text = RS.Fields("descricao").Value
             End If
+            RS.Close()
         End If
     End Sub
 
@@ -181,7 +184,16 @@ Public Class frmClienteSistema
         SQL = SQL & "descricao_sistema='" & SqlTexto(txtDescrSistema.Text) & "'"
 
 
-        Executar(SQL)
+        Dim JaVinculado As Boolean = False
+        Dim RSExiste As New ADODB.Recordset
+        If Consultar("select id_sistema from cliente_sistema where id_cliente='" & SqlTexto(txtCodigo.Text) & "' and id_sistema='" & SqlTexto(txtCodSistema.Text) & "'", RSExiste) Then
+            JaVinculado = RSExiste.RecordCount > 0
+            RSExiste.Close()
+        End If
+
+        If Not JaVinculado Then
+            Executar(SQL)
+        End If
 
         If txtCodSistema.Text.Length <= 0 Then
             Try
@@ -250,6 +262,8 @@ Public Class frmClienteSistema
                     rpt.Load(My.Application.Info.DirectoryPath & "\rel\relClienteSistema.rpt")
                 Catch ex As Exception
                     MsgBox("Não foi possível localizar o arquivo `relClienteSistema.rpt`!", MsgBoxStyle.Critical)
+                    RS.Close()
+                    rpt.Dispose()
                     frmAguarde.Close()
                     Exit Sub
                 End Try

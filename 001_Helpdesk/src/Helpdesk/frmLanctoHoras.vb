@@ -176,7 +176,9 @@ Public Class frmLanctoHoras
 
             Executar(Sql)
 
-            txtPrincipal.Text = getLastID("time_sheet", "id")
+            If txtPrincipal.Text.Length = 0 Then
+                txtPrincipal.Text = getLastID("time_sheet", "id")
+            End If
 
             Dim rsi As New Recordset
             Sql = "SELECT `id`, `imagem_anexo` "
@@ -193,9 +195,16 @@ Public Class frmLanctoHoras
                         stm.Open()
                         stm.LoadFromFile(arquivo)
                         rsi.Fields("imagem_anexo").Value = stm.Read
+                        stm.Close()
                         rsi.Update()
                         File.Delete(arquivo)
                     Catch ex As Exception
+                        If pbImagem.Image IsNot Nothing Then
+                            MsgBox(ex.Message, vbCritical, "Erro ao salvar")
+                            If File.Exists(arquivo) Then File.Delete(arquivo)
+                            rsi.Close()
+                            Exit Sub
+                        End If
                     End Try
                 End If
                 rsi.Close()
@@ -411,13 +420,13 @@ Public Class frmLanctoHoras
     Private Sub btNegrito_Click(sender As System.Object, e As System.EventArgs) Handles btNegrito.Click
         Dim fontName As String = txtDescricao.Font.Name
         Dim fontSize As Single = txtDescricao.Font.Size + 2.0F
-        Dim fontBold As Boolean = txtDescricao.Font.Bold
+        Dim fontBold As Boolean = txtDescricao.SelectionFont IsNot Nothing AndAlso txtDescricao.SelectionFont.Bold
 
         'Add a bold font to the text
         If fontBold = False Then
             txtDescricao.SelectionFont = New Font(fontName, fontSize, FontStyle.Bold)
         Else
-            txtDescricao.SelectionFont = New Font(fontName, fontSize, FontStyle.Regular)
+            txtDescricao.SelectionFont = New Font(fontName, txtDescricao.Font.Size, FontStyle.Regular)
         End If
 
     End Sub
@@ -425,12 +434,12 @@ Public Class frmLanctoHoras
     Private Sub btItalico_Click(sender As System.Object, e As System.EventArgs) Handles btItalico.Click
         Dim fontName As String = txtDescricao.Font.Name
         Dim fontSize As Single = txtDescricao.Font.Size
-        Dim fontItalic As Boolean = txtDescricao.Font.Italic
+        Dim fontItalic As Boolean = txtDescricao.SelectionFont IsNot Nothing AndAlso txtDescricao.SelectionFont.Italic
 
         If fontItalic = False Then
             txtDescricao.SelectionFont = New Font(fontName, fontSize, FontStyle.Italic)
         Else
-            txtDescricao.SelectionFont = New Font(fontName, fontSize, FontStyle.Italic)
+            txtDescricao.SelectionFont = New Font(fontName, fontSize, FontStyle.Regular)
         End If
     End Sub
 

@@ -114,26 +114,24 @@ Public Class frmRelBug
 
                 If Consultar("SELECT * FROM `bug_det` ORDER BY `data_hora` ASC ", rsSub) Then
                     If rsSub.RecordCount > 0 Then
-                        If rsSub.RecordCount > 0 Then
-                            cryRel.Subreports("reltBugDet").SetDataSource(rsSub)
-                            ' pSub tells the report whether the detail sub-report has data.
-                            cryRel.SetParameterValue("pSub", True)
-                        Else
-                            cryRel.SetParameterValue("pSub", False)
-                        End If
-
-                        Dim frmRel As New frmRelatorio
-                        frmRel.Text = "Relatório de Bugs"
-                        frmRel.cryRpt = cryRel
-
-                        frmRel.Show(Me)
+                        cryRel.Subreports("reltBugDet").SetDataSource(rsSub)
+                        ' pSub tells the report whether the detail sub-report has data.
+                        cryRel.SetParameterValue("pSub", True)
                     Else
-                        MsgBox("Sem registros para imprimir!", MsgBoxStyle.Exclamation)
+                        cryRel.SetParameterValue("pSub", False)
                     End If
-                    rst.Close()
+
+                    Dim frmRel As New frmRelatorio
+                    frmRel.Text = "Relatório de Bugs"
+                    frmRel.cryRpt = cryRel
+
+                    frmRel.Show(Me)
                     rsSub.Close()
                 End If
+            Else
+                MsgBox("Sem registros para imprimir!", MsgBoxStyle.Exclamation)
             End If
+            rst.Close()
         Else
             MsgBox("Erro ao consultar!", MsgBoxStyle.Critical)
         End If

@@ -54,8 +54,8 @@ Public Class frmRelChamado
         Dim RsRel As New ADODB.Recordset
         Dim RsItens As New ADODB.Recordset
 
-        ' Both bounds carry the pickers' time of day as well as the date.
-        strSQL = strSQL & " where data_hora between '" & Format(Me.txtDataInicial.Value, "yyyy-MM-dd HH:mm:ss") & "' and '" & Format(Me.txtDataFinal.Value, "yyyy-MM-dd HH:mm:ss") & "'"
+        ' The range runs from the start of the first day to the last second of the last day.
+        strSQL = strSQL & " where data_hora between '" & Format(Me.txtDataInicial.Value.Date, "yyyy-MM-dd HH:mm:ss") & "' and '" & Format(Me.txtDataFinal.Value.Date.AddDays(1).AddSeconds(-1), "yyyy-MM-dd HH:mm:ss") & "'"
 
         ' Index 0 means no filter. Otherwise the first five characters of the item text are taken
         ' as the id, so "00012 - X" gives id_sistema=00012.
@@ -97,6 +97,8 @@ Public Class frmRelChamado
                     ' frmAguarde.
                     Me.Enabled = True
                     frmAguarde.Close()
+                    RsRel.Close()
+                    RsItens.Close()
                     Exit Sub
                 End Try
                 cryRpt.SetDataSource(RsRel)
@@ -119,6 +121,8 @@ Public Class frmRelChamado
             RsItens.Close()
         Else
             MsgBox("Erro ao consultar!", MsgBoxStyle.Critical)
+            If RsRel.State = ADODB.ObjectStateEnum.adStateOpen Then RsRel.Close()
+            If RsItens.State = ADODB.ObjectStateEnum.adStateOpen Then RsItens.Close()
         End If
 
         Me.Enabled = True

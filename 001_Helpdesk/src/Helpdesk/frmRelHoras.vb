@@ -123,6 +123,7 @@ Public Class frmRelHoras
                     rptCrystal.Load(My.Application.Info.DirectoryPath & "\rel\relHoras.rpt")
                 Catch ex As Exception
                     MsgBox("Não foi possível localizar o arquivo `relHoras.rpt`!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
+                    rs.Close()
                     Me.Enabled = True
                     frmAguarde.Close()
                     Exit Sub
@@ -190,6 +191,7 @@ Public Class frmRelHoras
                 txtProtocolo.Text = rs.Fields("protocolo").Value
 
             End If
+            rs.Close()
         End If
     End Sub
 

@@ -52,9 +52,9 @@ Public Class frmSelecionarEmail
 
         If I < 1 Then Exit Sub
 
-        ' ReDim takes the upper bound, not the count, so 3 checked items give email(0..3) and the
-        ' last slot stays Nothing.
-        ReDim email(I)
+        ' ReDim takes the upper bound, not the count, so 3 checked items give email(0..2) and
+        ' every slot is filled.
+        ReDim email(I - 1)
         For Each eml As ListViewItem In lEmail.CheckedItems
             email(count) = eml.SubItems(1).Text
             count += 1

@@ -96,9 +96,7 @@ Module modMySQL
                 Desconectar()
                 ' Desconectar closed the link, so this overload reopens it with the stored
                 ' settings.
-                Conectar()
-                Consultar(sql, rs)
-                Consultar = True
+                Consultar = Conectar() AndAlso Consultar(sql, rs)
             Else
                 MsgBox("Erro ao consultar a expressão SQL, mensagem do banco de dados: " & ex.Message, vbCritical, "Erro!")
                 GravaErro("Erro na função Consultar(" & strBancoDados & "): " & ex.Message & "", sql)
@@ -121,9 +119,7 @@ Module modMySQL
                 'Lost connection to MySQL server during query
                 'MySQL server has gone away
                 Desconectar()
-                Conectar()
-                Executar(sql)
-                Executar = True
+                Executar = Conectar() AndAlso Executar(sql)
             Else
                 MsgBox("Erro ao executar a expressão SQL, mensagem do banco de dados: " & ex.Message, vbCritical, "Erro!")
                 GravaErro("Erro na função Executar(" & strBancoDados & "): " & ex.Message & "", sql)

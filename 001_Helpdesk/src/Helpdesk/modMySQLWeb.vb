@@ -93,8 +93,7 @@ Module modMySQLWeb
                 ' DesconectarWeb just closed the connection, so the parameterless overload reopens
                 ' it.
                 ConectarWeb()
-                ConsultarWeb(sql, rs)
-                ConsultarWeb = True
+                ConsultarWeb = ConsultarWeb(sql, rs)
             Else
                 MsgBox("Erro ao consultar a expressão SQL, mensagem do banco de dados: " & ex.Message, vbCritical, "Erro!")
                 GravaErro("Erro na função ConsultarWeb(" & strBancoDados & "): " & ex.Message & "", sql)
@@ -117,8 +116,7 @@ Module modMySQLWeb
                 'MySQL server has gone away
                 DesconectarWeb()
                 ConectarWeb()
-                ExecutarWeb(sql)
-                ExecutarWeb = True
+                ExecutarWeb = ExecutarWeb(sql)
             Else
                 MsgBox("Erro ao executar a expressão SQL, mensagem do banco de dados: " & ex.Message, vbCritical, "Erro!")
                 GravaErro("Erro na função ExecutarWeb(" & strBancoDados & "): " & ex.Message & "", sql)

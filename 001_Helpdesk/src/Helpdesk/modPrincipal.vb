@@ -184,7 +184,7 @@ Module modPrincipal
         strSql = "INSERT INTO `rastreamento` SET "
         strSql &= "`cod_usuario` = " & usuario.id & ", "
         strSql &= "`login_usuario` = '" & usuario.login & "', "
-        strSql &= "`descricao` = encode('" & descricao & "','<CHAVE_RASTREAMENTO>'), "
+        strSql &= "`descricao` = encode('" & Replace(Replace(descricao, "\", "\\"), "'", "''") & "','<CHAVE_RASTREAMENTO>'), "
         strSql &= "`data` = '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "' "
         Executar(strSql)
 
@@ -461,7 +461,7 @@ Module modPrincipal
 
         If Len(NumCentavos) = 4 Then
             If Val(Right(NumCentavos, 2)) > 50 Then
-                NumCentavos = Format(Val(NumCentavos / 100) + 1, "00")
+                NumCentavos = Format(Int(Val(NumCentavos) / 100) + 1, "00")
             Else
                 NumCentavos = Left(NumCentavos, 2)
             End If
@@ -940,6 +940,7 @@ Module modPrincipal
         Catch erro As Exception
             GravaErro("Erro ao compactar arquivo, mensagem: " & erro.Message, "")
             MsgBox("Erro ao compactar o arquivo! " & erro.Message, vbCritical, "Erro!")
+            apagar_arq_origem = False
         Finally
             zipSaida.Close()
             fsOrigem.Close()
@@ -977,6 +978,7 @@ Module modPrincipal
         Catch erro As Exception
             GravaErro("Erro ao descompactar arquivo, mensagem: " & erro.Message, "")
             MsgBox("Erro ao descompactar o arquivo! " & erro.Message, vbCritical, "Erro!")
+            apagar_arq_origem = False
         Finally
             fsOrigem.Close()
             fsDestino.Close()
@@ -1169,6 +1171,7 @@ Module modPrincipal
 
         Dim linha As String
         Dim comando_aberto As Boolean = False
+        Dim falha_atualizacao As Boolean = False
 
         ' Pegar a última versão de atualização do banco
         versao_bd_almox = GetConfigPrincipal("versao_bd_almox")
@@ -1191,7 +1194,7 @@ Module modPrincipal
                 If Len(linha) > 0 Then
                     If Left(linha, 9) = "--- BEG #" Then
                         ultima_versao_bd_almox = Mid(linha, 11, 4)
-                    ElseIf ultima_versao_bd_almox > versao_bd_almox Then
+                    ElseIf ultima_versao_bd_almox > versao_bd_almox And Not falha_atualizacao Then
                         If Left(linha, 7) = "--- END" Then
                             If Not Trim(str_comando) = "" Then
                                 ' Atualizar todos os bancos do produto
@@ -1208,6 +1211,7 @@ Module modPrincipal
                                             Try
                                                 dbConnectionUpdate.Execute(str_comando)
                                             Catch ex As Exception
+                                                falha_atualizacao = True
                                             End Try
                                             dbConnectionUpdate.Close()
 
@@ -1220,7 +1224,7 @@ Module modPrincipal
                                 End If
 
                                 ' Atualizar a configuração com o id da última atualização
-                                setConfigPrincipal("versao_bd_almox", ultima_versao_bd_almox)
+                                If Not falha_atualizacao Then setConfigPrincipal("versao_bd_almox", ultima_versao_bd_almox)
                             End If
 
                             comando_aberto = False
@@ -1311,7 +1315,7 @@ Module modPrincipal
         str_sql = "insert into medidor_historico set "
         str_sql &= "data='" & Format(Today, "yyyy-MM-dd") & "',"
         str_sql &= "id_medidor=" & id_medidor & ","
-        str_sql &= "descricao='" & texto & "',"
+        str_sql &= "descricao='" & Replace(Replace(texto, "\", "\\"), "'", "''") & "',"
         str_sql &= "id_usuario=" & usuario.id & ","
         str_sql &= "usuario='" & usuario.nome & "'"
 
@@ -1384,9 +1388,9 @@ Module modPrincipal
         For Each campo As Control In controle.Controls
 
             If TypeOf campo Is TextBox Then
-                DirectCast(campo, TextBox).ReadOnly = estado
+                DirectCast(campo, TextBox).ReadOnly = Not estado
             ElseIf TypeOf campo Is MaskedTextBox Then
-                DirectCast(campo, MaskedTextBox).ReadOnly = estado
+                DirectCast(campo, MaskedTextBox).ReadOnly = Not estado
             ElseIf TypeOf campo Is ComboBox Then
                 If DirectCast(campo, ComboBox).Items.Count > 0 Then
                     DirectCast(campo, ComboBox).Enabled = estado
@@ -1757,7 +1761,7 @@ Module modPrincipal
                         str_retorno &= "<tr>" & "<tr>" & "<td rowspan=1>" & data & "</td>" & "<td>" & hora & "</td>" & "<td><font color='000000'>" & historico & "</font></td>" & "</tr> "
                     ElseIf LCase(Left(historico, 17)) = "chamado encerrado" Then
                         str_retorno &= "<tr>" & "<tr>" & "<td rowspan=1>" & data & "</td>" & "<td>" & hora & "</td>" & "<td><font color='000000'>" & historico & "</font></td>" & "</tr> "
-                    ElseIf LCase(Left(historico, 25)) = "falha no teste" Then
+                    ElseIf LCase(Left(historico, 14)) = "falha no teste" Then
                         str_retorno &= "<tr>" & "<tr>" & "<td rowspan=1>" & data & "</td>" & "<td>" & hora & "</td>" & "<td><font color='000000'>" & historico & "</font></td>" & "</tr> "
                     ElseIf LCase(historico) = "reabertura" And CStr(descricao) <> "" Then
                         historico = "Chamado Reaberto em " & data & " às " & hora & " - " & descricao
@@ -1844,6 +1848,8 @@ Module modPrincipal
                         SMTPServerName = GetConfig("email.ServidorSMTP")
                         If Trim(SMTPServerName) = "" Then
                             MsgBox("Endereço SMTP não configurado, deve-se criar a configuração com a propriedade email.endereco.smtp e tentar novamente.", vbCritical)
+                            frmAguarde.Dispose()
+                            rs_solicitacoes.Close()
                             Exit Sub
                         End If
 
@@ -1854,6 +1860,8 @@ Module modPrincipal
                         client.Port = 587
                         If Trim(EmailFromAddress) = "" Then
                             MsgBox("Endereço de Email da Empresa não configurado, deve-se criar a configuração com a propriedade email.endereco.email e tentar novamente.", vbCritical)
+                            frmAguarde.Dispose()
+                            rs_solicitacoes.Close()
                             Exit Sub
                         End If
 

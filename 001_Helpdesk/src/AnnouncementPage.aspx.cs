@@ -156,7 +156,7 @@ public partial class AnnouncementPage : BasePage
             cmd.Parameters.Add("ANNOUNCEMENT_DATEEND", OleDbType.Date).Value = GLOBAL.MyParseDate(this.EndDate.Text);
             cmd.Parameters.Add("ANNOUNCEMENT_NAME", OleDbType.VarChar, 256).Value = this.Name.Text;
 
-            OleDbParameter objfield = new OleDbParameter("@ANNOUNCEMENT_BODY", OleDbType.VarBinary, Body.Value.Length);
+            OleDbParameter objfield = new OleDbParameter("@ANNOUNCEMENT_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(Body.Value));
             objfield.Value = System.Text.Encoding.Default.GetBytes(this.Body.Value);
             cmd.Parameters.Add(objfield);
            

@@ -519,7 +519,7 @@ public partial class EmailPage : BasePage
             oCmd.Parameters.Add("EMAIL_FROMEMAIL", OleDbType.VarChar, 256).Value = strFromMail;
             oCmd.Parameters.Add("EMAIL_TO", OleDbType.VarChar, 256).Value = To.Text;
             oCmd.Parameters.Add("EMAIL_CC", OleDbType.VarChar, 256).Value = CC.Text;
-            OleDbParameter oParam = new OleDbParameter("@EMAIL_BODY", OleDbType.VarBinary, Body.Value.Length);
+            OleDbParameter oParam = new OleDbParameter("@EMAIL_BODY", OleDbType.VarBinary, Encoding.Default.GetByteCount(Body.Value));
             oParam.Value = Encoding.Default.GetBytes(Body.Value);
             oCmd.Parameters.Add(oParam);
             oCmd.Parameters.Add("EMAIL_CRC", OleDbType.VarChar, 256).Value = "CRC";

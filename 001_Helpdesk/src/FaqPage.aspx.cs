@@ -189,11 +189,11 @@ public partial class FaqPage : BasePage
       myCommand.Parameters.Add("FAQ_NUMBER", OleDbType.VarChar, 64).Value = nFaqNumber.ToString();
       myCommand.Parameters.Add("FAQ_SYMPTOMS", OleDbType.VarChar, 256).Value = Symptoms.Text;
 
-      OleDbParameter p = new OleDbParameter("@FAQ_PROBLEMDESC", OleDbType.VarBinary, ProblemDesc.Value.Length);
+      OleDbParameter p = new OleDbParameter("@FAQ_PROBLEMDESC", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(ProblemDesc.Value));
       p.Value = System.Text.Encoding.Default.GetBytes(ProblemDesc.Value);
       myCommand.Parameters.Add(p);
 
-      p = new OleDbParameter("@FAQ_RESOLUTIONDESC", OleDbType.VarBinary, ResolutionDesc.Value.Length);
+      p = new OleDbParameter("@FAQ_RESOLUTIONDESC", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(ResolutionDesc.Value));
       p.Value = System.Text.Encoding.Default.GetBytes(ResolutionDesc.Value);
       myCommand.Parameters.Add(p);
 

@@ -160,7 +160,7 @@ public partial class GLOBAL
             cmd.Parameters.Add("JOB_CUSTOMER_ID", OleDbType.Integer).Value = nCustomerID;
             cmd.Parameters.Add("JOB_NAME", OleDbType.VarChar, 256).Value = sSubject;
 
-            OleDbParameter par = new OleDbParameter("@JOB_BODY", OleDbType.VarBinary, sBody.Length);
+            OleDbParameter par = new OleDbParameter("@JOB_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(sBody));
             par.Value = System.Text.Encoding.Default.GetBytes(sBody);
             cmd.Parameters.Add(par);
 
@@ -224,7 +224,7 @@ public partial class GLOBAL
             cmd.Parameters.Add("ORDER_SUBJECT_ID", OleDbType.Integer).Value = 0;
             cmd.Parameters.Add("ORDER_SUBJECT", OleDbType.VarChar, 256).Value = sSubject;
 
-            OleDbParameter par = new OleDbParameter("@ORDER_BODY", OleDbType.VarBinary, sBody.Length);
+            OleDbParameter par = new OleDbParameter("@ORDER_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(sBody));
             par.Value = System.Text.Encoding.Default.GetBytes(sBody);
             cmd.Parameters.Add(par);
 

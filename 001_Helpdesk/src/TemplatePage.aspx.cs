@@ -294,10 +294,10 @@ public class TemplatePage: BasePage, System.Web.SessionState.IRequiresSessionSta
 			ocmd.Parameters.Add("TEMPLATE_SUBJECT", OleDbType.VarChar, 256).Value = Subject.Text;
 			// For some reason the VarBinary (aka Blob) must be in this order: Parameter, Size, and assignment.
 			// This is not the same with other fields (not Blob).
-			OleDbParameter oparm = new OleDbParameter("@TEMPLATE_BODY", OleDbType.VarBinary, Body.Value.Length);
+			OleDbParameter oparm = new OleDbParameter("@TEMPLATE_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(Body.Value));
 			// The body is stored as bytes in the system's default ANSI code page, so reading it
-			// back must decode with the same encoding. The parameter size above comes from the
-			// character count of the text.
+			// back must decode with the same encoding. The parameter size above is the byte count
+			// of the text in that encoding.
 			oparm.Value = System.Text.Encoding.Default.GetBytes(Body.Value);
 			ocmd.Parameters.Add(oparm);
 			// NATIVEID and FLAGS are written as 0 on every save, including updates, so any earlier

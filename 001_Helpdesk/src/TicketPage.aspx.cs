@@ -485,7 +485,7 @@ public partial class TicketPage : BasePage
             objCommand.Parameters.Add("TICKET_CUSTOMER_ID", OleDbType.Integer).Value = GLOBAL.GetObjectInt(ViewState["CustomerID"]);
             objCommand.Parameters.Add("TICKET_SUBJECT", OleDbType.VarChar, 256).Value = Subject.Text;
 
-            OleDbParameter objBinaryData = new OleDbParameter("@TICKET_BODY", OleDbType.VarBinary, Text.Value.Length);
+            OleDbParameter objBinaryData = new OleDbParameter("@TICKET_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(Text.Value));
             objBinaryData.Value = System.Text.Encoding.Default.GetBytes(Text.Value);
             objCommand.Parameters.Add(objBinaryData);
 
@@ -569,7 +569,7 @@ public partial class TicketPage : BasePage
             objCommand = new OleDbCommand("update TResolution set RESOLUTION_DATE=?, RESOLUTION_BODY=? where RESOLUTION_TICKET_ID = ?", objConnection);
         }
         objCommand.Parameters.Add("RESOLUTION_DATE", OleDbType.Date).Value = oResolutionDate;
-        OleDbParameter objBinaryData = new OleDbParameter("@RESOLUTION_BODY", OleDbType.VarBinary, sResolution.Length);
+        OleDbParameter objBinaryData = new OleDbParameter("@RESOLUTION_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(sResolution));
         objBinaryData.Value = System.Text.Encoding.Default.GetBytes(sResolution);
         objCommand.Parameters.Add(objBinaryData);
         objCommand.Parameters.Add("RESOLUTION_TICKET_ID", OleDbType.Integer).Value = nID;
@@ -629,7 +629,7 @@ public partial class TicketPage : BasePage
         objCommand.Parameters.Add("EMAIL_FROMEMAIL", OleDbType.VarChar, 256).Value = sMyEmail;
         objCommand.Parameters.Add("EMAIL_TO", OleDbType.VarChar, 256).Value = EmailTo.Text;
         objCommand.Parameters.Add("EMAIL_CC", OleDbType.VarChar, 256).Value = "";
-        OleDbParameter objBinaryData = new OleDbParameter("@EMAIL_BODY", OleDbType.VarBinary, sBody.Length);
+        OleDbParameter objBinaryData = new OleDbParameter("@EMAIL_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(sBody));
         objBinaryData.Value = System.Text.Encoding.Default.GetBytes(sBody);
         objCommand.Parameters.Add(objBinaryData);
         objCommand.Parameters.Add("EMAIL_CRC", OleDbType.VarChar, 256).Value = "CRC";

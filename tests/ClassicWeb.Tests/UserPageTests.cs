@@ -27,9 +27,16 @@ namespace ClassicWeb.Tests
 
             s.Get("UserPage.aspx?ID=" + id);
             Assert.Equal(name, s.Field("Username"));
-            s.PostBack(Save, "", new Dictionary<string, string> { { "Surname", "Second" } });
+            s.PostBack(Save, "", new Dictionary<string, string> { { "Surname", "Second" }, { "Profession", "Clerk" }, { "Item3", "Room 3" } });
             s.Get("UserPage.aspx?ID=" + id);
             Assert.Equal("Second", s.Field("Surname"));
+            Assert.Equal("Clerk", s.Field("Profession"));
+            Assert.Equal("Room 3", s.Field("Item3"));
+            // renamed to another user's name, the user is refused
+            s.PostBack(Save, "", new Dictionary<string, string> { { "Username", "admin" } });
+            Assert.Contains("Error username exists", s.Html);
+            s.Get("UserPage.aspx?ID=" + id);
+            Assert.Equal(name, s.Field("Username"));
             // saved without a new password, the user keeps the old one
             Assert.EndsWith("/Default.aspx", Site.LogIn(name, "pw").Url.AbsolutePath);
 

@@ -183,7 +183,8 @@ public partial class ReportTickets : System.Web.UI.Page
     {
         try
         {
-            GridView2.Rows[0].Visible = false;
+            if (e.Row.RowType == DataControlRowType.DataRow && e.Row.RowIndex == 0)
+                e.Row.Visible = false;
         }
         catch (Exception ex)
         {
@@ -210,7 +211,8 @@ public partial class ReportTickets : System.Web.UI.Page
     {
         try
         {
-            GridView3.Rows[0].Visible = false;
+            if (e.Row.RowType == DataControlRowType.DataRow && e.Row.RowIndex == 0)
+                e.Row.Visible = false;
         }
         catch (Exception ex)
         {

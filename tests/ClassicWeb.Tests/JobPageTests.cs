@@ -114,6 +114,10 @@ namespace ClassicWeb.Tests
 
             Assert.Equal("Select the customer of the job.", Label1(s));
             Assert.Equal("New Ticket", s.Field("LabelHiddenFieldJobNumber"));
+
+            // its "insert child" saves first: refused, it stays on the job with the message
+            s.Submit(new Dictionary<string, string> { { "chkDeleteOriginalTicket", null } }, "Button_InsertChild");
+            Assert.Equal("Select the customer of the job.", Label1(s));
         }
     }
 }

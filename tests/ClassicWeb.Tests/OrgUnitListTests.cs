@@ -24,6 +24,11 @@ namespace ClassicWeb.Tests
             Pick(s, name);
             Assert.Equal("Moved site", s.Field("Description"));
 
+            // Insert with a unit picked adds a new unit beside it
+            s.Submit(new Dictionary<string, string> { { "Name", name + "b" } }, "Button_Insert");
+            Pick(s, name + "b");
+            s.Submit(null, "Button_Delete");
+            Pick(s, name);
             s.Submit(null, "Button_Delete");
             Assert.DoesNotContain(">" + name + "<", s.Html);
         }

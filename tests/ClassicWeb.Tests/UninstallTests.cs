@@ -37,6 +37,12 @@ namespace ClassicWeb.Tests
             admin.Get("AddIns/Uninstall/Report.aspx");
             Assert.Contains(version, admin.Html);
             Assert.Contains("too slow " + version, admin.Html);
+
+            // without the Language parameter the survey opens in English and is stored
+            SiteClient plain = Site.Open();
+            plain.Get("Uninstall.aspx?Version=" + version + "b");
+            Assert.Equal(200, plain.Status);
+            Assert.Equal("1", Site.Row("select count(*) from TUninstall where UNINSTALL_VERSION = '" + version + "b'"));
         }
     }
 }

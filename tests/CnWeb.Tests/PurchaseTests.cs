@@ -55,6 +55,9 @@ namespace CnWeb.Tests
             Assert.Contains("pass", Row(u, pass));
             Assert.Contains("deny", Row(u, deny));
             Assert.Contains("user canel", Row(u, cancel));   // PurchaseHelper.GetProcess's wording
+            string today = DateTime.Today.ToString("yyyy-MM-dd");   // a search up to today lists today's requests
+            u.Submit(new Dictionary<string, string> { { "txt_startdate", today }, { "txt_enddate", today } }, "Button3");
+            Assert.Contains("<tr><td>" + pass + "</td>", u.Html);
             admin.Get("/helpdesk/Purchase_auditinglist.aspx");
             Assert.DoesNotContain("Purchase_audit.aspx?sid=" + pass + "\"", admin.Html);
 

@@ -56,6 +56,10 @@ namespace CnWeb.Tests
             List<string> hours = GridRow(s, "Name " + sup);
             Assert.Equal("<div class=cellred>3</div>", hours[day - 1]);
             Assert.Equal("3", hours.Last());
+            s.Get(page);
+            s.Submit(new Dictionary<string, string> { { "txt_spenthours", "2.5" } }, "btnok");   // half hours are not rounded
+            s.Get("/helpdesk/Reporting_Ticket_Hours.aspx");
+            Assert.Equal("2.5", GridRow(s, "Name " + sup).Last());
         }
 
         [Fact]

@@ -77,6 +77,9 @@ namespace CnWeb.Tests
             Assert.Matches("<option selected=\"selected\" value=\"紧急\">", admin.Html);
             Assert.Matches("<option selected=\"selected\" value=\"pending\">", admin.Html);
             Assert.StartsWith("2", admin.Field("txt_spenthours"));
+            admin.Submit(new Dictionary<string, string> { { "txt_spenthours", "1.5" } }, "btnok");   // half hours too
+            admin.Get(page);
+            Assert.StartsWith("1.5", admin.Field("txt_spenthours"));
 
             admin.Submit(null, "btnclose");
             admin.Get(page);
@@ -87,6 +90,19 @@ namespace CnWeb.Tests
 
             owner.Get("/helpdesk/Ticket_my.aspx?processstatus=pending");
             Assert.Contains("Mail of " + user + " fails", owner.Html);
+        }
+
+        [Fact]
+        public void A_supporter_solves_and_closes_a_users_ticket()
+        {
+            string user;
+            int id = NewTicket(Site.Register("slv", out user), "Phone of " + user + " is mute");
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/helpdesk/ticket_view.aspx?id=" + id);
+            admin.Submit(null, "btnsolvedclose");
+            admin.Get("/helpdesk/ticket_view.aspx?id=" + id);
+            Assert.Contains("该问题已经关闭", Site.Text(admin));
+            Assert.Matches("<option selected=\"selected\" value=\"solved\">", admin.Html);
         }
 
         [Fact]

@@ -4,7 +4,7 @@
     <asp:Repeater ID="rpt_reply" runat="server">
         <ItemTemplate>
             <div class="reply"><b><%# HttpUtility.HtmlEncode(Eval("replyuser").ToString()) %></b> <span class="date"><%# Eval("replydate") %></span>
-                <div><%# Eval("contents") %></div></div>
+                <div><%# HttpUtility.HtmlEncode(Eval("contents").ToString()) %></div></div>
         </ItemTemplate>
     </asp:Repeater>
 </asp:Content>

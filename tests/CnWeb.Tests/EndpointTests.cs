@@ -36,6 +36,10 @@ namespace CnWeb.Tests
                 + "{\"href\":\"#3$.1.3.\",\"link\":\"false\", \"text\":\"手册\",\"nodes\":[{\"href\":\"#4$.1.3.4.\",\"link\":\"false\", \"text\":\"网络\"}]}]}]",
                 s.Get("/oa/Doc2/treejson.aspx?rootid=1"));
 
+            // a quote in a folder name stays inside the JSON string
+            HttpExtras.Sql("insert into kb_cat (id, pid, catname, path, orderid) values (9001, 0, '12\" screens', '.9001.', 1) on conflict (id) do nothing;");
+            Assert.Contains("\"text\":\"12\\\" screens\"", s.Get("/oa/Doc2/treejson.aspx?rootid=9001"));
+
             string id = HttpExtras.Sql("select id from helpdesk_kbcategory where catname = '内部知识';");
             Assert.Equal("supporter;", s.Get("/helpdesk/ajax/KbRigh.ashx?id=" + id));
         }

@@ -68,10 +68,33 @@ namespace CnWeb.Tests
             Assert.Contains("2小时", text);
             Assert.Contains("pending", text);
 
+            // the list's 处理中 filter finds the ticket now pending
+            admin.Get("/m/Dashboard.aspx");
+            admin.Submit(new Dictionary<string, string> { { "rbl_types", "pending" }, { "txt_key", user } }, "Button3");
+            Assert.Contains("Laptop of " + user, admin.Html);
+
             admin.Get("/m/SolveAndClose.aspx?id=" + id);
             owner.Get("/m/Ticket_View.aspx?id=" + id);
             Assert.Contains("solved", Site.Text(owner));
             Assert.Contains("关闭: 是", Site.Text(owner));
+        }
+
+        [Fact]
+        public void Angle_brackets_typed_into_a_ticket_and_a_reply_show_as_text_on_the_phone()
+        {
+            string user;
+            SiteClient s = Site.Register("mtx", out user);
+            s.Get("/m/Ticket_New.aspx");
+            s.Submit(new Dictionary<string, string> { { "txt_title", "Toner <black> of " + user }, { "txt_contents", "tray <2> jams" } }, "btn_submit");
+            string id = Regex.Match(s.Url.Query, "id=(\\d+)").Groups[1].Value;
+            Assert.Contains("Toner &lt;black&gt; of " + user, s.Html);
+            Assert.Contains("tray &lt;2&gt; jams", s.Html);
+
+            SiteClient admin = Site.LogIn("admin", "admin");
+            admin.Get("/m/QuickReply.aspx?id=" + id + "&uid=0&title=x&contactemail=" + user + "%40example.com");
+            admin.Submit(new Dictionary<string, string> { { "txt_reply", "use tray <1>" } }, "btn_reply");
+            Assert.Contains("use tray &lt;1&gt;", s.Get("/m/Ticket_View.aspx?id=" + id));
+            Assert.Contains("use tray &lt;1&gt;", s.Get("/m/Reply.aspx?id=" + id));
         }
 
         [Fact]

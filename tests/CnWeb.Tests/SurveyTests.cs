@@ -116,6 +116,25 @@ namespace CnWeb.Tests
             Assert.True(approve.Success, "the new survey waits for approval");
             admin.PostBack(approve.Groups[1].Value, "", null);
             Assert.Contains(title, admin.Get("/helpdesk/survery_my.aspx"));
+
+            // a multiple-choice question: the result keeps the ticked options apart
+            admin.Get(step2);
+            admin.Submit(new Dictionary<string, string> { { "subject", "Drinks?" }, { "types", "CheckBoxList" } }, "btn_insert");
+            string items = "/Survery/admin/" + WebUtility.HtmlDecode(Regex.Match(admin.Html, "Drinks\\?.*?window\\.open\\('(items\\.aspx\\?[^']+)'", RegexOptions.Singleline).Groups[1].Value);
+            foreach (string option in new[] { "Tea", "Coffee" })
+            {
+                admin.Get(items);
+                admin.Submit(new Dictionary<string, string> { { "item", option } }, "btn_insert");
+            }
+            string id = Regex.Match(step2, "activeid=(\\d+)").Groups[1].Value;
+            admin.Get("/Survery/Pages.aspx?activeid=" + id);
+            Dictionary<string, string> answer = new Dictionary<string, string> { { "truename", "Drinker" }, { "dept", "IT" }, { "email", "d@example.com" }, { "mobile", "555" } };
+            foreach (Match box in Regex.Matches(admin.Html, "type=\"checkbox\" name=\"([^\"]+)\" value=\"([^\"]+)\""))
+                answer[box.Groups[1].Value] = box.Groups[2].Value;   // both ticked, as a browser sends them
+            Assert.Equal(6, answer.Count);
+            admin.Submit(answer, "Button1");
+            Assert.Contains("投票成功", Site.Alerts(admin));
+            Assert.Contains(">Tea,Coffee<", admin.Get("/helpdesk/Voteresult.aspx?activeid=" + id));
         }
     }
 }

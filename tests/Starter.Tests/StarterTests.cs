@@ -146,14 +146,14 @@ namespace Starter.Tests
             }
         }
 
-        // Without an answer from the version service nothing is started and the failure is logged.
+        // Without an answer from the version service the failure is logged and the installed client starts.
         [Fact]
-        public void UnreachableServiceStartsNothing()
+        public void UnreachableServiceStartsInstalledClient()
         {
             using (var run = new StarterRun())
             {
                 Assert.Equal(0, run.Run("-x"));
-                Assert.Empty(run.Calls);
+                Assert.Equal(new[] { "javaw.exe|" + Path.Combine(run.BasePath, "app") + "|-jar Helpdesk.jar -x" }, run.Calls);
                 Assert.Contains("Update/Install fehlgeschlagen", run.Log);
             }
         }

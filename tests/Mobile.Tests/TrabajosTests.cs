@@ -105,6 +105,19 @@ namespace Mobile.Tests
             Assert.Contains("número " + caso.Num_Caso, t.Pantalla());
             Assert.Equal("P01", caso.Cod_Proyecto);
             Assert.Single(Servicio.Datos.Archivos.Where(a => a.Num_Caso == caso.Num_Caso && a.Tipo == "I"));
+
+            // A photo that the service refuses (an empty file) is told with the case's number.
+            var s = Entrar("jperez", "clave123");
+            Menu(s, "Nuevos Casos");
+            Assert.True(s.Esperar("CmbSistema"), s.Pantalla());
+            Hacer(s, "pick CmbSistema Mesa de Ayuda");
+            Hacer(s, "type TxtAsunto Foto vacia");
+            Hacer(s, "type TxtDescripcion La foto no se guardo.");
+            ResponderSelector(ArchivoDePrueba("vacia.jpg", new byte[0]));
+            Hacer(s, "tap PanFotografias.0.0");
+            Hacer(s, "tap CmdAceptar");
+            Assert.True(s.Esperar("pero ocurrio un error al adjuntar las fotografías"), s.Pantalla());
+            Assert.Contains("número " + Servicio.Datos.Casos.Single(c => c.Asunto == "Foto vacia").Num_Caso + ",", s.Pantalla());
         }
 
         [Fact]

@@ -1410,9 +1410,9 @@ Module modPrincipal
         For Each campo As Control In controle
 
             If TypeOf campo Is TextBox Then
-                DirectCast(campo, TextBox).ReadOnly = estado
+                DirectCast(campo, TextBox).ReadOnly = Not estado
             ElseIf TypeOf campo Is MaskedTextBox Then
-                DirectCast(campo, MaskedTextBox).ReadOnly = estado
+                DirectCast(campo, MaskedTextBox).ReadOnly = Not estado
             ElseIf TypeOf campo Is ComboBox Then
                 If DirectCast(campo, ComboBox).Items.Count > 0 Then
                     DirectCast(campo, ComboBox).Enabled = estado

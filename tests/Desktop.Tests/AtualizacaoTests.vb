@@ -32,4 +32,22 @@ Public Class AtualizacaoTests
         Ambiente.Gravar("ALTER TABLE sistema DROP COLUMN `" & coluna & "`")
     End Sub
 
+    <Fact>
+    Public Sub Atualizacao_do_banco_que_falha_nao_avanca_a_versao()
+        Dim atual As Integer = CInt(Val(GetConfigPrincipal("versao_bd_almox")))
+        Dim arquivo As String = My.Application.Info.DirectoryPath & "\atualizacoes.txt"
+        ' The table has a column `descricao` already, so the script fails.
+        IO.File.WriteAllText(arquivo,
+            "--- BEG #" & Format(atual + 1, "0000") & vbLf &
+            "ALTER TABLE `sistema` ADD COLUMN `descricao` INT" & vbLf &
+            "--- END" & vbLf)
+        Try
+            AtualizaBancoDeDados()
+        Finally
+            IO.File.Delete(arquivo)
+        End Try
+
+        Assert.Equal(CStr(atual), GetConfigPrincipal("versao_bd_almox"))
+    End Sub
+
 End Class

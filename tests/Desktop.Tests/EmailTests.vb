@@ -92,6 +92,9 @@ Public Class EmailTests
         Assert.EndsWith("automaticamente por exceder o prazo de 15 dias sem resposta do cliente.", CStr(Ambiente.Valor("SELECT historico FROM solicitacao_det WHERE id = @p0", protocolo)))
         Dim eml As String = IO.Directory.GetFiles(pasta, "*.eml").Select(Function(f) IO.File.ReadAllText(f)).Single(Function(t) t.Contains("To: " & email))
         Assert.Contains("Encerramento", eml)
+        ' The timeline of the mail keeps the failed test.
+        Ambiente.Gravar("INSERT INTO solicitacao_det (id, data_hora, historico) VALUES (@p0, NOW() - INTERVAL 17 DAY, 'Falha no teste da impressão')", protocolo)
+        Assert.Contains("Falha no teste da impressão", MontarTimeLine(CStr(protocolo)))
     End Sub
 
 End Class

@@ -102,6 +102,21 @@ Public Class UsuarioPermissaoTests
     End Sub
 
     <Fact>
+    Public Sub Cadastro_de_usuario_com_apostrofo_no_login_registra_o_rastreamento()
+        Dim login As String = "d'" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim cadastro As New frmCadastroUsuarios
+        cadastro.Show(New Form)
+        cadastro.txtNomeCompleto.Text = "Maria D'Avila"
+        cadastro.txtLogin.Text = login
+        cadastro.txtSenha.Text = "segredo"
+        cadastro.txtConfirmacaoSenha.Text = "segredo"
+        cadastro.cbPerfilMenu.SelectedIndex = 0
+        Assert.Empty(Ambiente.ComDialogos(Sub() cadastro.btSalvar.PerformClick()))
+        Assert.NotNull(Ambiente.Valor("SELECT id FROM rastreamento WHERE CONVERT(DECODE(descricao, '<CHAVE_RASTREAMENTO>') USING utf8mb4) = @p0", "Criou o usuário `" & login & "`."))
+        cadastro.Close()
+    End Sub
+
+    <Fact>
     Public Sub Login_recusa_usuario_sem_permissao_na_empresa()
         Dim login As String = "u" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Ambiente.Gravar("INSERT INTO nss.usuarios (nome, login, senha, perfil_menu, administrador) VALUES ('Sem empresa', @p0, @p1, 1, 0)", login, Crypt("x"))

@@ -54,9 +54,8 @@ Public Class frmRelBug
         Dim cryRel As New ReportDocument
         Dim strSQL As String = "select * from bug"
         Dim rst As New ADODB.Recordset, rsSub As New ADODB.Recordset
-        ' Picker values keep their time of day, so both bounds carry it too. BETWEEN includes both
-        ' ends.
-        strSQL += " where data_hora between '" + Format(txtDataInicial.Value, "yyyy-MM-dd HH:mm:ss") + "' and '" + Format(txtDataFinal.Value, "yyyy-MM-dd HH:mm:ss") + "'"
+        ' The range runs from the start of the first day to the last second of the last day.
+        strSQL += " where data_hora between '" + Format(txtDataInicial.Value.Date, "yyyy-MM-dd HH:mm:ss") + "' and '" + Format(txtDataFinal.Value.Date.AddDays(1).AddSeconds(-1), "yyyy-MM-dd HH:mm:ss") + "'"
 
         If cmbSistema.SelectedIndex > 0 Then
             ' Index 0 is taken as no filter. The id is the first five characters of the item text,
@@ -102,6 +101,7 @@ Public Class frmRelBug
                     cryRel.Load(My.Application.Info.DirectoryPath + "\rel\" & "relBug.rpt")
                 Catch ex As Exception
                     MsgBox("Não foi possível localizar o arquivo `relBug.rpt`!", MsgBoxStyle.Critical)
+                    rst.Close()
                     Me.Enabled = True
                     frmAguarde.Close()
                     Exit Sub

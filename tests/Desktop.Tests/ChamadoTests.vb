@@ -50,9 +50,11 @@ Public Class ChamadoTests
         End Using
         anexo.Close()
 
-        ' Changed and saved again: the same protocol, now altered, with its history.
+        ' Changed and saved again: the same protocol, now altered, with its history and its opening time.
+        Ambiente.Gravar("UPDATE solicitacao SET data_hora_abertura = '2020-01-02 03:04:05' WHERE id = @p0", protocolo)
         outro.txtDescricao.Text = descricao & " (alterado)"
         Assert.Empty(Ambiente.ComDialogos(Sub() outro.btSalvar.PerformClick()))
+        Assert.Equal(New Date(2020, 1, 2, 3, 4, 5), Ambiente.Valor("SELECT data_hora_abertura FROM solicitacao WHERE id = @p0", protocolo))
         Assert.Equal("A", Ambiente.Valor("SELECT status FROM solicitacao WHERE id = @p0 AND descricao = @p1", protocolo, descricao & " (alterado)"))
         Assert.Equal(2L, Ambiente.Valor("SELECT COUNT(*) FROM solicitacao_det WHERE id = @p0", protocolo))
         Assert.Equal("U", Ambiente.Valor("SELECT tipo FROM nss.rastreamento WHERE tabela = 'solicitacao' ORDER BY id DESC LIMIT 1"))

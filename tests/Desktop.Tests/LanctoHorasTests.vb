@@ -35,6 +35,15 @@ Public Class LanctoHorasTests
         ' The day's list shows the entry and the day's total.
         Assert.Contains(frm.lt.Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(3).Text = descricao)
         Assert.Equal("TOTAL HORAS:", frm.lt.Items(frm.lt.Items.Count - 1).Text)
+
+        ' Saved again as that entry, with an image, while a newer entry exists: the entry keeps its id.
+        Dim id As Long = CLng(Ambiente.Valor("SELECT id FROM time_sheet WHERE descricao = @p0", descricao))
+        Dim outro As Long = Ambiente.Gravar("INSERT INTO time_sheet (id_usuario, descricao) VALUES (0, @p0)", Ambiente.Unico("Outro servico"))
+        frm.txtPrincipal.Text = id.ToString()
+        frm.pbImagem.Image = Ambiente.ImagemJpeg()
+        Assert.Equal("Salvo com Sucesso!", Ambiente.ComDialogos(Sub() frm.btSalvar.PerformClick(), "Yes", "OK").Last())
+        Assert.NotNull(Ambiente.Valor("SELECT imagem_anexo FROM time_sheet WHERE id = @p0", id))
+        Assert.Null(Ambiente.Valor("SELECT imagem_anexo FROM time_sheet WHERE id = @p0", outro))
         frm.Close()
     End Sub
 

@@ -45,6 +45,13 @@ Public Class RelatorioTests
         Dim planilha As New NPOI.HSSF.UserModel.HSSFWorkbook(IO.File.OpenRead(xls))
         Assert.Equal(descricao, planilha.GetSheetAt(0).GetRow(1).GetCell(7).StringCellValue)
         rel.Close()
+
+        ' Both pickers on today (they keep the clock's time): a ticket from the start of the day is in.
+        Ambiente.Gravar("UPDATE solicitacao SET data_hora = CURDATE() WHERE id = @p0", protocolo)
+        frm.txtDataInicial.Value = Now
+        frm.txtDataFinal.Value = Now
+        Assert.Empty(Ambiente.ComDialogos(Sub() frm.btImprimir.PerformClick()))
+        RelatorioAberto().Close()
         frm.Close()
     End Sub
 

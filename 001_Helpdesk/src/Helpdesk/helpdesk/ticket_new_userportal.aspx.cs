@@ -37,7 +37,7 @@ namespace Helpdesk.Helpdesk
                 int index = 0;
                 foreach (DataRow dr in ds.Tables[0].Rows)
                 {
-                    lb_dept.Text+="     <DIV class=menuItem id=dept"+index+">" + dr["catname"] + "</DIV>";
+                    lb_dept.Text+="     <DIV class=menuItem id=dept"+index+">" + HttpUtility.HtmlEncode(dr["catname"].ToString()) + "</DIV>";
                     index++;
                 }
                 global::Helpdesk.BLL.HelpdeskStatus.FillDropdown(ddl_priority, global::Helpdesk.BLL.HelpdeskConst.Priority);

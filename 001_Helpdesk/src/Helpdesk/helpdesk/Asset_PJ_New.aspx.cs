@@ -42,20 +42,12 @@ namespace helpdesk.helpdesk
         protected PlaceHolder ph_edit;
         protected Label lbl_attachments;
 
-        private static bool IsRemovalOf(string old, string val)
-        {
-            if (val.Length > old.Length) return false;
-            int n = 0;
-            while (n < val.Length && val[n] == old[n]) n++;
-            return old.EndsWith(val.Substring(n), StringComparison.Ordinal);
-        }
-
         protected void Page_Load(object sender, EventArgs e)
         {
             if(Request["t"]=="remove_attach"){
 
                 string old = DBHelper.Instance.ExeScalar("select attachments from helpdesk_asset_pj where id=" + int.Parse(Request["id"]).ToString()) + "";
-                if (IsRemovalOf(old, Request["attach"] + ""))
+                if (Asset_Software_New.IsRemovalOf(old, Request["attach"] + ""))
                     DBHelper.Instance.ExeNonquery("update helpdesk_asset_pj set attachments='" + (Request["attach"] + "").Replace("'", "''") + "' where id=" + int.Parse(Request["id"]).ToString());
 
                 Response.End();

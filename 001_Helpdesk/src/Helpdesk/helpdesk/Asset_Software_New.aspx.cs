@@ -35,7 +35,7 @@ namespace helpdesk.helpdesk
 
         public int id = 0;
 
-        private static bool IsRemovalOf(string old, string val)
+        internal static bool IsRemovalOf(string old, string val)
         {
             if (val.Length > old.Length) return false;
             int n = 0;

@@ -363,7 +363,7 @@ public partial class OrderPage : BasePage
             objCommand.Parameters.Add("ORDER_SUBJECT_ID", OleDbType.Integer).Value = 0;
             objCommand.Parameters.Add("ORDER_SUBJECT", OleDbType.VarChar, 256).Value = Subject.Text;
 
-            OleDbParameter objBinaryData = new OleDbParameter("@ORDER_BODY", OleDbType.VarBinary, Text.Value.Length);
+            OleDbParameter objBinaryData = new OleDbParameter("@ORDER_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(Text.Value));
             objBinaryData.Value = System.Text.Encoding.Default.GetBytes(Text.Value);
             objCommand.Parameters.Add(objBinaryData);
            

@@ -69,7 +69,7 @@ public partial class AddIns_TalroDor_Support : System.Web.UI.Page
             myCommand.Parameters.Add("TICKET_TEAM_ID", OleDbType.Integer).Value = 0;
             myCommand.Parameters.Add("TICKET_CUSTOMER_ID", OleDbType.Integer).Value = 0;
             myCommand.Parameters.Add("TICKET_SUBJECT", OleDbType.VarChar, 256).Value = "[Web Posted TalroDor Ticket]";
-            OleDbParameter parameter = new OleDbParameter("@TICKET_BODY", OleDbType.VarBinary, Body.Text.Length);
+            OleDbParameter parameter = new OleDbParameter("@TICKET_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(Body.Text));
             parameter.Value = System.Text.Encoding.Default.GetBytes(Body.Text);
             myCommand.Parameters.Add(parameter);
             myCommand.Parameters.Add("TICKET_DATEDUE", OleDbType.Date).Value = DBNull.Value;

@@ -77,7 +77,7 @@ public class TemplateList2 : BasePage, System.Web.SessionState.IRequiresSessionS
                     Command.Parameters.Add("TEMPLATE_NAME", OleDbType.VarChar, 256).Value = sName;
                     Command.Parameters.Add("TEMPLATE_DESCRIPTION", OleDbType.VarChar, 4000).Value = sDescription;
                     Command.Parameters.Add("TEMPLATE_SUBJECT", OleDbType.VarChar, 256).Value = sSubject;
-                    OleDbParameter p = new OleDbParameter("@TEMPLATE_BODY", OleDbType.VarBinary, FCKeditorBody.Value.Length);
+                    OleDbParameter p = new OleDbParameter("@TEMPLATE_BODY", OleDbType.VarBinary, System.Text.Encoding.Default.GetByteCount(FCKeditorBody.Value));
                     p.Value = System.Text.Encoding.Default.GetBytes(FCKeditorBody.Value);
                     Command.Parameters.Add(p);
                     Command.ExecuteNonQuery();

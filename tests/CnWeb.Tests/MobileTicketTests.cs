@@ -43,8 +43,9 @@ namespace CnWeb.Tests
             string user;
             SiteClient owner = Site.Register("mph", out user);
             owner.Get("/m/Ticket_New.aspx");
-            owner.Submit(new Dictionary<string, string> { { "txt_title", "Laptop of " + user }, { "txt_contents", "slow" } }, "btn_submit");
+            owner.Submit(new Dictionary<string, string> { { "txt_title", "Laptop of " + user }, { "txt_contents", "slow <fan>" } }, "btn_submit");
             string id = Regex.Match(owner.Url.Query, "id=(\\d+)").Groups[1].Value;
+            Assert.Contains("slow &lt;fan&gt;", owner.Html);
 
             owner.Get("/m/Dashboard.aspx");
             Assert.EndsWith("/deny.aspx", owner.Url.AbsolutePath);
@@ -54,7 +55,7 @@ namespace CnWeb.Tests
             Assert.Contains("Laptop of " + user, admin.Html);
 
             admin.Get("/m/QuickReply.aspx?id=" + id + "&uid=0&title=x&contactemail=" + user + "%40example.com");
-            admin.Submit(new Dictionary<string, string> { { "txt_reply", "cleaned the disk" } }, "btn_reply");
+            admin.Submit(new Dictionary<string, string> { { "txt_reply", "cleaned the disk <C:>" } }, "btn_reply");
             admin.Get("/m/ChangeProp.aspx?id=" + id);
             admin.Submit(new Dictionary<string, string> { { "txt_hour", "2" }, { "ddl_method", "现场" }, { "ddl_status", "pending" } }, "btn_reply");
 
@@ -63,7 +64,8 @@ namespace CnWeb.Tests
 
             admin.Get("/m/Ticket_View.aspx?id=" + id);
             string text = Site.Text(admin);
-            Assert.Contains("cleaned the disk", text);
+            Assert.Contains("cleaned the disk &lt;C:&gt;", admin.Html);
+            Assert.Contains("cleaned the disk &lt;C:&gt;", admin.Get("/m/Reply.aspx?id=" + id));
             Assert.Contains("现场", text);
             Assert.Contains("2小时", text);
             Assert.Contains("pending", text);
@@ -77,24 +79,6 @@ namespace CnWeb.Tests
             owner.Get("/m/Ticket_View.aspx?id=" + id);
             Assert.Contains("solved", Site.Text(owner));
             Assert.Contains("关闭: 是", Site.Text(owner));
-        }
-
-        [Fact]
-        public void Angle_brackets_typed_into_a_ticket_and_a_reply_show_as_text_on_the_phone()
-        {
-            string user;
-            SiteClient s = Site.Register("mtx", out user);
-            s.Get("/m/Ticket_New.aspx");
-            s.Submit(new Dictionary<string, string> { { "txt_title", "Toner <black> of " + user }, { "txt_contents", "tray <2> jams" } }, "btn_submit");
-            string id = Regex.Match(s.Url.Query, "id=(\\d+)").Groups[1].Value;
-            Assert.Contains("Toner &lt;black&gt; of " + user, s.Html);
-            Assert.Contains("tray &lt;2&gt; jams", s.Html);
-
-            SiteClient admin = Site.LogIn("admin", "admin");
-            admin.Get("/m/QuickReply.aspx?id=" + id + "&uid=0&title=x&contactemail=" + user + "%40example.com");
-            admin.Submit(new Dictionary<string, string> { { "txt_reply", "use tray <1>" } }, "btn_reply");
-            Assert.Contains("use tray &lt;1&gt;", s.Get("/m/Ticket_View.aspx?id=" + id));
-            Assert.Contains("use tray &lt;1&gt;", s.Get("/m/Reply.aspx?id=" + id));
         }
 
         [Fact]

@@ -73,6 +73,35 @@ Public Class EmailTests
         Assert.Contains("Protocolo", eml)
         Assert.Contains(frm.txtProtocolo.Text, eml)
         frm.Close()
+
+        ' With authentication on, user and password go only over an encrypted connection: the sink
+        ' offers none, so the next protocol is not sent to it.
+        Ambiente.Gravar("UPDATE configuracoes SET valor = 'S' WHERE nome = 'email.autenticacao'")
+        Ambiente.Gravar("UPDATE configuracoes SET valor = 'helpdesk' WHERE nome IN ('email.Usuario', 'email.Senha')")
+        Try
+            ' The copies window stays open, hidden, after its first use.
+            Application.OpenForms.OfType(Of frmSelecionarEmail)().ToList().ForEach(Sub(f) f.Dispose())
+            frm = New frmAberturaChamado
+            frm.Show()
+            frm.LocalizarCliente(1)
+            frm.cmbSolicitante.SelectedIndex = frm.cmbSolicitante.FindString("00001")
+            frm.cmbSistema.SelectedIndex = 0
+            frm.txtDescricao.Text = Ambiente.Unico("Com autenticacao")
+            Dim copiarTodos As Action(Of Form) =
+                Sub(f)
+                    Dim sel As frmSelecionarEmail = DirectCast(f, frmSelecionarEmail)
+                    sel.chkSelTodos.Checked = True
+                    sel.btEnviar.PerformClick()
+                End Sub
+            mensagens = Ambiente.ComDialogos(Sub() frm.btSalvar.PerformClick(), "Yes", copiarTodos, "OK")
+            Assert.StartsWith("Problemas ao enviar email", mensagens.Last())
+            Assert.Equal("Falha ao enviar email.", frm.lblStatusEmail.Text)
+            Assert.Single(IO.Directory.GetFiles(pasta, "*.eml"))
+            frm.Close()
+        Finally
+            Ambiente.Gravar("UPDATE configuracoes SET valor = 'N' WHERE nome = 'email.autenticacao'")
+            Ambiente.Gravar("UPDATE configuracoes SET valor = '' WHERE nome IN ('email.Usuario', 'email.Senha')")
+        End Try
     End Sub
 
     <Fact>
@@ -95,6 +124,20 @@ Public Class EmailTests
         ' The timeline of the mail keeps the failed test.
         Ambiente.Gravar("INSERT INTO solicitacao_det (id, data_hora, historico) VALUES (@p0, NOW() - INTERVAL 17 DAY, 'Falha no teste da impressão')", protocolo)
         Assert.Contains("Falha no teste da impressão", MontarTimeLine(CStr(protocolo)))
+
+        ' With authentication on, the notice goes only over an encrypted connection, which the sink
+        ' does not offer: the case is closed and the failure told, no mail reaches the sink.
+        Ambiente.Gravar("UPDATE solicitacao SET data_hora_liberacao = NOW() - INTERVAL 16 DAY WHERE id = @p0", recente)
+        Ambiente.Gravar("UPDATE configuracoes SET valor = 'S' WHERE nome = 'email.autenticacao'")
+        Ambiente.Gravar("UPDATE configuracoes SET valor = 'helpdesk' WHERE nome IN ('email.Usuario', 'email.Senha')")
+        Try
+            Assert.StartsWith("Problemas ao enviar email", Ambiente.ComDialogos(Sub() CancelarSolicitacoesAutomaticamente(), "OK").Single())
+            Assert.Equal("E", Ambiente.Valor("SELECT status FROM solicitacao WHERE id = @p0", recente))
+            Assert.Single(IO.Directory.GetFiles(pasta, "*.eml").Where(Function(f) IO.File.ReadAllText(f).Contains("To: " & email)))
+        Finally
+            Ambiente.Gravar("UPDATE configuracoes SET valor = 'N' WHERE nome = 'email.autenticacao'")
+            Ambiente.Gravar("UPDATE configuracoes SET valor = '' WHERE nome IN ('email.Usuario', 'email.Senha')")
+        End Try
     End Sub
 
 End Class

@@ -492,6 +492,7 @@ Public Class frmAberturaChamado
         Dim objMsgMail As New MailMessage
         If GetConfig("email.autenticacao") = "S" Then
             objSMTP.Credentials = New System.Net.NetworkCredential(CStr(GetConfig("email.Usuario")), CStr(GetConfig("email.Senha")))
+            objSMTP.EnableSsl = True
         End If
         objMsgMail.From = New MailAddress(s_endereco)
         objMsgMail.IsBodyHtml = True

@@ -1879,6 +1879,7 @@ Module modPrincipal
                         If GetConfig("email.autenticacao") = "S" Then
                             ' Define as credenciais/autenticacao
                             client.Credentials = New System.Net.NetworkCredential(CStr(GetConfig("email.Usuario")), CStr(GetConfig("email.Senha")))
+                            client.EnableSsl = True
                         End If
 
                         ' Pegando o email a partir de qual será enviado o email

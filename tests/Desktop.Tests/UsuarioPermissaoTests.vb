@@ -85,6 +85,22 @@ Public Class UsuarioPermissaoTests
     End Sub
 
     <Fact>
+    Public Sub Perfil_excluido_e_gravado_outra_vez_volta_ao_cadastro()
+        Dim perfil As New frmCadastroPermissaoMenu
+        perfil.Show(New Form)
+        perfil.btNovo.PerformClick()
+        perfil.txtDescricao.Text = Ambiente.Unico("Temporario")
+        Dim descricao As String = perfil.txtDescricao.Text
+        Assert.Equal(New String() {"Perfil gravado com sucesso!"}, Ambiente.ComDialogos(Sub() perfil.btSalvar.PerformClick(), "OK").ToArray())
+        Assert.Equal(New String() {"Perfil excluído com sucesso!"}, Ambiente.ComDialogos(Sub() perfil.btExcluir.PerformClick(), "OK").ToArray())
+        Assert.Null(Ambiente.Valor("SELECT id_permissao FROM nss.permissao_menu WHERE descricao = @p0", descricao))
+        ' Saved again from the screen, the profile is stored again.
+        Assert.Equal(New String() {"Perfil gravado com sucesso!"}, Ambiente.ComDialogos(Sub() perfil.btSalvar.PerformClick(), "OK").ToArray())
+        Assert.Equal(CInt(perfil.txtCodigo.Text), CInt(Ambiente.Valor("SELECT id_permissao FROM nss.permissao_menu WHERE descricao = @p0", descricao)))
+        perfil.Close()
+    End Sub
+
+    <Fact>
     Public Sub Cadastro_de_usuario_recusa_confirmacao_de_senha_diferente()
         Dim login As String = "u" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim cadastro As New frmCadastroUsuarios

@@ -100,6 +100,8 @@ Public Class frmCadastroPermissaoMenu
 
                 Executar("DELETE FROM `wellatia674_nss`.`permissao_menu_det` WHERE `id_permissao` = " & Val(txtCodigo.Text) & " ")
                 Executar("OPTIMIZE TABLE `wellatia674_nss`.`permissao_menu_det` ")
+                ' O perfil que fica na tela não está mais gravado: gravá-lo outra vez o insere de novo
+                txtCodigo.Text = ""
 
                 MsgBox("Perfil excluído com sucesso!", MsgBoxStyle.Information)
             End If

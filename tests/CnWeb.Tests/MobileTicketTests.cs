@@ -61,6 +61,10 @@ namespace CnWeb.Tests
 
             owner.Get("/m/SolveAndClose.aspx?id=" + id);
             Assert.EndsWith("/deny.aspx", owner.Url.AbsolutePath);
+            owner.Get("/m/ChangeProp.aspx?id=" + id);
+            Assert.EndsWith("/deny.aspx", owner.Url.AbsolutePath);
+            owner.Get("/m/ChangeCat.aspx?id=" + id);
+            Assert.EndsWith("/deny.aspx", owner.Url.AbsolutePath);
 
             admin.Get("/m/Ticket_View.aspx?id=" + id);
             string text = Site.Text(admin);

@@ -12,6 +12,11 @@ namespace helpdesk.m
         public int id = 0;
         protected void Page_Load(object sender, EventArgs e)
         {
+            if (!UserHelper.IsInAnyRoles(HelpdeskConst.Supporter))
+            {
+                Response.Redirect("../deny.aspx");
+                return;
+            }
             id = int.Parse(Request.QueryString["id"]);
 
             if (!Page.IsPostBack)

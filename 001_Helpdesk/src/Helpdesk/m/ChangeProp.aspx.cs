@@ -14,7 +14,11 @@ namespace helpdesk.m
     {
         protected void Page_Load(object sender, EventArgs e)
         {
-     
+            if (!UserHelper.IsInAnyRoles(HelpdeskConst.Supporter))
+            {
+                Response.Redirect("../deny.aspx");
+                return;
+            }
         }
 
         protected void btn_reply_Click(object sender, EventArgs e)

@@ -66,6 +66,18 @@ namespace CnWeb.Tests
             owner.Get("/m/ChangeCat.aspx?id=" + id);
             Assert.EndsWith("/deny.aspx", owner.Url.AbsolutePath);
 
+            // the replies are the owner's and the supporters' to read and add to, no other user's
+            Assert.Contains("cleaned the disk &lt;C:&gt;", owner.Get("/m/Reply.aspx?id=" + id));
+            owner.Get("/m/QuickReply.aspx?id=" + id + "&uid=0&title=x&contactemail=x");
+            Assert.EndsWith("/m/QuickReply.aspx", owner.Url.AbsolutePath);
+            string other;
+            SiteClient stranger = Site.Register("mpo", out other);
+            stranger.Get("/m/Reply.aspx?id=" + id);
+            Assert.EndsWith("/deny.aspx", stranger.Url.AbsolutePath);
+            Assert.DoesNotContain("cleaned the disk", stranger.Html);
+            stranger.Get("/m/QuickReply.aspx?id=" + id + "&uid=0&title=x&contactemail=x");
+            Assert.EndsWith("/deny.aspx", stranger.Url.AbsolutePath);
+
             admin.Get("/m/Ticket_View.aspx?id=" + id);
             string text = Site.Text(admin);
             Assert.Contains("cleaned the disk &lt;C:&gt;", admin.Html);

@@ -23,7 +23,11 @@ namespace helpdesk.m
             uid = UserHelper.GetUserId;
             username = UserHelper.GetUserName;
             issupport = R.IsSupport;
-            
+            if (!issupport && Convert.ToString(DBHelper.Instance.ExeScalar("select uid from helpdesk_lists where id=@id", new SqlParameter("@id", id))) != uid.ToString())
+            {
+                Response.Redirect("../deny.aspx");
+                return;
+            }
         }
 
         protected void btn_reply_Click(object sender, EventArgs e)

@@ -16,6 +16,11 @@ namespace helpdesk.m
         protected void Page_Load(object sender, EventArgs e)
         {
             string id = int.Parse(Request.QueryString["id"]).ToString();
+            if (!R.IsSupport && Convert.ToString(DBHelper.Instance.ExeScalar("select uid from helpdesk_lists where id=@id", new SqlParameter("@id", id))) != UserHelper.GetUserId.ToString())
+            {
+                Response.Redirect("../deny.aspx");
+                return;
+            }
 
          
 

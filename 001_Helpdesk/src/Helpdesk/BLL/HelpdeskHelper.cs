@@ -139,6 +139,8 @@ namespace Helpdesk.BLL
                     try
                     {
                         imgname = myname + j + ".jpg";
+                        // 只取外部主机的图片, 不访问本机和内网地址
+                        if (Dns.GetHostAddresses(new Uri(item).DnsSafeHost).Any(IsInternalAddress)) continue;
 
                         Stream s = BLL.HelpdeskHelper.GetResponseStream(item);
 
@@ -167,6 +169,15 @@ namespace Helpdesk.BLL
         }
 
 
+
+        private static bool IsInternalAddress(IPAddress a)
+        {
+            if (a.IsIPv4MappedToIPv6) a = a.MapToIPv4();
+            byte[] b = a.GetAddressBytes();
+            if (IPAddress.IsLoopback(a)) return true;
+            if (b.Length == 4) return b[0] == 0 || b[0] == 10 || (b[0] == 172 && b[1] >= 16 && b[1] < 32) || (b[0] == 192 && b[1] == 168) || (b[0] == 169 && b[1] == 254);
+            return a.IsIPv6LinkLocal || a.IsIPv6SiteLocal || (b[0] & 0xfe) == 0xfc || a.Equals(IPAddress.IPv6Any);
+        }
 
         public static System.IO.Stream GetResponseStream(string url)
         {

@@ -825,6 +825,7 @@ public partial class GLOBAL
 		{
 	        sError = Resources.Resource.Error + ": " + e.Message.ToString() + "[" + sUsername + "]"; 
 			GLOBAL.LogMsg(sError);
+            nUserId = 0;
 		}
         finally
         {

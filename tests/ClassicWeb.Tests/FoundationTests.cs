@@ -32,6 +32,15 @@ namespace ClassicWeb.Tests
             Assert.Contains("Error bad password", s.Html);
             s.Get("Default.aspx");
             Assert.EndsWith("/LoginPage.aspx", s.Url.AbsolutePath);
+
+            // a user whose stored password is plain text, not the site's cipher text, is refused as well
+            string name = "p" + Guid.NewGuid().ToString("N").Substring(0, 8);
+            Site.Row("insert into TUser (USER_USERNAME, USER_PASSWORD, USER_EMAIL, USER_STATUS, USER_FLAGS, USER_ROLE_ID, USER_ORGUNIT_ID, USER_CUSTOMER_ID, USER_TYPE_ID)"
+                + " values ('" + name + "', 'secret', '', 1, 2, 1, 1, 0, 1)");
+            s = Site.LogIn(name, "wrong");
+            Assert.EndsWith("/LoginPage.aspx", s.Url.AbsolutePath);
+            s.Get("Default.aspx");
+            Assert.EndsWith("/LoginPage.aspx", s.Url.AbsolutePath);
         }
 
         [Fact]

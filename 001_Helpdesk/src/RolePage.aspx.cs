@@ -22,6 +22,11 @@ public partial class RolePage : BasePage
             Response.Redirect("LoginPage.aspx");
         }
 
+        if (!CRoles.ValidateAccess(GLOBAL.GetObjectInt(Session["RoleID"]), 0, GLOBAL.SITEMAP_Roles, 0, GLOBAL.ACCESS_SELECT))
+        {
+            Response.Redirect("Default.aspx");
+        }
+
         // Get Query String
         string IDString = Request.QueryString["ID"];
         nID = Convert.ToInt32(IDString);

@@ -88,6 +88,8 @@ namespace ClassicWeb.Tests
             Assert.DoesNotContain("href=\"RoleList.aspx\"", member.Html);
             member.Get("RoleList.aspx");
             Assert.EndsWith("/Default.aspx", member.Url.AbsolutePath);
+            member.Get("RolePage.aspx?ID=" + role);
+            Assert.EndsWith("/Default.aspx", member.Url.AbsolutePath);
         }
 
         [Fact]

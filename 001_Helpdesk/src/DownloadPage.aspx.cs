@@ -229,7 +229,11 @@ public partial class DownloadPage : BasePage
                 sAttach = Link.Text;
             // pouze pri cteni z GetArticle.dll
             else if (FilePath.Text.Length > 0)
+            {
+                // the file is taken from the upload folder only
+                FilePath.Text = Service.GetPathInFolder(Server.MapPath(ConfigurationManager.AppSettings["UploadPath"]), FilePath.Text);
                 GLOBAL.SplitPath(FilePath.Text, out sDir, out sAttach);
+            }
             else
                 sAttach = FileUpload1.FileName;
 

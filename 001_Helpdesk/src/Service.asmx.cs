@@ -220,7 +220,7 @@ public class Service : System.Web.Services.WebService
     }
 
 
-    private static string GetPathInFolder(string sFolder, string sFileName)
+    internal static string GetPathInFolder(string sFolder, string sFileName)
     {
         string sBase = Path.GetFullPath(sFolder);
 

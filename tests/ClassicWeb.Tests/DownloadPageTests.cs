@@ -40,6 +40,32 @@ namespace ClassicWeb.Tests
             Assert.NotEqual("", row);
             s.Submit(null, row);
             Assert.DoesNotContain(name + ".bin", s.Html);
+
+            // a file handed over by its server path (Path, base64) is taken from the upload folder, and from nowhere else
+            string data = Path.Combine(SiteClient.RepoRoot(), "001_Helpdesk", "src", "App_Data");
+            string tag = Guid.NewGuid().ToString("N").Substring(0, 8);
+            string inside = Path.Combine(data, "Upload", "article-" + tag + ".txt"), outside = Path.Combine(data, "article-" + tag + ".txt");
+            try
+            {
+                File.WriteAllText(inside, "article");
+                File.WriteAllText(outside, "article");
+                s.Get("DownloadPage.aspx?Path=" + Uri.EscapeDataString(Convert.ToBase64String(Encoding.UTF8.GetBytes(inside))));
+                Assert.Equal(302, PageForm.Post(s, new Dictionary<string, string> { { "Name", name + " in" }, { "__EVENTTARGET", "ctl00$ContentPlaceHolder1$Button_Save" } },
+                    null, null, null, null).Status);
+                Assert.Equal("7", Site.Row("select ATTACHMENT_FILESIZE from TAttachment where ATTACHMENT_FILENAME = 'article-" + tag + ".txt'"));
+
+                s.Get("DownloadPage.aspx?Path=" + Uri.EscapeDataString(Convert.ToBase64String(Encoding.UTF8.GetBytes(outside))));
+                PageForm.Result refused = PageForm.Post(s, new Dictionary<string, string> { { "Name", name + " out" }, { "__EVENTTARGET", "ctl00$ContentPlaceHolder1$Button_Save" } },
+                    null, null, null, null);
+                Assert.Equal(200, refused.Status);
+                Assert.Contains("Error", Encoding.UTF8.GetString(refused.Body));
+                Assert.Equal("0", Site.Row("select count(*) from TDownload where DOWNLOAD_NAME = '" + name + " out'"));
+            }
+            finally
+            {
+                File.Delete(inside);
+                File.Delete(outside);
+            }
         }
 
         [Fact]

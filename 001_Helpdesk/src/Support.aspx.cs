@@ -121,8 +121,9 @@ public partial class AddIns_TalroDor_Support : System.Web.UI.Page
         try
         {
             myConnection.Open();
-            OleDbCommand myCommand = new OleDbCommand("select * from TUser where USER_EMAIL = ?", myConnection);
+            OleDbCommand myCommand = new OleDbCommand("select * from TUser where USER_EMAIL = ? and USER_ID = ?", myConnection);
             myCommand.Parameters.Add("USER_EMAIL", OleDbType.VarChar).Value = Email.Text;
+            myCommand.Parameters.Add("USER_ID", OleDbType.Integer).Value = GLOBAL.GetObjectInt(Session["UserID"]);
             OleDbDataReader myDataReader = myCommand.ExecuteReader();
             if (myDataReader.Read())
             {

@@ -70,8 +70,18 @@ namespace ClassicWeb.Tests
         [Fact]
         public void The_existing_user_button_fills_the_name_and_phone_of_the_user_with_that_email()
         {
-            SiteClient s = Site.Open();
+            // signed out, the button discloses nothing of the user with that address
+            SiteClient anonymous = Site.Open();
+            anonymous.Get("Support.aspx");
+            anonymous.Submit(new Dictionary<string, string> { { "Email", "user@helpdesk.local" } }, "Button_Existing");
+            Assert.Equal("", anonymous.Field("FirstName"));
+            Assert.Equal("", anonymous.Field("LastName"));
+
+            // signed in, the user's own address fills the user's own name
+            SiteClient s = Site.LogIn("user", "user");
             s.Get("Support.aspx");
+            s.Submit(new Dictionary<string, string> { { "Email", "admin@helpdesk.local" } }, "Button_Existing");
+            Assert.Equal("", s.Field("FirstName"));
             s.Submit(new Dictionary<string, string> { { "Email", "user@helpdesk.local" } }, "Button_Existing");
             Assert.Equal("Ordinary", s.Field("FirstName"));
             Assert.Equal("User", s.Field("LastName"));

@@ -146,7 +146,7 @@ public class CSettings
             dr.Close();
             
             string sHelpdeskAddress = m_mapStrings[nOrgUnitID]["HelpdeskAddress"];
-            if (sHelpdeskAddress.Length == 0)
+            if (sHelpdeskAddress.Length == 0 && HttpContext.Current.User.Identity.IsAuthenticated && CRoles.ValidateAccess(GLOBAL.GetObjectInt(HttpContext.Current.Session["RoleID"]), 0, (int)ObjectPage.SettingsDisplay, 0, 8))
             {
                 sHelpdeskAddress = HttpContext.Current.Request.Url.ToString();
                 sHelpdeskAddress = GLOBAL.Replace(sHelpdeskAddress, "Settings.aspx", "", StringComparison.OrdinalIgnoreCase);

@@ -88,6 +88,13 @@ namespace ClassicWeb.Tests
             Assert.Equal(name, s.Field("FromName"));
             Assert.Equal("30", s.Field("PageSize"));
             Assert.Contains("value=\"&lt;Unregistered>\"", s.Html);
+
+            // with no helpdesk address set, a user who may not change the settings does not set it by signing in;
+            // the administrator's own visit proposes the site's address
+            s.Submit(new Dictionary<string, string> { { "HelpdeskAddress", "" } }, "Button_Save");
+            Assert.EndsWith("/Default.aspx", Site.LogIn("user", "user").Url.AbsolutePath);
+            s.Get("Settings.aspx");
+            Assert.Equal("http://127.0.0.1:" + Site.Port + "/", s.Field("HelpdeskAddress"));
         }
 
         [Fact]

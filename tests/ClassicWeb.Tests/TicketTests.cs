@@ -262,6 +262,23 @@ namespace ClassicWeb.Tests
                 s.PostBack(ok, "", new Dictionary<string, string> { { channel, "on" } });
             }
             Assert.Contains("Sort$ITEMCHANNEL_NAME", s.Html);
+
+            // a user whose role sees the team's tickets gets the same filtered list
+            s.Get("RoleList.aspx");
+            s.Submit(null, "Button_Insert");
+            string tickets = Regex.Match(s.Html, "<td>Tickets</td><td>\\s*<input id=\"[^\"]*_(ctl\\d+)_chkSelect\"").Groups[1].Value;
+            Assert.NotEqual("", tickets);
+            s.PostBack("ctl00$ContentPlaceHolder1$Button_Save", "", new Dictionary<string, string> { { "Name", "Team tickets " + token }, { "ctl00$ContentPlaceHolder1$GridView1$" + tickets + "$chkTeam", "on" } });
+            int role = Lists.IdOf(s, "RolePage", "Team tickets " + token);
+            string member = "t" + token;
+            s.Get("UserList.aspx");
+            s.Submit(null, "Button_Insert");
+            s.PostBack("ctl00$ContentPlaceHolder1$Button_Save", "", new Dictionary<string, string> { { "Username", member }, { "Password", "pw" }, { "Password2", "pw" }, { "RoleList", role.ToString() } });
+            SiteClient m = Site.LogIn(member, "pw");
+            m.Get("TicketList.aspx");
+            m.Submit(new Dictionary<string, string> { { "ListFilter$TextBox4", z } }, "buttonFilter");
+            Assert.Contains(">" + z + "<", m.Html);
+            Assert.DoesNotContain(">" + a + "<", m.Html);
         }
 
         [Fact]

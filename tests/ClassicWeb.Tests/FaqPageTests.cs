@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Net;
 using System.Text;
 using System.Text.RegularExpressions;
 using WebHost;
@@ -53,6 +54,13 @@ namespace ClassicWeb.Tests
             // the index is built from Settings
             s.Get("Settings.aspx");
             s.Submit(null, "Button_CreateSearchIndex");
+
+            // Enter in the search box clicks the search button: the box's script names the button's rendered id
+            string button = Regex.Match(s.Html, "<input[^>]*name=\"ctl00\\$Button_Search\"[^>]*>").Value;
+            string id = Regex.Match(button, "id=\"([^\"]+)\"").Groups[1].Value;
+            Assert.NotEqual("", id);
+            string enter = WebUtility.HtmlDecode(Regex.Match(s.Html, "<input[^>]*name=\"ctl00\\$SearchText\"[^>]*onkeydown=\"([^\"]*)\"").Groups[1].Value);
+            Assert.Contains("document.getElementById('" + id + "').click()", enter);
 
             s.Submit(new Dictionary<string, string> { { "SearchText", word }, { "ctl00$CheckBox_FAQ", "on" }, { "ctl00$CheckBox_Downloads", "on" } }, "Button_Search");
             Assert.EndsWith("/SearchResults.aspx", s.Url.AbsolutePath);

@@ -45,6 +45,11 @@ namespace CnWeb.Tests
             Match unbind = Regex.Match(admin.Html, "href=\"(Asset_New_PjList\\.aspx\\?t=unbind[^\"]*)\" onclick=\"return unbind\\(this.href\\)\"");
             Assert.True(unbind.Success);
             Assert.Contains("location.href = \"Asset_New_PjList.aspx?id=" + pcid + "\"", admin.Html);
+            // the same link asked by a plain user leaves the part bound
+            string user;
+            Site.Register("pj", out user).Get("/helpdesk/" + WebUtility.HtmlDecode(unbind.Groups[1].Value));
+            admin.Get("/helpdesk/Asset_New_PjList.aspx?id=" + pcid);
+            Assert.Contains(tag, admin.Html);
             admin.Get("/helpdesk/" + WebUtility.HtmlDecode(unbind.Groups[1].Value));
             Assert.Equal(200, admin.Status);
 

@@ -21,7 +21,7 @@ namespace helpdesk.helpdesk
         protected void Page_Load(object sender, EventArgs e)
         {
 
-            if (Request["t"]=="unbind")
+            if (Request["t"]=="unbind" && R.IsSupport)
             {  
                 string id =int.Parse(Request["id"]).ToString();
                 string pcid=int.Parse(Request["pcid"]).ToString();

@@ -19,9 +19,9 @@ namespace CnWeb.Tests
         static string Unique(string prefix) { return prefix + Guid.NewGuid().ToString("N").Substring(0, 8); }
 
         /// <summary>What the asset form sends: its fields as JSON in obj1.</summary>
-        static string SaveAsset(SiteClient admin, string name, string code)
+        static string SaveAsset(SiteClient admin, string name, string code, string dept = "IT")
         {
-            string json = "{\"name\":\"" + name + "\",\"code\":\"" + code + "\",\"fincode\":\"\",\"dept\":\"IT\",\"usestatus\":\"在用\",\"usetype\":\"台式机\",\"enduser\":\"admin\",\"displayname\":\"Administrator\",\"purchasedate\":\"2024-01-02\",\"amount\":\"4999\"}";
+            string json = "{\"name\":\"" + name + "\",\"code\":\"" + code + "\",\"fincode\":\"\",\"dept\":\"" + dept + "\",\"usestatus\":\"在用\",\"usetype\":\"台式机\",\"enduser\":\"admin\",\"displayname\":\"Administrator\",\"purchasedate\":\"2024-01-02\",\"amount\":\"4999\"}";
             return Post(admin, "/helpdesk/PC/asset_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString(json));
         }
 
@@ -192,6 +192,21 @@ namespace CnWeb.Tests
 
             Assert.Contains(tag, GetText(admin, "/helpdesk/ajax_pc/Data_Pj_List.aspx?draw=1&start=0&length=50&id=" + pj));
             Assert.Contains(soft, GetText(admin, "/helpdesk/ajax_pc/Data_Software_List.aspx?draw=1&start=0&length=50&id=" + sw));
+
+            // a plain user of IT lists IT's PC, but none of another department's PC, part or software, whatever department it names
+            string otherName = Unique("PC-"), user;
+            SaveAsset(admin, otherName, Unique("B-"), "行政部");
+            string opj = Post(admin, "/helpdesk/PC/asset_pj_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString("{\"assetname\":\"HDD " + tag + "\",\"assettag\":\"" + Unique("PJ-") + "\",\"dept\":\"行政部\"}"));
+            string osw = Post(admin, "/helpdesk/PC/asset_software_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString("{\"softwarename\":\"" + soft + "\",\"dept\":\"行政部\",\"buydate\":\"2024-01-01\"}"));
+            SiteClient plain = Site.Register("as", out user);
+            Assert.Contains("\"code\":\"" + pcCode + "\"", GetText(plain, "/helpdesk/ajax_pc/Data_Pc_List.aspx?draw=1&start=0&length=50&dept=IT&name=" + pcName));
+            foreach (string dept in new[] { "行政部", "%" })
+            {
+                string d = "&dept=" + Uri.EscapeDataString(dept);
+                Assert.Contains("\"recordsTotal\":0", GetText(plain, "/helpdesk/ajax_pc/Data_Pc_List.aspx?draw=1&start=0&length=50&name=" + otherName + d));
+                Assert.Contains("\"recordsTotal\":0", GetText(plain, "/helpdesk/ajax_pc/Data_Pj_List.aspx?draw=1&start=0&length=50&id=" + opj + d));
+                Assert.Contains("\"recordsTotal\":0", GetText(plain, "/helpdesk/ajax_pc/Data_Software_List.aspx?draw=1&start=0&length=50&id=" + osw + d));
+            }
 
             admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + pcid);
             Assert.Contains("新配件绑定", admin.Html);

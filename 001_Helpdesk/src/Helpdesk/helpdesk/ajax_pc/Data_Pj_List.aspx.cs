@@ -83,6 +83,8 @@ namespace helpdesk.helpdesk.ajax_pc
             {
                 if (dept == "")
                     sql = sql + " and 1=0 ";
+                // 只能看到自己部门及其下级部门的
+                sql = sql + " and exists (select 1 from users_users u where u.uid=@uid and (helpdesk_asset_pj.dept=u.department or helpdesk_asset_pj.dept like u.department+'/%')) ";
             }
             sql += " ) ";
 
@@ -97,7 +99,7 @@ namespace helpdesk.helpdesk.ajax_pc
             sql = sql + " select COUNT(*) from  #Table2; drop table  #Table2; ";
 
 
-            DataSet ds = DBHelper.Instance.ExeDataSet(sql);
+            DataSet ds = DBHelper.Instance.ExeDataSet(sql, new SqlParameter("@uid", UserHelper.GetUserId));
             var res2 = new
             {
                 draw = DateTime.Now.Ticks,

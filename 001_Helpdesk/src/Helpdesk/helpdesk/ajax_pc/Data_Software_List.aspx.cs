@@ -84,6 +84,8 @@ os,db,lng  from dbo.helpdesk_asset_software
             {
                 if (dept == "")
                     sql = sql + " and 1=0 ";
+                // 只能看到自己部门及其下级部门的
+                sql = sql + " and exists (select 1 from users_users u where u.uid=@uid and (helpdesk_asset_software.dept=u.department or helpdesk_asset_software.dept like u.department+'/%')) ";
             }
             sql += " ) ";
 
@@ -96,7 +98,7 @@ os,db,lng  from dbo.helpdesk_asset_software
             else
                 sql = sql + " order by  " + colname + " " + dir;
             sql = sql + " select COUNT(*) from  #Table3; drop table  #Table3; ";
-            DataSet ds = DBHelper.Instance.ExeDataSet(sql);
+            DataSet ds = DBHelper.Instance.ExeDataSet(sql, new SqlParameter("@uid", UserHelper.GetUserId));
             var res2 = new
             {
                 draw = DateTime.Now.Ticks,

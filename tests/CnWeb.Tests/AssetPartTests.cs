@@ -47,7 +47,8 @@ namespace CnWeb.Tests
             Assert.Contains("location.href = \"Asset_New_PjList.aspx?id=" + pcid + "\"", admin.Html);
             // the same link asked by a plain user leaves the part bound
             string user;
-            Site.Register("pj", out user).Get("/helpdesk/" + WebUtility.HtmlDecode(unbind.Groups[1].Value));
+            SiteClient plain = Site.Register("pj", out user);
+            plain.Get("/helpdesk/" + WebUtility.HtmlDecode(unbind.Groups[1].Value));
             admin.Get("/helpdesk/Asset_New_PjList.aspx?id=" + pcid);
             Assert.Contains(tag, admin.Html);
             admin.Get("/helpdesk/" + WebUtility.HtmlDecode(unbind.Groups[1].Value));
@@ -65,6 +66,9 @@ namespace CnWeb.Tests
             Match bind = Regex.Match(admin.Html, "href=\"(Pop_SelectPj\\.aspx\\?t=add[^\"]*)\" onclick=\"return bind\\(this.href\\)\"");
             Assert.True(bind.Success);
             Assert.Contains("location.href = \"Asset_New_PjList.aspx?id=" + pcid + "\"", admin.Html);
+            // the same link asked by a plain user leaves the part unbound
+            plain.Get("/helpdesk/" + WebUtility.HtmlDecode(bind.Groups[1].Value));
+            Assert.Equal("0", HttpExtras.Sql("select coalesce(pcid, 0) from helpdesk_asset_pj where id=" + pj));
             admin.Get("/helpdesk/" + WebUtility.HtmlDecode(bind.Groups[1].Value));
             admin.Get("/helpdesk/Asset_New_PjList.aspx?id=" + pcid);
             Assert.Contains(tag, admin.Html);

@@ -207,6 +207,13 @@ namespace CnWeb.Tests
                 Assert.Contains("\"recordsTotal\":0", GetText(plain, "/helpdesk/ajax_pc/Data_Pj_List.aspx?draw=1&start=0&length=50&id=" + opj + d));
                 Assert.Contains("\"recordsTotal\":0", GetText(plain, "/helpdesk/ajax_pc/Data_Software_List.aspx?draw=1&start=0&length=50&id=" + osw + d));
             }
+            // the parts' bulk change asked by a plain user leaves the part as it was; a supporter's sets it
+            foreach (SiteClient s in new[] { plain, admin })
+            {
+                s.Get("/helpdesk/ajax_pc/Asset_pjlist_op.aspx?t=usestatus&ids=" + pj);
+                s.Submit(new Dictionary<string, string> { { "ddl_oplist", "调拨" } }, "btnsubmit");
+                Assert.Equal(s == plain ? "在用" : "调拨", HttpExtras.Sql("select usestatus from helpdesk_asset_pj where id=" + pj));
+            }
 
             admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + pcid);
             Assert.Contains("新配件绑定", admin.Html);

@@ -48,6 +48,15 @@ namespace CnWeb.Tests
             admin.Get("/helpdesk/pc_login_scan_hardware.aspx");
             Match row = Regex.Match(admin.Html, "name=\"ids\" value=\"(\\d+)\" /></td><td>IT-PC-001<");
             Assert.True(row.Success, "the seeded scan of IT-PC-001 is listed with a box to tick");
+            // its import and its delete, asked by a plain user, change nothing
+            string user;
+            SiteClient plain = Site.Register("sc", out user);
+            plain.Get("/helpdesk/ajax_pc/AssetPcAjax_4.aspx?ids=" + row.Groups[1].Value);
+            Assert.DoesNotContain("导入完成", plain.Html);
+            plain.Get("/helpdesk/ajax_pc/AssetPcAjax.aspx?ids=" + row.Groups[1].Value);
+            Assert.Equal("", HttpExtras.Sql("select id from helpdesk_pc where pcname='IT-PC-001'"));
+            admin.Get("/helpdesk/pc_login_scan_hardware.aspx");
+            Assert.Contains(row.Value, admin.Html);
             // what the import button sends: the ticked boxes, to its formaction
             admin.Get("/helpdesk/" + Regex.Match(admin.Html, "formaction=\"([^\"]+)\"").Groups[1].Value + "?ids=" + row.Groups[1].Value);
             Assert.Contains("导入完成", admin.Html);

@@ -13,7 +13,7 @@ namespace helpdesk.helpdesk
     {
         protected void Page_Load(object sender, EventArgs e)
         {
-            if(Request["t"]=="add")
+            if(Request["t"]=="add" && R.IsSupport)
             {
                 string pcid = int.Parse(Request["pcid"]).ToString(); 
                 string apid= int.Parse(Request["id"]).ToString();

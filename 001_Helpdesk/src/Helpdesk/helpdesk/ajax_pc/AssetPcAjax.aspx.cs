@@ -16,7 +16,8 @@ namespace helpdesk.helpdesk.ajax_pc
             string _sql = " delete from helpdesk_loginscan_hardware where id in (" + ids + ")";
 
 
-            DBHelper.Instance.ExeNonquery(_sql);
+            if (R.IsViewAsset)
+                DBHelper.Instance.ExeNonquery(_sql);
 
 
         }

@@ -12,6 +12,7 @@ namespace helpdesk.helpdesk.ajax_pc
     {
         protected void Page_Load(object sender, EventArgs e)
         {
+            U.CheckRight();
 
             DataTable dtt = DBHelper.Instance.ExeDataSet("select username, department from users_users ").Tables[0];
 

@@ -20,6 +20,7 @@ namespace helpdesk.helpdesk.ajax_pc
 
         protected void Page_Load(object sender, EventArgs e)
         {
+            U.CheckRight();
             t = Request.QueryString["t"];
             if (t != null && t.Length > 21)
             {

@@ -143,23 +143,42 @@ namespace CnWeb.Tests
             SiteClient admin = Site.LogIn("admin", "admin");
             string tag = Unique("PJ-"), code = Unique("M-");
             SaveAsset(admin, Unique("PC-"), code);   // the part's main device
-            byte[] xlsx = Xlsx(new[] { new[] { "配件资产编号", "归属主设备编号", "配件名称", "序列号", "部门", "状态" }, new[] { tag, code, "Memory " + tag, "SN-" + tag, "IT", "在用" } });
+            byte[] xlsx = Xlsx(new[] { new[] { "配件资产编号", "归属主设备编号", "配件名称", "序列号", "部门", "状态" }, new[] { tag, code, "Memory " + tag, "SN-" + tag, "IT", "在用" },
+                new[] { tag + "B", code, "Disk " + tag, "SN-" + tag + "B", "行政部", "在用" } });
 
             admin.Get("/helpdesk/Asset_Pj_Import.aspx");
             string answer = Upload(admin, "/helpdesk/Asset_Pj_Import.aspx", "FileUpload1", xlsx,
                 new Dictionary<string, string> { { "__VIEWSTATE", admin.Field("__VIEWSTATE") }, { "Button1", "导入" } });
             Assert.Contains("导入成功", answer);
 
-            admin.Get("/helpdesk/PC/pj_export.aspx");
-            admin.Submit(new Dictionary<string, string> { { "rbl_usestatus", "" }, { "rbl_usetype", "" } }, "Button1");
-            Assert.EndsWith(".xlsx", admin.Url.AbsolutePath);
-            // The site redirects to temp/<name>.xlsx with the UTF-8 name unescaped in Location; HttpWebRequest read it as Latin-1.
-            string file = Encoding.UTF8.GetString(Encoding.GetEncoding(28591).GetBytes(Uri.UnescapeDataString(admin.Url.AbsolutePath)));
-            byte[] exported = Download(admin, Uri.EscapeUriString(file));
-            string cells = CellTexts(exported);
+            string cells = Export(admin, "/helpdesk/PC/pj_export.aspx");
             Assert.Contains("assettag", cells);
             Assert.Contains(tag, cells);
             Assert.Contains("Memory " + tag, cells);
+            Assert.Contains("Disk " + tag, cells);
+
+            // a plain user of IT exports IT's parts and software, but not another department's
+            string user, soft = Unique("SW-");
+            SiteClient plain = Site.Register("ex", out user);
+            cells = Export(plain, "/helpdesk/PC/pj_export.aspx");
+            Assert.Contains("Memory " + tag, cells);
+            Assert.DoesNotContain("Disk " + tag, cells);
+            foreach (string dept in new[] { "IT", "行政部" })
+                Post(admin, "/helpdesk/PC/asset_software_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString("{\"softwarename\":\"" + soft + dept + "\",\"dept\":\"" + dept + "\",\"buydate\":\"2024-01-01\"}"));
+            cells = Export(plain, "/helpdesk/PC/software_Export.aspx");
+            Assert.Contains(soft + "IT", cells);
+            Assert.DoesNotContain(soft + "行政部", cells);
+        }
+
+        /// <summary>An export page's button (all states, all departments): the cell texts of the xlsx it redirects to.</summary>
+        static string Export(SiteClient s, string page)
+        {
+            s.Get(page);
+            s.Submit(new Dictionary<string, string> { { "rbl_usestatus", "" }, { "rbl_usetype", "" } }, "Button1");
+            Assert.EndsWith(".xlsx", s.Url.AbsolutePath);
+            // The site redirects to temp/<name>.xlsx with the UTF-8 name unescaped in Location; HttpWebRequest read it as Latin-1.
+            string file = Encoding.UTF8.GetString(Encoding.GetEncoding(28591).GetBytes(Uri.UnescapeDataString(s.Url.AbsolutePath)));
+            return CellTexts(Download(s, Uri.EscapeUriString(file)));
         }
 
         [Fact]

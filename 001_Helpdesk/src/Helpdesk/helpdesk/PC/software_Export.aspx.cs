@@ -50,6 +50,9 @@ namespace helpdesk.helpdesk.PC
             }
 
             sql_where = sql_where + subsql;
+            // 只能看到自己部门及其下级部门的
+            if (!R.IsSupport)
+                sql_where += " and exists (select 1 from users_users u where u.uid=@uid and (helpdesk_asset_software.dept=u.department or helpdesk_asset_software.dept like u.department+'/%')) ";
 
 
             sql = sql + sql_where;
@@ -60,7 +63,7 @@ namespace helpdesk.helpdesk.PC
 
 
             if (!Directory.Exists(Server.MapPath("~/temp"))) { Directory.CreateDirectory(Server.MapPath("~/temp/")); }
-            DataSet ds = DBHelper.Instance.ExeDataSet(sql);
+            DataSet ds = DBHelper.Instance.ExeDataSet(sql, new System.Data.SqlClient.SqlParameter("@uid", UserHelper.GetUserId));
             string filename = "配件软件" + DateTime.Now.ToString("MMddHHmmss") + ".xlsx";
             ExcelHelper.TableToExcel(ds.Tables[0], "../../temp/" + filename);
             Response.Redirect("../../temp/" + filename);

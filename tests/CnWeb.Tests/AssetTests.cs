@@ -211,6 +211,11 @@ namespace CnWeb.Tests
 
             Assert.Contains(tag, GetText(admin, "/helpdesk/ajax_pc/Data_Pj_List.aspx?draw=1&start=0&length=50&id=" + pj));
             Assert.Contains(soft, GetText(admin, "/helpdesk/ajax_pc/Data_Software_List.aspx?draw=1&start=0&length=50&id=" + sw));
+            // the list pages ask the rows as their script does: all 11 parts of a department, not the first 10
+            string q = Regex.Match(GetText(admin, "/js/assetlist.js"), "var q = \"([^\"]+)\"").Groups[1].Value, many = Unique("D-");
+            for (int i = 0; i < 11; i++)
+                Post(admin, "/helpdesk/PC/asset_pj_new_handle.aspx?t=add", "obj1=" + Uri.EscapeDataString("{\"assetname\":\"P" + i + "\",\"assettag\":\"" + Unique("PJ-") + "\",\"dept\":\"" + many + "\"}"));
+            Assert.Equal(11, Regex.Matches(GetText(admin, "/helpdesk/ajax_pc/Data_Pj_List.aspx?" + q + "&dept=" + many), "\"assettag\":").Count);
 
             // a plain user of IT lists IT's PC, but none of another department's PC, part or software, whatever department it names
             string otherName = Unique("PC-"), user;

@@ -1,6 +1,6 @@
-// Loads a DataTables-style list endpoint (draw/start/length and filters) into a plain table.
+// Loads a DataTables-style list endpoint (draw/pageIndex/pageSize and filters) into a plain table.
 function loadAssetList(url, params, columns, tableId) {
-    var q = "draw=1&start=0&length=200";
+    var q = "draw=1&pageIndex=0&pageSize=200";
     for (var k in params) if (params[k] !== "") q += "&" + k + "=" + encodeURIComponent(params[k]);
     var xhr = new XMLHttpRequest();
     xhr.open("GET", url + "?" + q);

@@ -53,11 +53,13 @@ namespace CnWeb.Tests
             Assert.Contains(tag, admin.Html);
             admin.Get("/helpdesk/" + WebUtility.HtmlDecode(unbind.Groups[1].Value));
             Assert.Equal(200, admin.Status);
+            // asked again from the page left open, it logs no second unbinding
+            admin.Get("/helpdesk/" + WebUtility.HtmlDecode(unbind.Groups[1].Value));
 
             admin.Get("/helpdesk/Asset_New_PjList.aspx?id=" + pcid);
             Assert.DoesNotContain(tag, admin.Html);
             admin.Get("/helpdesk/Asset_New_Log.aspx?id=" + pcid);
-            Assert.Contains("解除了对配件RAM " + tag, admin.Html);
+            Assert.Equal(1, Regex.Matches(admin.Html, Regex.Escape("解除了对配件RAM " + tag)).Count);
 
             // bound again by the parts page's picker: its script calls the bind link, then shows the parts page
             admin.Get("/helpdesk/Asset_New_PjList.aspx?id=" + pcid);

@@ -26,7 +26,7 @@ namespace helpdesk.helpdesk
                 string id =int.Parse(Request["id"]).ToString();
                 string pcid=int.Parse(Request["pcid"]).ToString();
 
-                DBHelper.Instance.ExeNonquery("update helpdesk_asset_pj set pcid='',pcassettag='' where id=" + id + " and pcid=" + pcid);
+                if (DBHelper.Instance.ExeNonquery("update helpdesk_asset_pj set pcid='',pcassettag='' where id=" + id + " and pcid=" + pcid) == 0) Response.End();
 
 
                 //写入日志

@@ -17,5 +17,13 @@ namespace Asset.BLL
             DBHelper.Instance.ExeNonquery(@"update helpdesk_asset set dept=ad_pcs.oudept from ad_pcs
 where helpdesk_asset.name=ad_pcs.pcname and ad_pcs.oudept<>''");
         }
+
+        /// <summary>
+        /// 只能看到自己部门及其下级部门的: table 的 dept 的条件 (参数 @uid)
+        /// </summary>
+        public static string MyDeptWhere(string table)
+        {
+            return " and exists (select 1 from users_users u where u.uid=@uid and (" + table + ".dept=u.department or " + table + ".dept like u.department+'/%')) ";
+        }
     }
 }

@@ -50,9 +50,8 @@ namespace helpdesk.helpdesk.PC
             }
 
             sql_where = sql_where + subsql;
-            // 只能看到自己部门及其下级部门的
             if (!R.IsSupport)
-                sql_where += " and exists (select 1 from users_users u where u.uid=@uid and (helpdesk_asset_software.dept=u.department or helpdesk_asset_software.dept like u.department+'/%')) ";
+                sql_where += AssetHelper.MyDeptWhere("helpdesk_asset_software");
 
 
             sql = sql + sql_where;

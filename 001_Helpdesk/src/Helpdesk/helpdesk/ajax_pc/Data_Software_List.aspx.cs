@@ -84,8 +84,7 @@ os,db,lng  from dbo.helpdesk_asset_software
             {
                 if (dept == "")
                     sql = sql + " and 1=0 ";
-                // 只能看到自己部门及其下级部门的
-                sql = sql + " and exists (select 1 from users_users u where u.uid=@uid and (helpdesk_asset_software.dept=u.department or helpdesk_asset_software.dept like u.department+'/%')) ";
+                sql = sql + AssetHelper.MyDeptWhere("helpdesk_asset_software");
             }
             sql += " ) ";
 

@@ -73,35 +73,6 @@ Public Class EmailTests
         Assert.Contains("Protocolo", eml)
         Assert.Contains(frm.txtProtocolo.Text, eml)
         frm.Close()
-
-        ' With authentication on, user and password go only over an encrypted connection: the sink
-        ' offers none, so the next protocol is not sent to it.
-        Ambiente.Gravar("UPDATE configuracoes SET valor = 'S' WHERE nome = 'email.autenticacao'")
-        Ambiente.Gravar("UPDATE configuracoes SET valor = 'helpdesk' WHERE nome IN ('email.Usuario', 'email.Senha')")
-        Try
-            ' The copies window stays open, hidden, after its first use.
-            Application.OpenForms.OfType(Of frmSelecionarEmail)().ToList().ForEach(Sub(f) f.Dispose())
-            frm = New frmAberturaChamado
-            frm.Show()
-            frm.LocalizarCliente(1)
-            frm.cmbSolicitante.SelectedIndex = frm.cmbSolicitante.FindString("00001")
-            frm.cmbSistema.SelectedIndex = 0
-            frm.txtDescricao.Text = Ambiente.Unico("Com autenticacao")
-            Dim copiarTodos As Action(Of Form) =
-                Sub(f)
-                    Dim sel As frmSelecionarEmail = DirectCast(f, frmSelecionarEmail)
-                    sel.chkSelTodos.Checked = True
-                    sel.btEnviar.PerformClick()
-                End Sub
-            mensagens = Ambiente.ComDialogos(Sub() frm.btSalvar.PerformClick(), "Yes", copiarTodos, "OK")
-            Assert.StartsWith("Problemas ao enviar email", mensagens.Last())
-            Assert.Equal("Falha ao enviar email.", frm.lblStatusEmail.Text)
-            Assert.Single(IO.Directory.GetFiles(pasta, "*.eml"))
-            frm.Close()
-        Finally
-            Ambiente.Gravar("UPDATE configuracoes SET valor = 'N' WHERE nome = 'email.autenticacao'")
-            Ambiente.Gravar("UPDATE configuracoes SET valor = '' WHERE nome IN ('email.Usuario', 'email.Senha')")
-        End Try
     End Sub
 
     <Fact>

@@ -158,7 +158,7 @@ public partial class SlaList : BasePage
                     sSQL  = "update TSla";
                     //SLA_FLAGS = bitops2.bitxor(SLA_FLAGS, x)
                     sSQL += " set SLA_FLAGS = bitops2.bitxor(SLA_FLAGS, 1)";
-                    sSQL += " where bitand(SLA_FLAGS, 1) = 1";
+                    sSQL += " where bitand(SLA_FLAGS, 1) = 0";
                     // nSlaID is an int, so the concatenation can only insert digits into the
                     // statement.
                     sSQL += " and SLA_ID = " + nSlaID.ToString();
@@ -193,8 +193,8 @@ public partial class SlaList : BasePage
                 if (GLOBAL.m_bOracle)
                 {
                     sSQL = "update TSla";
-                    sSQL += " set SLA_FLAGS = bitops2.bitor(SLA_FLAGS, 1)";
-                    sSQL += " where SLA_ID = " + nSlaID.ToString();
+                    sSQL += " set SLA_FLAGS = bitops2.bitxor(SLA_FLAGS, 1)";
+                    sSQL += " where bitand(SLA_FLAGS, 1) = 1 and SLA_ID = " + nSlaID.ToString();
 
                     GLOBAL.SqlExecute(sSQL);
                 }

@@ -29,6 +29,15 @@ namespace ClassicWeb.Tests
             s.Get("SlaPage.aspx?ID=" + id);
             Assert.Equal("16", s.Field("ResolutionTime"));
 
+            // the list's Activate and Deactivate set and clear the SLA's Active flag
+            foreach (string button in new[] { "Button_Activate", "Button_Deactivate" })
+            {
+                s.Get("SlaList.aspx");
+                s.Submit(new Dictionary<string, string> { { Regex.Match(s.Html, ">" + Regex.Escape(name) + "<.*?name=\"([^\"]*GridView1\\$ctl\\d+\\$chkSelect)\"", RegexOptions.Singleline).Groups[1].Value, "on" } }, button);
+                s.Get("SlaPage.aspx?ID=" + id);
+                Assert.Equal(button == "Button_Activate" ? "on" : null, s.Field("Active"));
+            }
+
             s.Get("SlaList.aspx");
             s.Submit(null, Regex.Match(s.Html, "name=\"([^\"]*ID_DELETE)\"(?:(?!\\$ID_DELETE\").)*?>" + Regex.Escape(name) + "<", RegexOptions.Singleline).Groups[1].Value);
             Assert.DoesNotContain(">" + name + "<", s.Html);

@@ -190,6 +190,8 @@ namespace SqlServerStandIn
                 }
                 else
                 {
+                    // T-SQL reads "&~1" as "& ~1"; PostgreSQL would read "&~" as one operator
+                    if (c == '~' && list.Count > 0 && list[list.Count - 1].Kind == K.Sym) list.Add(new Tok(K.Space, " "));
                     i++;
                     if (i < s.Length)
                     {

@@ -63,13 +63,13 @@ public partial class OrderList : System.Web.UI.Page
                 GridView1.Columns[7].Visible = GridView1.Columns[8].Visible = GridView1.Columns[10].Visible = true;
             }
             
+            // Hiding Assigned to, Status, Category buttons from non-controller
+            CheckBox_Admin.Visible = CheckBox_Status.Visible = CheckBox_Category.Visible = AdminList.Visible = StatusList.Visible = CategoryList.Visible = Button_SetAttributes.Visible = Button_DeleteConfirms.Visible = false;
+
             if (GLOBAL.IsBelongsToUserGroup(cur_user.UserID, 5))
             {
                 Button_DeleteConfirms.Visible = true;
             }
-
-            // Hiding Assigned to, Status, Category buttons from non-controller
-            CheckBox_Admin.Visible = CheckBox_Status.Visible = CheckBox_Category.Visible = AdminList.Visible = StatusList.Visible = CategoryList.Visible = Button_SetAttributes.Visible = Button_DeleteConfirms.Visible = false;
 
             GridView1.PageSize = Convert.ToInt32(GLOBAL.LIST_PAGESIZE);
             GridView1.Sort("ORDER_ID", SortDirection.Ascending);

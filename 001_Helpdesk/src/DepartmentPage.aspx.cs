@@ -77,7 +77,7 @@ public partial class DepartmentPage : System.Web.UI.Page
             this.GridView_Members.DataBind();
             this.GridView_NonMembers.DataBind();
 
-            if (SessionVariables.Language=="SE")
+            if (SessionVariables.Language=="SE" && m_nID==0)
             {
                 if (SessionVariables.UserEmail!="")
                     this.Email.Text=SessionVariables.UserEmail;
